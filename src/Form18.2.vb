@@ -1,0 +1,624 @@
+Imports System.Math
+Imports System.Drawing.Imaging
+Imports System.Runtime.InteropServices
+Partial Public Class Form18
+    Inherits System.Windows.Forms.Form
+
+    Private mybmp2 As Bitmap
+    ''' <summary>
+    ''' rr holds the frames as generated, and rro holds copies bent by an effect. The effect timers
+    ''' read rr and write only rro, so an effect can be redone from rr. noef picks which set is
+    ''' composited and shown.
+    ''' </summary>
+    Private rro() As Bitmap
+    Private bm2 As Bitmap
+    Private bmout As Bitmap
+    Private basxd() As Single
+    Private basxu() As Single
+
+    ''' <summary>
+    ''' Composites the background under frames 1 through endr - 1. Unlike the loop in Timer1_Tick,
+    ''' this one does not call backg() first.
+    ''' </summary>
+    Public Sub frmn()
+        For cr = 1 To endr - 1
+            mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+            frm()
+            If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+            Dim px2 As New PixelFormat
+            px2 = PixelFormat.Format24bppRgb
+            Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
+            Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim scan As IntPtr = bmpData.Scan0
+            Dim scan2 As IntPtr = bmpData2.Scan0
+            ' 24bpp rows are padded to a multiple of 4 bytes, and with 3 bytes per pixel that
+            ' padding equals Width Mod 4. For example, width 10 gives 30 pixel bytes plus 2 of
+            ' padding, a 32-byte row. rect2 comes from mybmp3 but also locks mybmp2, so both must
+            ' be aniw by anih.
+            Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
+            Dim Ptrs(nNumBytes - 1) As Byte
+            Dim Ptrs2(nNumBytes - 1) As Byte
+            Marshal.Copy(scan, Ptrs, 0, nNumBytes)
+            Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
+            Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
+            For i As Integer = 0 To mybmp3.Height - 1
+                Dim ysrite As Integer = stride * i
+                For j As Integer = 0 To stride - 3 Step 3
+                    Dim xwrite As Integer = j + ysrite
+                    ' Pure black (0,0,0) in the frame counts as transparent. Only non-black frame
+                    ' pixels overwrite the background bytes, and the merged buffer is then written
+                    ' back into the frame bitmap.
+                    If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
+                        Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
+                        Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
+                        Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                    End If
+                Next
+            Next
+            Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
+            mybmp3.UnlockBits(bmpData)
+            If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+        Next
+    End Sub
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        If ComboBox11.Text <> "بدونه انیمیشن" Then
+            ' bakpros makes the composite run once per request. It is cleared before the loop, so
+            ' later ticks only advance playback.
+            If bakpros = True Then
+                bakpros = False
+                mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                For cr = 1 To endr - 1
+                    mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                    backg()
+                    frm()
+                    If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+                    Dim px2 As New PixelFormat
+                    px2 = PixelFormat.Format24bppRgb
+                    Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
+                    Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim scan As IntPtr = bmpData.Scan0
+                    Dim scan2 As IntPtr = bmpData2.Scan0
+                    ' Same row layout and black-as-transparent merge as in frmn.
+                    Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
+                    Dim Ptrs(nNumBytes - 1) As Byte
+                    Dim Ptrs2(nNumBytes - 1) As Byte
+                    Marshal.Copy(scan, Ptrs, 0, nNumBytes)
+                    Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
+                    Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                    For i As Integer = 0 To mybmp3.Height - 1
+                        Dim ysrite As Integer = stride * i
+                        For j As Integer = 0 To stride - 3 Step 3
+                            Dim xwrite As Integer = j + ysrite
+                            If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
+                                Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
+                                Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
+                                Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                            End If
+                        Next
+                    Next
+                    Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
+                    mybmp3.UnlockBits(bmpData)
+                    If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+                Next
+                Timer1.Enabled = True
+            End If
+        Else
+            If bakpros = True Then
+                frmn()
+                bakpros = False
+            End If
+        End If
+
+        ' After the building loop in this tick, cr is left at endr, so this wraps it to 1.
+        ' Playback cycles frames 1 through endr - 2.
+        If cr < endr - 2 Then cr += 1 Else cr = 1
+        If noef = True Then PictureBox1.Image = rr(cr) Else PictureBox1.Image = rro(cr)
+    End Sub
+
+Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+    ' Each mode sets the start position from hl, hr, hu or hd and keeps the other axis at its rest
+    ' value. mrl and mud copy the start. This handler only ever sets frigh and fup to True.
+    If ComboBox1.SelectedItem = "ثابت" Then
+        righ = righp
+        up = upp
+        mrl = righp
+        mud = upp
+    End If
+    If ComboBox1.SelectedItem = "چپ به راست" Then
+        up = upp
+        righ = hl
+        frigh = True
+        mrl = righ
+    End If
+    If ComboBox1.SelectedItem = "راست به چپ" Then
+        up = upp
+        righ = hr
+        frigh = True
+        mrl = righ
+    End If
+    If ComboBox1.SelectedItem = "بالا به پایین" Then
+        righ = righp
+        up = hu
+        fup = True
+        mud = up
+    End If
+    If ComboBox1.SelectedItem = "پایین به بالا" Then
+        righ = righp
+        up = hd
+        fup = True
+        mud = up
+    End If
+    If ComboBox1.SelectedItem = "چپ به وسط" Then
+        righ = hl
+        up = upp
+        mrl = righ
+    End If
+    If ComboBox1.SelectedItem = "راست به وسط" Then
+        righ = hr
+        up = upp
+        mrl = righ
+    End If
+    If ComboBox1.SelectedItem = "بالا به وسط" Then
+        up = hu
+        righ = righp
+        mud = up
+    End If
+    If ComboBox1.SelectedItem = "پایین به وسط" Then
+        up = hd
+        righ = righp
+        mud = up
+    End If
+    ' The Decimal result is converted to Short. For example, 5 gives 100, while a value above 1638
+    ' throws OverflowException.
+    sab = NumericUpDown4.Value * 20
+    ra = True
+    cr = 1
+    rava()
+End Sub
+    Private Sub NumericUpDown26_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown26.ValueChanged
+        ' Any size change switches the motion back to the first mode before the new value is
+        ' applied.
+        ComboBox1.Text = "ثابت"
+        sizy = NumericUpDown26.Value
+        Timer4.Enabled = True
+    End Sub
+
+    Private Sub NumericUpDown8_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown8.ValueChanged
+        ComboBox1.Text = "ثابت"
+        sizx = NumericUpDown8.Value
+        Timer4.Enabled = True
+    End Sub
+
+
+    Private Sub Timer11_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer11.Tick
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        ' This timer is one-shot: it disables itself after a single rebuild.
+        Timer11.Enabled = False
+    End Sub
+
+    Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown4.ValueChanged
+        Timer4.Enabled = True
+    End Sub
+
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
+        ComboBox1.Text = "ثابت"
+        ' The text is converted to Byte, so a non-numeric entry or one over 255 throws.
+        speed = ComboBox2.Text
+        Timer4.Enabled = True
+    End Sub
+    Private inx, iny, loos As Short
+    Private froqanc, nm1, nm11, nm10, nm19 As Single
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ' Playback and the frame builder share cr, so Timer1 stays off until the builder restarts
+        ' it at the end.
+        Timer1.Enabled = False
+        noef = False
+        nm11 = NumericUpDown11.Value
+        nm10 = NumericUpDown10.Value
+        nm19 = NumericUpDown19.Value
+        nm1 = NumericUpDown1.Value
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Width / (4.5)
+        froqanc = NumericUpDown1.Value
+        For inx = 1 To bmt.Width + nm19
+            ' The cosine period is lamda / froqanc pixels. For example, width 256 and frequency 1
+            ' give lamda about 56.9, about 4.5 waves across. nm10 of 0.2 gives a ±6 px offset, and
+            ' nm11 of 0.015 gives a scale from 0.55 to 1.45.
+            basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
+            Dim y1 As Single
+            y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
+            basxu(inx) = 1 - (nm11 * y1)
+        Next
+        ' cr starts at 0 because Timer2 increments it before building, so frame 1 is built first.
+        ' Each tick builds one frame, which lets the progress bar repaint.
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+    End Sub
+
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        If cr < endr - 1 Then
+            cr += 1
+            ProgressBar1.Value = cr
+            Dim bmb As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+            bm2 = New Bitmap(1, Settings1.Default.anih)
+            bmb = rr(cr)
+            bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+            If loos = 900 Then loos = 0 Else loos += 1
+            With Graphics.FromImage(bmout)
+                For inx = 1 To bmb.Width
+                    For iny = 1 To bmb.Height
+                        Dim pxcol As Color = bmb.GetPixel(inx - 1, iny - 1)
+                        bm2.SetPixel(0, iny - 1, pxcol)
+                    Next
+                    .ResetTransform()
+                    ' The tables are read at inx + nm19, so they must hold at least Width + nm19 +
+                    ' 1 entries. nm19 shifts which part of the curve is used.
+                    .ScaleTransform(1, basxu(inx + nm19))
+                    .TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+                    ' Each source column is copied into the one-pixel-wide bm2 and drawn at x =
+                    ' inx. The scale is part of the transform, so the top edge lands at basxd
+                    ' times basxu and the column height is anih times basxu. x is not scaled.
+                    .DrawImage(bm2, inx, basxd(inx + nm19))
+                Next
+            End With
+            rro(cr) = bmout
+        Else
+            Timer2.Enabled = False
+            ProgressBar1.Visible = False
+            ' The shared counter has reached endr - 1, so it is reset to start playback at frame
+            ' 1.
+            cr = 1
+            Timer1.Enabled = True
+            enab()
+        End If
+    End Sub
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.015
+        nm10 = 0.2
+        nm19 = 0
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        ' lamda is the full width here, so frequency 1 gives one wave per width.
+        lamda = bmt.Width
+        froqanc = nm1
+        For inx = 1 To bmt.Width + nm19
+            basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
+            Dim y1 As Single
+            y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
+            basxu(inx) = 1 - (nm11 * y1)
+
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.005
+        ' The anih factors cancel: 0.1 * 32 / 20 = 0.16 at any height, a ±4.8 px offset. basxu
+        ' stays 1, so columns shift but are not stretched.
+        nm10 = 0.1 * (Settings1.Default.anih / 20) / (Settings1.Default.anih / 32)
+        nm19 = 0
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Width / (4.5)
+        froqanc = nm1
+        For inx = 1 To bmt.Width + nm19
+            basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
+            Dim y1 As Single
+            y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
+            basxu(inx) = 1
+
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+
+    End Sub
+
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.022
+        nm10 = 0.2
+        nm19 = 0
+        ' A frequency of 0.1 makes the period ten times lamda. At width 256 that is about 569 px,
+        ' less than half a wave across the frame.
+        nm1 = 0.1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Width / (4.5)
+        froqanc = nm1
+        For inx = 1 To bmt.Width + nm19
+            basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
+            Dim y1 As Single
+            y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
+            basxu(inx) = 1 - (nm11 * y1)
+
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+
+    End Sub
+
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.022
+        nm10 = 0.2
+        ' This equals 1.3125 * aniw, for example 336 at width 256. The curve is sampled from that
+        ' offset on.
+        nm19 = 336 / (256 / Settings1.Default.aniw)
+        nm1 = 0.1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Width / (4.5)
+        froqanc = nm1
+        For inx = 1 To bmt.Width + nm19
+            basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
+            Dim y1 As Single
+            y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
+            basxu(inx) = 1 - (nm11 * y1)
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+
+    End Sub
+
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        ' Example at width 256, height 32: 25/256 * 32/96 / 6 ≈ 0.0054.
+        nm11 = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
+        nm10 = 0.2
+        nm19 = 0
+        nm1 = 0
+
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Width / (4.5)
+        froqanc = NumericUpDown1.Value
+        ' This builds a tent: offset and scale rise linearly to the middle and fall back. At width
+        ' 256 the peak is about 26 px of offset and 0.7 of scale. Columns near the edges get a
+        ' scale near 0.
+        For inx = 1 To bmt.Width / 2
+            basxd(inx) = inx * nm10
+            Dim y1 As Single
+            y1 = inx * nm10
+            basxu(inx) = nm11 * inx
+        Next
+        ' This loop starts at the middle again, so it overwrites that entry. It writes up to Width
+        ' + 1, so the tables need Width + 2 entries.
+        For inx = bmt.Width / 2 To bmt.Width + 1
+            basxd(inx) = 1 + (bmt.Width - inx) * nm10
+            Dim y1 As Single
+            y1 = (1 + (bmt.Width - inx))
+            basxu(inx) = nm11 * (y1)
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+    End Sub
+
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.015
+        nm10 = 0.2
+        nm19 = 0
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Height
+        froqanc = NumericUpDown1.Value
+        For inx = 1 To bmt.Width
+            ' A straight slope reaching anih/2 at the right edge. At 256x32 the last column has an
+            ' offset of 16 and a scale of 0.76.
+            basxd(inx) = lamda / bmt.Width * inx / 2
+            Dim y1 As Single
+            y1 = lamda / bmt.Width * inx / 2
+            basxu(inx) = 1 - (nm11 * y1)
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+    End Sub
+
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+        dise()
+        ComboBox1.Text = "چپ به راست"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.015
+        nm10 = 0.2
+        nm19 = 0
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Height
+        froqanc = NumericUpDown1.Value
+        ' The same slope mirrored: the index Width - inx runs from Width down to 0, so the offset
+        ' is largest at the left.
+        For inx = 0 To bmt.Width
+            basxd(bmt.Width - inx) = lamda / bmt.Width * inx / 2
+            Dim y1 As Single
+            y1 = lamda / bmt.Width * inx / 2
+            basxu(bmt.Width - inx) = 1 - (nm11 * y1)
+        Next
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer2.Enabled = True
+
+    End Sub
+
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+        dise()
+        ComboBox1.Text = "ثابت"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.015
+        nm10 = 0.2
+        nm19 = 10
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Height * (1 / 2 + (32 / bmt.Height))
+        ' This is the ripple period in pixels; width 256 gives 256/34 ≈ 7.5. The amplitude
+        ' lamda/50 is (anih/2 + 32)/50, about 0.96 px at height 32.
+        froqanc = Settings1.Default.aniw / ((2 + (Settings1.Default.aniw / 8)))
+        ' Timer3 reads at inx + loos, and loos grows by one per frame. So the table runs endr
+        ' entries past the width, and the ripple moves one pixel per frame. loos is reset below
+        ' for that reason.
+        For inx = 0 To bmt.Width - 1 + endr
+            basxd(inx) = Sin(Math.PI * (inx / (froqanc / 2))) * (lamda / 50)
+            basxu(inx) = 1
+        Next
+        loos = 0
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer3.Enabled = True
+    End Sub
+
+    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
+        If cr < endr - 1 Then
+            cr += 1
+            ProgressBar1.Value = cr
+            Dim bmb As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+            bm2 = New Bitmap(1, Settings1.Default.anih)
+            bmb = rr(cr)
+            bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+            loos += 1
+            With Graphics.FromImage(bmout)
+                For inx = 0 To bmb.Width - 1
+                    For iny = 0 To bmb.Height - 1
+                        Dim pxcol As Color = bmb.GetPixel(inx, iny)
+                        If iny < bm2.Height - 1 Then bm2.SetPixel(0, iny, pxcol)
+
+                    Next
+                    .ResetTransform()
+                    .ScaleTransform(1, basxu(inx))
+                    .TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+                    .DrawImage(bm2, inx, basxd(inx + loos))
+                Next
+            End With
+            rro(cr) = bmout
+        Else
+            Timer3.Enabled = False
+            ProgressBar1.Visible = False
+            cr = 1
+            Timer1.Enabled = True
+            enab()
+        End If
+    End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
+        dise()
+        ComboBox1.Text = "ثابت"
+        sab = NumericUpDown4.Value * 20
+        ra = True
+        cr = 1
+        rava()
+        Timer1.Enabled = False
+        noef = False
+        nm11 = 0.015
+        nm10 = 0.2
+        nm19 = 10
+        nm1 = 1
+        Dim lamda As Single
+        Dim bmt As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+        lamda = bmt.Height * (1 / 2 + (32 / bmt.Height))
+        froqanc = Settings1.Default.aniw / ((2 + (Settings1.Default.aniw / 8)))
+        ' This is filled by row count instead of width, and Timer5 is started instead of Timer3.
+        For inx = 0 To bmt.Height - 1 + endr
+            basxd(inx) = Sin(Math.PI * (inx / (froqanc / 2))) * (lamda / 50)
+            basxu(inx) = 1
+        Next
+        loos = 0
+        cr = 0
+        ProgressBar1.Value = 1
+        ProgressBar1.Visible = True
+        ProgressBar1.Maximum = endr
+        Timer5.Enabled = True
+
+    End Sub
+End Class

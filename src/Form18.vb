@@ -1,0 +1,728 @@
+Imports System.Drawing.Drawing2D
+Imports System.Runtime.InteropServices
+
+Partial Public Class Form18
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Timer21 As System.Windows.Forms.Timer
+    Friend WithEvents ColorDialog9 As System.Windows.Forms.ColorDialog
+    Friend WithEvents ComboBox6 As System.Windows.Forms.ComboBox
+    Friend WithEvents NumericUpDown2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+
+    Private MyBackColor As Color
+    Dim righ, rotx, roty As Single
+    Dim up, sizx, sizy As Single
+    Dim mybmp As Bitmap
+    Dim xcount, ycount, sab As Short
+    Dim frigh, fup As Boolean
+    Dim upp As Single
+    Dim righp As Single
+    Dim mrl, mud As Integer
+    Dim mybmp3 As Bitmap
+    Dim ra As Boolean
+    Dim rr() As Bitmap
+    Dim endr, cr As Short
+    Dim speed As Byte
+    Dim bakpros As Boolean
+    Dim ofx, ofy, ofx1, ofy1 As Short
+    Dim xm, ym As Short
+    Dim don As Boolean
+    Dim uop As Boolean
+    Dim hr, hl, hu, hd As Integer
+    Dim work As String
+    Dim noef, edit, edit_sav As Boolean
+    Dim fold As Byte
+
+    ''' <summary>
+    ''' This stores the scroll bounds and start position from the caller. The drag copies (mrl, mud)
+    ''' and the animation copies (righp, upp) get the same values.
+    ''' </summary>
+    Sub vreb(ByVal hre As Short, ByVal hle As Short, ByVal hue As Short, ByVal hde As Short, ByVal rrp As Short, ByVal uup As Short, ByVal fol As Byte, ByVal editt As Boolean)
+
+        hr = hre
+        hl = hle
+        hu = hue
+        hd = hde
+        mrl = rrp
+        righp = rrp
+        mud = uup
+        upp = uup
+        fold = fol
+        edit = editt
+        edit_sav = editt
+    End Sub
+
+    Private Sub Form18_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        Me.Dispose()
+    End Sub
+
+    Private Sub Form18_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Me.CenterToScreen()
+
+        ' When the first work file is not found, the work folder setting is reset to the work
+        ' subfolder of the startup folder.
+        If System.IO.File.Exists(work & 1 & ".leds") = False Then
+            Settings1.Default.work = Application.StartupPath & "\work\"
+            work = Settings1.Default.work
+        Else
+            work = Settings1.Default.work
+        End If
+
+        ra = True
+        cr = 1
+        rava()
+
+        Timer20.Enabled = True
+
+        Timer10.Enabled = True
+        Timer21.Enabled = True
+    End Sub
+
+    Private Sub Timer10_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer10.Tick
+        If Settings1.Default.colort = 0 Then
+            CheckBox1.Visible = True
+            CheckBox1.Checked = Settings1.Default.srgb
+        Else
+            CheckBox1.Visible = False
+        End If
+
+        ' For example, width 96 gives 96 \ 24 = 4, then 4 \ 2 = 2. Widths under 48 give 0, which
+        ' becomes 1.
+        ComboBox2.Text = (Settings1.Default.aniw \ 24) \ 2
+
+        If ComboBox2.Text = 0 Then ComboBox2.Text = 1
+
+        ' These locals set only the preview zoom. The fields with the same names, read by rava's
+        ' Scale, are separate.
+        Dim sizx, sizy As Short
+
+        ' Zoom is 2x, or 1x when the width exceeds 256, in mode 0. In other modes it is 4x, or 2x
+        ' above 128.
+        If Settings1.Default.colort = 0 Then
+
+            If Settings1.Default.aniw > 256 Then
+                sizx = 1
+                sizy = 1
+            Else
+                sizx = 2
+                sizy = 2
+            End If
+
+        Else
+            If Settings1.Default.aniw > 128 Then
+                sizx = 2
+                sizy = 2
+            Else
+                sizx = 4
+                sizy = 4
+            End If
+        End If
+
+        fup = True
+        frigh = True
+        ofy = 131 - Settings1.Default.anih / sizy
+        Me.PictureBox1.Height = Settings1.Default.anih * sizy
+        ' This centres on y = 141. For example, height 16 at 4x gives 141 - 32 = 109.
+        ofy1 = 141 - (Settings1.Default.anih / 2) * sizy
+        Me.PictureBox1.Location = New Point(ofx1, ofy1)
+
+
+        ofx = 730 - Settings1.Default.aniw / sizx
+        Me.PictureBox1.Width = Settings1.Default.aniw * sizx
+        ' This centres the preview on x = 518. For example, width 96 at 4x gives 518 - 192 = 326.
+        ' The Location set just above used the older ofx1, so this line fixes the final place.
+        ofx1 = 518 - (Settings1.Default.aniw / 2) * sizx
+        Me.PictureBox1.Location = New Point(ofx1, ofy1)
+
+        If edit = False Then
+
+            Dim aniw, anih As Short
+            Dim r1, r2 As Int32
+            aniw = Settings1.Default.aniw
+            anih = Settings1.Default.anih
+            ' For example, width 96 gives 12 + 10 = 22 and height 16 gives 2 + 1 + 3 = 6. Both
+            ' controls then get the smaller value, 6, but only when both exceed 1.
+            If (aniw \ 8 + aniw \ 9) > 1 Then
+                r2 = aniw \ 8 + aniw \ 9
+                ' The value must lie within the control's Minimum and Maximum, or the assignment
+                ' throws.
+                Me.NumericUpDown8.Value = r2
+            End If
+
+            If (anih \ 8 + anih \ 9 + anih \ 5) > 1 Then
+                r1 = anih \ 8 + anih \ 9 + anih \ 5
+                Me.NumericUpDown26.Value = r1
+            End If
+
+            If (aniw \ 8 + aniw \ 9) > 1 Then
+                r2 = aniw \ 8 + aniw \ 9
+            End If
+
+            If (anih \ 8 + anih \ 9 + anih \ 5) > 1 Then
+                r1 = anih \ 8 + anih \ 9 + anih \ 5
+            End If
+
+            If r1 >= 1 Then
+                If r2 >= 1 Then
+                    If r1 > r2 Then
+                        Me.NumericUpDown8.Value = r2
+                        Me.NumericUpDown26.Value = r2
+                    Else
+                        Me.NumericUpDown8.Value = r1
+                        Me.NumericUpDown26.Value = r1
+                    End If
+                End If
+            End If
+
+            ' This is the starting x. For example, width 96 with scale 6 gives 48 - 12 = 36.
+            righ = Settings1.Default.aniw / 2 - (NumericUpDown8.Value * 2)
+            righp = righ
+
+            ' This is the starting y. For example, height 16 gives -0.8.
+            up = -(Settings1.Default.anih / 20)
+            upp = up
+        End If
+
+        Timer4.Enabled = True
+        ' This timer does the layout once and then turns itself off.
+        Timer10.Enabled = False
+        Me.PictureBox1.Visible = True
+
+    End Sub
+
+    Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
+    End Sub
+
+    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
+        righ = righp
+        up = upp
+        mrl = righp
+        mud = upp
+        don = True
+        uop = True
+        ' Pressing the mouse switches to the static mode, so the text holds still while it is
+        ' dragged.
+        ComboBox1.Text = "ثابت"
+
+        ' Drag coordinates are halved, so the position changes only when the pointer crosses a
+        ' 2-pixel step.
+        xcount = e.X \ 2
+        ycount = e.Y \ 2
+
+        xm = xcount
+        ym = ycount
+
+    End Sub
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+        If don = True Then
+            ' Timer1 runs at 1 ms while dragging and 40 ms otherwise.
+            Timer1.Interval = 1
+
+            ' Each move event shifts the position by exactly 1, however far the pointer travelled.
+            If e.X \ 2 - xm > 0 Then
+                mrl += 1
+                xm = e.X \ 2
+                righ = mrl
+                righp = mrl
+            End If
+
+            If e.X \ 2 - xm < 0 Then
+                mrl -= 1
+                xm = e.X \ 2
+                righ = mrl
+                righp = mrl
+            End If
+
+            ' Moving the pointer up raises mud, which matches the negated up in rava.
+            If e.Y \ 2 - ym < 0 Then
+                mud += 1
+                ym = e.Y \ 2
+                up = mud
+                upp = mud
+            End If
+
+            If e.Y \ 2 - ym > 0 Then
+                mud -= 1
+                ym = e.Y \ 2
+                up = mud
+                upp = mud
+            End If
+        End If
+
+        If don = True Then
+
+            Dim ebsa As String
+            ebsa = Me.TextBox8.Text
+            Dim myFont As Font
+            myFont = Me.FontDialog1.Font
+            Dim sizf As Size
+            sizf = System.Windows.Forms.TextRenderer.MeasureText(ebsa, myFont)
+
+
+            ' The left bound lets the text move fully off screen. For example, text 70 wide with
+            ' scale 6 gives -(60 + 6) = -66.
+            hl = -((sizf.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
+            ' The right bound is the bitmap width, so the text starts just beyond the right edge.
+            hr = mybmp.Width
+            hd = -((sizf.Height * NumericUpDown26.Value / 10) + Settings1.Default.anih * 8)
+            hu = ((sizf.Height * NumericUpDown26.Value / 5) + NumericUpDown26.Value)
+            Dim anih, aniw As Short
+            anih = Settings1.Default.anih
+            aniw = Settings1.Default.aniw
+            rotx = sizf.Width / 2
+            roty = sizf.Height
+            ra = True
+            cr = 1
+            rava()
+        Else
+            Timer1.Interval = 40
+        End If
+    End Sub
+
+    Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
+        don = False
+        uop = False
+        ' This sets how many frames the static mode holds after a drag ends.
+        sab = NumericUpDown4.Value * 20
+        Timer4.Enabled = True
+
+    End Sub
+
+    ''' <summary>
+    ''' This runs once per start. It rebuilds the bounds and frames only when edit is False, then
+    ''' hands over to Timer11.
+    ''' </summary>
+    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+        If edit = False Then
+            Timer1.Enabled = False
+            Dim ebsa As String
+            ebsa = Me.TextBox8.Text
+            Dim myFont As Font
+            myFont = Me.FontDialog1.Font
+            Dim sizf As Size
+            sizf = System.Windows.Forms.TextRenderer.MeasureText(ebsa, myFont)
+
+
+            hl = -((sizf.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
+            hr = mybmp.Width
+            hd = -((sizf.Height / 10) * Settings1.Default.anih)
+            hu = ((sizf.Height * (NumericUpDown26.Value / 5)) + NumericUpDown26.Value)
+            Dim anih, aniw As Short
+            anih = Settings1.Default.anih
+            aniw = Settings1.Default.aniw
+            rotx = sizf.Width / 2
+            roty = sizf.Height
+            ra = True
+            cr = 1
+            rava()
+        End If
+        Timer4.Enabled = False
+        Timer11.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' This fills rr from index 1 with one bitmap per step until stopc clears ra. It also stops
+    ''' early if ComboBox1 has not been created.
+    ''' </summary>
+    Function rava()
+        Timer1.Enabled = False
+        Do While ra = True
+
+            If Me.ComboBox1.Created = False Then
+                Exit Do
+            End If
+
+            ' In the static mode, sab counts down the frames to hold before stopping. MouseUp sets
+            ' it to NumericUpDown4 * 20, so 3 gives 60 frames.
+            If ComboBox1.Text = "ثابت" Then
+                If sab = 0 Then
+                    stopc()
+                Else
+                    sab -= 1
+                End If
+            End If
+
+            ' Each moving mode steps by speed until it reaches its bound. It then calls stopc and
+            ' wraps the position to the opposite bound.
+            If ComboBox1.Text = "چپ به راست" Then
+                If righ < hr Then
+                    righ += speed
+                    frigh = True
+                    mrl = righ
+                Else
+                    stopc()
+                    righ = hl
+                End If
+            End If
+
+            If ComboBox1.Text = "راست به چپ" Then
+                If righ > hl Then
+                    righ -= speed
+                    frigh = True
+                    mrl = righ
+                Else
+                    righ = hr
+                    stopc()
+                End If
+            End If
+
+            If ComboBox1.Text = "بالا به پایین" Then
+                If up > hd Then
+                    up -= speed
+                    fup = True
+                    mud = up
+                Else
+                    up = hu
+                    stopc()
+                End If
+            End If
+
+            If ComboBox1.Text = "پایین به بالا" Then
+                If up < hu Then
+                    up += speed
+                    fup = True
+                    mud = up
+                Else
+                    up = hd
+                    stopc()
+                End If
+            End If
+
+
+            ' stopc can run in the middle of a pass. The rest of that pass still renders and
+            ' stores into rr(cr), and by then stopc has reset cr to 1.
+            mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            Dim g As Graphics
+            Dim m As New Matrix
+            g = Graphics.FromImage(mybmp)
+
+            ' up is negated because screen y grows downward, so a larger up places the text
+            ' higher.
+            m.Translate(righ, -up, MatrixOrder.Append)
+            ' Scale is prepended, so it applies before the translation, and righ and up stay in
+            ' bitmap pixels.
+            m.Scale(sizx / 10, sizy / 10)
+            ' An angle of 0 leaves the transform unchanged. rotx and roty only matter if this
+            ' angle changes.
+            m.RotateAt(0, New PointF(rotx, roty))
+            g.Transform = m
+            Dim myre As String
+            Dim brush As SolidBrush
+            If Me.CheckBox3.Checked = True Then
+                ' When CheckBox3 is checked, Persia converts the digits before drawing.
+                myre = Persia.Number.ConvertToPersian(TextBox8.Text)
+            Else
+                myre = TextBox8.Text
+            End If
+            brush = New SolidBrush(ColorDialog1.Color)
+            g.Clear(Me.MyBackColor)
+            ' Only the font name and style come from FontDialog1. The size is fixed at 16 pixels.
+            g.DrawString(myre, New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), brush, 0, 0)
+            rr(cr) = mybmp
+
+
+            cr += 1
+        Loop
+    End Function
+
+    Function stopc()
+        ra = False
+        Me.GroupBox10.Enabled = True
+
+        endr = cr
+
+
+        ' Effects run only for colour modes 0 and 2, and only when NumericUpDown2 is not 0.
+        If Settings1.Default.colort = 0 Then
+            If Me.NumericUpDown2.Value <> 0 Then
+
+                cr = 1
+                ' Frames 1 to endr - 1 are the ones rava stored before this call.
+                Do While cr <= endr - 1
+                    mybmp3 = rr(cr)
+
+                    Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
+                    Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
+                    Dim bddd As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim map As IntPtr = bddd.Scan0
+                    Dim tsize As Integer
+                    ' 24bpp rows are padded to a multiple of 4 bytes, and that padding equals
+                    ' Width Mod 4. For example, width 10 gives 30 + 2 = 32 bytes per row, so tsize
+                    ' + 1 is stride times height.
+                    tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
+
+                    Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
+                    Dim outn1(0 To tsize) As Byte
+                    Marshal.Copy(map, outn, 0, tsize + 1)
+                    Dim sa, po, pso As Integer
+                    ' lx is the row stride in bytes, so po + lx is the same pixel one row down and
+                    ' po + 3 is the next pixel to the right.
+                    Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
+
+
+                    Dim hmax As Integer = mybmp3.Height - 1
+                    Dim h, w As Integer
+
+
+                    ' Rows stop at Height - 2 and columns stop one pixel short of the row end, so
+                    ' the right and lower neighbours read below are always inside the buffer.
+                    For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                        pso = lx * h
+                        For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                            po = w + pso
+                            ' Format24bppRgb stores bytes as blue, green, red, so po + 2 is the
+                            ' red channel. A pixel is marked where red is 0 on one side of an edge
+                            ' and above 5 on the other.
+                            If outn(po + 2) = 0 Then
+                                If outn(po + 2 + 3) > 5 Then
+                                    ' Marks use 1 rather than 0, so later "= 0" tests no longer
+                                    ' treat a marked pixel as background, and "> 0" tests count it
+                                    ' as lit.
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2 + 3) = 0 Then
+                                If outn(po + 2) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2) = 0 Then
+                                If outn(po + 2 + lx) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2) > 5 Then
+                                If outn(po + 2 + lx) = 0 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+
+
+                        Next
+                    Next
+
+                    ' This runs NumericUpDown2 - 1 extra passes, for example 3 gives 2 passes. A
+                    ' value of 1 runs none and keeps only the outline.
+                    For c As Decimal = 0 To Me.NumericUpDown2.Value - 2
+                        For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                            pso = lx * h
+                            For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                                po = w + pso
+                                ' Each pass grows the marks by one pixel to the left and up. A
+                                ' newly set pixel is not re-read in the same pass, because only
+                                ' right and lower neighbours are tested.
+                                If outn(po + 2) = 0 Then
+                                    If outn(po + 2 + 3) > 0 Then
+                                        outn(po + 2) = 1
+                                        outn(po + 1) = 1
+                                        outn(po) = 1
+                                    End If
+                                End If
+                                If outn(po + 2) = 0 Then
+                                    If outn(po + 2 + lx) > 0 Then
+                                        outn(po + 2) = 1
+                                        outn(po + 1) = 1
+                                        outn(po) = 1
+                                    End If
+                                End If
+
+
+                            Next
+                        Next
+                    Next
+                    Marshal.Copy(outn, 0, map, tsize + 1)
+                    mybmp3.UnlockBits(bddd)
+                    rr(cr) = mybmp3
+
+                    cr += 1
+                Loop
+
+            End If
+        ElseIf Settings1.Default.colort = 2 Then
+            If Me.NumericUpDown2.Value <> 0 Then
+
+                cr = 1
+                Do While cr <= endr - 1
+                    mybmp3 = rr(cr)
+
+                    Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
+                    Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
+                    Dim bddd As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim map As IntPtr = bddd.Scan0
+                    Dim tsize As Integer
+                    tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
+
+                    Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
+                    Dim outn1(0 To tsize) As Byte
+                    Marshal.Copy(map, outn, 0, tsize + 1)
+                    Dim sa, po, pso As Integer
+                    Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
+
+
+                    Dim hmax As Integer = mybmp3.Height - 1
+                    Dim h, w As Integer
+
+
+                    For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                        pso = lx * h
+                        For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                            po = w + pso
+                            If outn(po + 2) = 0 Then
+                                If outn(po + 2 + 3) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2 + 3) = 0 Then
+                                If outn(po + 2) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2) = 0 Then
+                                If outn(po + 2 + lx) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 2) > 5 Then
+                                If outn(po + 2 + lx) = 0 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+
+
+                        Next
+                    Next
+                    ' In this colour mode, edges are also found separately in the green channel
+                    ' (po + 1) and then the blue channel (po), and all three bytes are marked.
+                    For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                        pso = lx * h
+                        For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                            po = w + pso
+                            If outn(po + 1) = 0 Then
+                                If outn(po + 1 + 3) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 1 + 3) = 0 Then
+                                If outn(po + 1) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 1) = 0 Then
+                                If outn(po + 1 + lx) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 1) > 5 Then
+                                If outn(po + 1 + lx) = 0 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+
+
+                        Next
+                    Next
+
+                    For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                        pso = lx * h
+                        For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                            po = w + pso
+                            If outn(po) = 0 Then
+                                If outn(po + 3) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po + 3) = 0 Then
+                                If outn(po) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po) = 0 Then
+                                If outn(po + lx) > 5 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                            If outn(po) > 5 Then
+                                If outn(po + lx) = 0 Then
+                                    outn(po + 2) = 1
+                                    outn(po + 1) = 1
+                                    outn(po) = 1
+                                End If
+                            End If
+                        Next
+                    Next
+
+
+                    ' Thickening in this mode tests and sets only the red byte.
+                    For c As Decimal = 0 To Me.NumericUpDown2.Value - 2
+                        For h = 0 To hmax - 1 ' پیمایش H تا ارتفاع تصویر
+                            pso = lx * h
+                            For w = 0 To lx - 6 Step 3 'پیمایش W تا عرض تصویر ضرب در سه چون هر عرض || 3 بیت خواهد بود
+                                po = w + pso
+                                If outn(po + 2) = 0 Then
+                                    If outn(po + 2 + 3) > 0 Then
+                                        outn(po + 2) = 1
+                                    End If
+                                End If
+                                If outn(po + 2) = 0 Then
+                                    If outn(po + 2 + lx) > 0 Then
+                                        outn(po + 2) = 1
+                                    End If
+                                End If
+
+
+                            Next
+                        Next
+
+                    Next
+                    Marshal.Copy(outn, 0, map, tsize + 1)
+                    mybmp3.UnlockBits(bddd)
+                    rr(cr) = mybmp3
+
+                    cr += 1
+                Loop
+            End If
+        End If
+        cr = 1
+
+        noef = True
+
+        bakpros = True
+        ' Timer1 is switched off at the start of rava and switched back on only here, after every
+        ' frame has been processed.
+        Timer1.Enabled = True
+    End Function
+
+End Class

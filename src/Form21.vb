@@ -1,0 +1,611 @@
+Imports System.IO.Stream
+Imports Systeyy = System.Drawing.Imaging
+Partial Public Class Form21
+
+#Region "declaration"
+    Private clos, bott As Boolean
+    Private nfil As Short = 1
+    Private textbox3 As String
+    Private filr As System.IO.FileStream
+    Private cc As Integer
+    Private mybmp As Bitmap = New Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Private mybmp3 As Bitmap = New Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Private test As Bitmap = New Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Private mybmp1 As Bitmap = New Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+
+    Private textcolor As Color
+    Private mybmp10 As Bitmap = New Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Private tak(8192), tak1(8192) As Byte
+    Private buf As Bitmap = New Bitmap(64, 24, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Private fx, fy, lx, lmo, ly As Short
+
+    Private comp(8192, 12), comp1(8192, 12) As Byte
+    Private aafolder, i, copw, coph As Short
+    Private donp As Boolean
+    Private xp, yp, x3p, y4p As Short
+    Private tx, ty, txm, tym As Short
+    ''' <summary>
+    ''' t3x and t4y are the frame's width and height as a percentage of the board size. 100 means
+    ''' one screen pixel per board pixel.
+    ''' </summary>
+    Private t3x As Short = 100
+    Private t4y As Short = 100
+    Private t3xm As Short = 200
+    Private t4ym As Short = 200
+
+    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
+
+#End Region
+
+    Public Sub New()
+        InitializeComponent()
+        ' The click handler is attached here rather than by Handles. Adding Handles as well would
+        ' run it twice per click.
+        AddHandler Button3.Click, AddressOf Button3_Click
+    End Sub
+
+    Public Function copyFrame(ByVal src As PictureBox, ByVal rect As RectangleF) As Bitmap
+
+        ' Pixels are read from the control's window on screen, so the copy holds whatever is
+        ' currently drawn in PictureBox3's area.
+        Dim g As Graphics = src.CreateGraphics()
+        ' The bitmap takes its size from copw and coph, not from rect, so callers set those to the
+        ' rect size first. A larger rect is cut off at the bitmap edge.
+        Dim bm As New Bitmap(copw, coph, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim gSave As Graphics = Graphics.FromImage(bm)
+
+
+        Dim hDC1 As IntPtr = g.GetHdc
+        Dim hDC2 As IntPtr = gSave.GetHdc
+        BitBlt(hDC2, 0, 0, rect.Width, rect.Height, hDC1, rect.X, rect.Y, 13369376)
+
+        Dim Cloned As Bitmap = bm.Clone
+        g.ReleaseHdc(hDC1)
+        gSave.ReleaseHdc(hDC2)
+        g.Dispose()
+        gSave.Dispose()
+        Return Cloned
+
+    End Function
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Dim ypic2 As Short
+        Dim xpic2 As Short
+
+        Dim xpic, ypic As Short
+
+        ypic = 20
+
+        ' Centres the preview on x = 388. For aniw 128 that is 388 - 64 = 324.
+        xpic = 388 - Settings1.Default.aniw / 2
+        Me.PictureBox1.Location = New Point(xpic, ypic)
+        Me.PictureBox1.Height = Settings1.Default.anih
+        Me.PictureBox1.Width = Settings1.Default.aniw
+
+        ypic2 = 228 + (Me.ty)
+        xpic2 = 52 + (Me.tx)
+
+
+        pic3()
+
+        ' Runs once, after the form has loaded.
+        Me.Timer1.Enabled = False
+    End Sub
+
+    Private Sub Form21_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Stops the preview so it does not tick after the form has closed.
+        Me.Timer5.Enabled = False
+    End Sub
+
+    Private Sub Form21_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+
+        ' Closing is refused while a capture timer runs. Timer3 stops them before it closes the
+        ' form itself.
+        If Me.Timer13.Enabled Or Me.Timer4.Enabled Then
+            e.Cancel = True
+            Exit Sub
+        End If
+        AxWindowsMediaPlayer1.close()
+
+
+    End Sub
+
+    Private Sub Form21_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.CenterToScreen()
+
+        coph = Settings1.Default.anih
+        copw = Settings1.Default.aniw
+
+        ' These are upper limits for t3x and t4y so the frame fits inside the player. For aniw
+        ' 128, 637 / 128 * 100 = 497.66 rounds to 498 in a Short, giving a 637-pixel frame. aniw
+        ' and anih must be nonzero, since the quotient would not fit in a Short.
+        t3xm = 637 / Settings1.Default.aniw * 100
+
+        t4ym = 330 / Settings1.Default.anih * 100
+
+        ' The starting position centres the frame. For aniw 128, tx = 320 - 64 = 256.
+        txm = 640 - Settings1.Default.aniw
+        tx = 320 - Settings1.Default.aniw / 2
+        tym = 335 - Settings1.Default.anih
+        ty = 167 - Settings1.Default.anih / 2
+
+        Me.AxWindowsMediaPlayer1.URL = Settings1.Default.fil
+
+        ' The colour option is offered only for colort 0, the mode that runs Timer13.
+        If Settings1.Default.colort = 0 Then
+            Me.CheckBox1.Visible = True
+            Me.CheckBox1.Checked = Settings1.Default.srgb
+
+        Else
+            Me.CheckBox1.Visible = False
+
+        End If
+        Me.Timer1.Enabled = True
+
+    End Sub
+
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        If Me.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
+            Beep()
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Capture for colort 0 grabs the frame, scales it to the board size, keeps only the red
+    ''' channel, previews it and saves it as i.bmp.
+    ''' </summary>
+    Private Sub Timer13_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer13.Tick
+        Try
+
+            ' i is advanced before anything can throw. A frame lost to the swallowed exception
+            ' still leaves a gap in the file numbers and still counts in the total written to the
+            ' summary.
+            i = i + 1
+            Me.Text = CStr(i)
+            Dim widthr, heightr As Short
+            Dim temp2, tempy2 As Single
+            temp2 = t3x / 100
+            tempy2 = t4y / 100
+            widthr = temp2 * Settings1.Default.aniw
+            heightr = tempy2 * Settings1.Default.anih
+
+            ' A width or height of 0 would make the Bitmap constructor throw, so both are held at
+            ' 1 or more.
+            If widthr < 1 Then widthr = 1
+            If heightr < 1 Then heightr = 1
+
+            Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+
+            Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Me.mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            copw = widthr
+            coph = heightr
+
+            Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
+            Dim g As Graphics
+
+            g = Graphics.FromImage(mybmp3)
+
+            Dim scx, scy As Single
+            ' Scales the captured frame to the board size. A 256 x 64 capture onto a 128 x 32
+            ' board gives 0.5 on both axes.
+            scx = mybmp3.Width / widthr
+            scy = mybmp3.Height / heightr
+
+            g.ResetTransform()
+            g.ScaleTransform(scx, scy)
+            g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+
+            g.DrawImage(mybmp, 0, 0)
+
+
+            Dim rect As System.Drawing.Rectangle
+            Dim bmpData As System.Drawing.Imaging.BitmapData
+            Dim format As Systeyy.PixelFormat
+            Dim ptr As System.IntPtr
+            Dim p As Integer
+
+            format = System.Drawing.Imaging.PixelFormat.Format24bppRgb
+            rect = New System.Drawing.Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
+            bmpData = mybmp3.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, format)
+            ptr = bmpData.Scan0
+            ' A 24bpp row is width * 3 bytes padded up to a multiple of 4, and width Mod 4 is
+            ' exactly that padding, so p is stride times height. For width 127 the stride is 381 +
+            ' 3 = 384.
+            p = mybmp3.Width * mybmp3.Height * 3 + (mybmp3.Width Mod 4) * mybmp3.Height
+
+            Dim ans1(p - 1), ans2(p - 1) As Byte
+
+            Dim linet, mo, rnk, lff, [mod] As Integer
+
+
+            Runtime.InteropServices.Marshal.Copy(ptr, ans1, 0, p)
+
+            If CheckBox1.Checked Then
+                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                mo = mybmp3.Height - 1
+                For y As Integer = 0 To mo
+                    linet = lff * (y)
+                    ' Format24bppRgb stores each pixel as blue, green, red, so offset 2 is the red
+                    ' byte. ans2 starts zeroed, so in both branches only red is kept and blue and
+                    ' green come out as 0.
+                    For x As Integer = 0 To lff - 3 Step 3
+                        [mod] = x + linet
+                        ' The weights add up to 1.0, so the result stays within 0..255. Blue 100,
+                        ' green 200 and red 50 give 10 + 120 + 15 = 145.
+                        ans2([mod] + 2) = (ans1([mod] + 0) * 0.1 + ans1([mod] + 1) * 0.6 + ans1([mod] + 2) * 0.3)
+                    Next
+                Next
+
+            Else
+
+                Dim rnk2 As Integer
+                rnk = 0
+                rnk2 = 0
+                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                mo = mybmp3.Height - 1
+
+                For rnk2 = 0 To mo
+                    linet = lff * (rnk2)
+
+                    For rnk = 0 To lff - 3 Step 3
+                        [mod] = rnk + linet
+
+                        ans2([mod] + 2) = ans1([mod] + 2)
+
+                    Next
+
+                Next
+
+            End If
+
+            Runtime.InteropServices.Marshal.Copy(ans2, 0, ptr, p)
+
+            mybmp3.UnlockBits(bmpData)
+            PictureBox1.Image = mybmp3
+
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+
+        Catch er As Exception
+
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Capture for colort 2 works the same as Timer13, but saves the scaled frame without touching
+    ''' the pixels.
+    ''' </summary>
+    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+        Try
+            ' The live preview is stopped so PictureBox1 shows only the frames being saved.
+            Me.Timer5.Enabled = False
+            i = i + 1
+            Me.Text = CStr(i)
+            Dim widthr, heightr As Short
+            Dim temp2, tempy2 As Single
+            temp2 = t3x / 100
+            tempy2 = t4y / 100
+            widthr = temp2 * Settings1.Default.aniw
+            heightr = tempy2 * Settings1.Default.anih
+
+            If widthr < 1 Then widthr = 1
+            If heightr < 1 Then heightr = 1
+
+            Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+
+
+            Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Me.mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            copw = widthr
+            coph = heightr
+
+            Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
+            Dim g As Graphics
+
+            g = Graphics.FromImage(mybmp3)
+
+            Dim scx, scy As Single
+            scx = mybmp3.Width / widthr
+            scy = mybmp3.Height / heightr
+
+            g.ResetTransform()
+            g.ScaleTransform(scx, scy)
+            g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+            g.DrawImage(mybmp, 0, 0)
+
+            PictureBox1.Image = mybmp3
+
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+
+        Catch es As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' While the video plays, the capture timer for the current colort is kept on and clos records
+    ''' that capture has begun. Once playback is no longer playing with bott set, the summary is
+    ''' written and the form closes.
+    ''' </summary>
+    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
+        If Me.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
+            clos = True
+            Button3.Text = "توقف"
+            If Settings1.Default.colort = 0 Then
+                Timer13.Enabled = True
+            End If
+            If Settings1.Default.colort = 2 Then
+                Timer4.Enabled = True
+            End If
+        ElseIf bott Then
+            If clos Then
+                Timer3.Enabled = False
+                Dim rnk As Byte
+                Dim g As Graphics
+
+                If Settings1.Default.colort = 3 Then 'asli
+                    rnk = 0
+                    Do
+                        Me.mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                        Me.buf = mybmp.Clone(New Rectangle(0, 0, Settings1.Default.aniw, Settings1.Default.anih), System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                        g = Graphics.FromImage(buf)
+                        g.Clear(Color.Black)
+                        rnk = rnk + 1
+                    Loop Until rnk > 10
+
+                End If
+                If Settings1.Default.colort = 0 Then
+
+
+                    Timer13.Enabled = False
+                    Dim TW As IO.StreamWriter
+                    ' The summary holds width, height and frame count on three lines.
+                    ' FileMode.Create replaces any earlier file of that name.
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW.WriteLine(Settings1.Default.aniw)
+                    TW.WriteLine(Settings1.Default.anih)
+                    TW.WriteLine(i)
+                    TW.Flush()
+                    TW.Close()
+                ElseIf Settings1.Default.colort = 2 Then
+                    Timer4.Enabled = False
+                    Dim TW As IO.StreamWriter
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW.WriteLine(Settings1.Default.aniw)
+                    TW.WriteLine(Settings1.Default.anih)
+                    TW.WriteLine(i)
+                    TW.Flush()
+                    TW.Close()
+                End If
+                ' The capture timers are stopped above before Me.Close, because FormClosing
+                ' cancels the close while Timer13 or Timer4 is running.
+                AxWindowsMediaPlayer1.close()
+                Me.Close()
+            End If
+        End If
+    End Sub
+
+
+    Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
+
+        gc()
+    End Sub
+    ''' <summary>
+    ''' Shows a live preview of the frame at its current size, without saving. Timer5 runs it every
+    ''' 30 ms.
+    ''' </summary>
+    Sub gc()
+        Try
+            Dim widthr, heightr As Short
+            Dim temp2, tempy2 As Single
+            temp2 = t3x / 100
+            tempy2 = t4y / 100
+            widthr = temp2 * Settings1.Default.aniw
+            heightr = tempy2 * Settings1.Default.anih
+
+            If widthr < 1 Then widthr = 1
+            If heightr < 1 Then heightr = 1
+
+            Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+
+            Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+
+            copw = widthr
+            coph = heightr
+
+            Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
+            Dim g As Graphics
+
+            g = Graphics.FromImage(mybmp3)
+
+            Dim scx, scy As Single
+            scx = mybmp3.Width / widthr
+            scy = mybmp3.Height / heightr
+
+            g.ResetTransform()
+            g.ScaleTransform(scx, scy)
+            g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+            g.DrawImage(mybmp, 0, 0)
+
+            PictureBox1.Image = mybmp3
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub Panel4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseDown
+        xp = e.X
+        yp = e.Y
+        x3p = e.X
+        donp = True
+    End Sub
+    ''' <summary>
+    ''' Lays out the capture frame and its four border panels from tx, ty, t3x and t4y. 52 and 228
+    ''' are the player's position on the form, so tx and ty are offsets inside the player.
+    ''' </summary>
+    Sub pic3()
+        Dim x3, y4, ypic2, xpic2 As Short
+
+        Dim sw As Single
+        Dim sy As Single
+        sw = t3x / 100
+        sy = t4y / 100
+        x3 = sw * Settings1.Default.aniw
+        y4 = sy * Settings1.Default.anih
+        ' tx is pulled back so the frame's right edge stays inside the 640-pixel player width. If
+        ' the frame is wider than that, tx and txm are left unchanged.
+        If (640 - x3) > 0 Then
+            If (Me.tx > (640 - x3)) Then
+                Me.tx = 640 - x3
+            End If
+            Me.txm = 640 - x3
+        End If
+        If (355 - y4) > 0 Then
+            If (Me.ty > (355 - y4)) Then
+                Me.ty = 355 - y4
+            End If
+
+            Me.tym = 335 - y4
+        End If
+        ypic2 = 228 + (Me.ty)
+        xpic2 = 52 + (Me.tx)
+        Me.PictureBox3.Location = (New Point(xpic2, ypic2))
+        Me.PictureBox3.Height = y4
+        Me.PictureBox3.Width = x3
+
+        ' Panel1 and Panel3 are 1-pixel top and left edges, Panel2 is a 5-pixel bottom handle and
+        ' Panel4 a 30-pixel right handle. The horizontal bars are 32 pixels wider than the frame
+        ' so they run over Panel4, e.g. 160 for a 128-pixel frame.
+        Me.Panel1.Location = (New Point(xpic2 - 1, ypic2 - 1))
+        Me.Panel1.Width = 3 + 29 + x3
+        Me.Panel1.Height = 1
+        Me.Panel2.Location = (New Point(xpic2 - 1, ypic2 + y4 + 1))
+        Me.Panel2.Width = 3 + 29 + x3
+        Me.Panel2.Height = 5
+        Me.Panel3.Location = (New Point(xpic2 - 1, ypic2))
+        Me.Panel3.Width = 1
+        Me.Panel3.Height = y4 + 1
+        Me.Panel4.Location = (New Point(xpic2 + x3 + 1, ypic2))
+        Me.Panel4.Width = 30
+        Me.Panel4.Height = y4 + 1
+
+    End Sub
+    Private Sub Panel4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseMove
+        If donp Then
+            ' The mode comes from the cursor set while hovering and cannot change mid-drag,
+            ' because the cursor is only switched while donp is False.
+            If Panel4.Cursor = Cursors.SizeAll Then
+                If e.X > xp Then
+
+                    ' xp and yp are not re-anchored, because Panel4 moves with the frame and that
+                    ' brings the mouse back to the same offset inside the panel.
+                    If (tx + (e.X - xp)) < txm Then tx = tx + (e.X - xp) Else tx = txm
+
+
+                End If
+                If e.X < xp Then
+                    If tx > (0 + xp - e.X) Then tx = tx - (xp - e.X) Else tx = 0
+                End If
+                If e.Y > yp Then
+                    If (Me.ty + (e.Y - yp)) < tym Then Me.ty = Me.ty + (e.Y - yp) Else ty = tym
+                End If
+                If e.Y < yp Then
+                    If (Me.ty > 0 + yp - e.Y) Then Me.ty = ty - (yp - e.Y) Else ty = 0
+                End If
+                pic3()
+            End If
+            If Panel4.Cursor = Cursors.SizeWE Then
+                ' Narrow boards change t3x by the mouse distance, wider ones by one step per move
+                ' event. Either way t3x stays within 8..t3xm.
+                If Settings1.Default.aniw < 100 Then
+                    If e.X > x3p Then
+                        If (e.X - x3p) > 0 Then
+                            t3x = t3x + (e.X - x3p)
+                        Else
+                            t3x = t3x + (0 - (e.X - x3p))
+                        End If
+                        If t3x > t3xm Then t3x = t3xm
+                    End If
+                    If e.X < x3p Then
+                        If (x3p - e.X) > 0 Then
+                            t3x = t3x - (x3p - e.X)
+                        Else
+                            t3x = t3x - (0 - (x3p - e.X))
+                        End If
+                        If t3x < 8 Then t3x = 8
+                    End If
+                Else
+                    If e.X > x3p Then
+
+                        t3x = t3x + 1
+                        If t3x > t3xm Then t3x = t3xm
+                    End If
+                    If e.X < x3p Then
+
+                        t3x = t3x - 1
+                        If t3x < 8 Then t3x = 8
+                    End If
+
+                End If
+                pic3()
+            End If
+        Else
+
+            ' Only the left 5 pixels of the handle resize the width. The rest moves the frame.
+            If e.X < 5 Then
+                Panel4.Cursor = Cursors.SizeWE
+            Else
+                Panel4.Cursor = Cursors.SizeAll
+            End If
+        End If
+
+    End Sub
+
+    Private Sub Panel4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseUp
+        donp = False
+    End Sub
+
+    Private Sub Panel4_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel4.Paint
+
+    End Sub
+
+    Private Sub Panel2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown
+        y4p = e.Y
+        donp = True
+    End Sub
+
+    Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseMove
+        If donp Then
+            If e.Y > y4p Then
+                ' t4y stays within 8..t4ym. y4p needs no re-anchoring, since Panel2 follows the
+                ' bottom edge as the height grows.
+                If (t4y + (e.Y - y4p)) < t4ym Then t4y = t4y + (e.Y - y4p) Else t4y = t4ym
+            End If
+            If e.Y < y4p Then
+                If (8 < t4y - (y4p - e.Y)) Then t4y = t4y - (y4p - e.Y) Else t4y = 8
+            End If
+            pic3()
+        End If
+    End Sub
+
+    Private Sub Panel2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseUp
+        donp = False
+    End Sub
+
+    Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+
+    End Sub
+
+    Private Sub Timer14_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer14.Tick
+
+    End Sub
+
+    Private Sub Timer16_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer16.Tick
+
+    End Sub
+
+    Private Sub AxWindowsMediaPlayer1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxWindowsMediaPlayer1.Enter
+
+    End Sub
+End Class
