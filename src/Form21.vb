@@ -33,7 +33,6 @@ Partial Public Class Form21
     Private t3xm As Short = 200
     Private t4ym As Short = 200
 
-    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
 #End Region
 
@@ -56,12 +55,10 @@ Partial Public Class Form21
 
 
         Dim hDC1 As IntPtr = g.GetHdc
-        Dim hDC2 As IntPtr = gSave.GetHdc
-        BitBlt(hDC2, 0, 0, rect.Width, rect.Height, hDC1, rect.X, rect.Y, 13369376)
+        gSave.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
         Dim Cloned As Bitmap = bm.Clone
         g.ReleaseHdc(hDC1)
-        gSave.ReleaseHdc(hDC2)
         g.Dispose()
         gSave.Dispose()
         Return Cloned

@@ -59,13 +59,9 @@ Public Class Form4
 
         ' Get the device contexts of both the graphics 
         Dim dc1 As IntPtr = g1.GetHdc()
-        Dim dc2 As IntPtr = g.GetHdc()
 
-        ' Use BitBlt to copy the exact frame of given control 
-        ' It is very important to note that dc1 and dc2 are the  
-        ' device context of g1 and g respectively 
-        ' And destination image is g and source image is g1  
-        BitBlt(dc2, 0, 0, rect.Width, rect.Height, dc1, rect.X, rect.Y, &HCC0020)
+        ' Copy what the screen shows over the given control, the player above it included
+        g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
         ' Create another image and clone the contents of Bitmap 'bb' 
         Dim bb1 As Bitmap
@@ -73,19 +69,11 @@ Public Class Form4
 
         ' Relese the device contexts and dispose graphics object 
         g1.ReleaseHdc(dc1)
-        g.ReleaseHdc(dc2)
         g1.Dispose()
         g.Dispose()
         Return bb1
 
     End Function
-    ''' <summary>
-    ''' GDI32 BitBlt. It returns False when the copy fails.
-    ''' </summary>
-    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, _
-    ByVal nXDest As Int32, ByVal nYDest As Int32, ByVal nWidth As Int32, _
-    ByVal nHeight As Int32, ByVal hdcSrc As IntPtr, ByVal nXSrc As Int32, _
-    ByVal nYSrc As Int32, ByVal dwRop As Int32) As Boolean
 
     Private Sub Form4_FormClosed(ByVal sender As Object, _
     ByVal e As System.Windows.Forms.FormClosedEventArgs) _

@@ -16,11 +16,6 @@ Public Class Form40
     Dim aafolder As Short
     Dim i As Long
 
-    ''' <summary>
-    ''' Raw GDI copy used by copyFrame. It reads pixels from a device context, so the result is
-    ''' whatever is painted on screen in that area, not the PictureBox's Image.
-    ''' </summary>
-    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -29,7 +24,7 @@ Public Class Form40
 
     ''' <summary>
     ''' Copies rect from src's on-screen pixels into a new aniw x anih bitmap at (0,0). Anything
-    ''' beyond that size is clipped. The Single rect values are rounded to Integer for BitBlt, e.g.
+    ''' beyond that size is clipped. The Single rect values are rounded to Integer for the copy, e.g.
     ''' 63.5 becomes 64.
     ''' </summary>
     Public Function copyFrame(ByVal src As PictureBox, ByVal rect As RectangleF) As Bitmap
@@ -37,13 +32,11 @@ Public Class Form40
         Dim b As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
         Dim g As Graphics = Graphics.FromImage(b)
         Dim hsdc As IntPtr = gsrc.GetHdc()
-        Dim hddc As IntPtr = g.GetHdc()
-        ' &HCC0020 is SRCCOPY, a straight copy of the source pixels.
-        BitBlt(hddc, 0, 0, rect.Width, rect.Height, hsdc, rect.X, rect.Y, &HCC0020)
+        ' A straight copy of the screen pixels over src.
+        g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim ret As Bitmap = b.Clone
         ' Each GetHdc must be paired with ReleaseHdc before its Graphics is disposed.
         gsrc.ReleaseHdc(hsdc)
-        g.ReleaseHdc(hddc)
         gsrc.Dispose()
         g.Dispose()
 

@@ -53,11 +53,6 @@ Public Class Form5
     Private comp(4096, 12) As Byte
     Private comp1(4096, 12) As Byte
 
-    ''' <summary>
-    ''' GDI BitBlt copies pixels between device contexts. copyFrame calls it with SRCCOPY
-    ''' (&amp;HCC0020), a plain copy of the source.
-    ''' </summary>
-    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
     ''' <summary>
     ''' Runs once after Load, since it disables itself at the end, and sizes the capture area from
@@ -138,21 +133,19 @@ Public Class Form5
 
     ''' <summary>
     ''' Copies rect from the screen area of src into a new 24-bit bitmap of the capture size, w *
-    ''' majox by h * majoy. The Single width, height and position are converted to Integer for
-    ''' BitBlt. Any part of rect beyond the destination bitmap is clipped.
+    ''' majox by h * majoy. The Single width, height and position are converted to Integer for the
+    ''' copy. Any part of rect beyond the destination bitmap is clipped.
     ''' </summary>
     Public Function copyFrame(ByVal src As PictureBox, ByVal rect As RectangleF) As Bitmap
         Dim sourceGraphics As Graphics = src.CreateGraphics()
         Dim dest As New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         Dim destGraphics As Graphics = Graphics.FromImage(dest)
         Dim h1 As IntPtr = sourceGraphics.GetHdc()
-        Dim h2 As IntPtr = destGraphics.GetHdc()
-        BitBlt(h2, 0, 0, rect.Width, rect.Height, h1, rect.X, rect.Y, &HCC0020)
+        destGraphics.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         copyFrame = dest.Clone()
         ' Each HDC is released before its Graphics object is disposed; that order is required by
         ' GDI+.
         sourceGraphics.ReleaseHdc(h1)
-        destGraphics.ReleaseHdc(h2)
         sourceGraphics.Dispose()
         destGraphics.Dispose()
     End Function

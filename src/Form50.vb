@@ -114,22 +114,16 @@ Public Class Form50
         Dim destBmp As Bitmap = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
         Dim destGr As Graphics = Graphics.FromImage(destBmp)
         Dim srcHdc As IntPtr
-        Dim destHdc As IntPtr
         srcHdc = srcGr.GetHdc
-        destHdc = destGr.GetHdc
-        ' &HCC0020 is SRCCOPY. Only the selected width and height are copied, into the top-left
+        ' A copy of the screen pixels over src. Only the selected width and height are copied, into the top-left
         ' corner of the aniw x anih bitmap.
-        BitBlt(destHdc, 0, 0, rect.Width, rect.Height, srcHdc, rect.X, rect.Y, CInt(&HCC0020))
+        destGr.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim output As Bitmap = CType(destBmp.Clone, Bitmap)
         srcGr.ReleaseHdc(srcHdc)
-        destGr.ReleaseHdc(destHdc)
         srcGr.Dispose()
         destGr.Dispose()
         Return output
     End Function
-    Private Declare Function BitBlt Lib "GDI32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, _
-     ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, _
-     ByVal dwRop As Integer) As Boolean
     Private Sub Timer13_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer13.Tick
         Try
             ' The number is raised before the capture, so the first file is 1.bmp and, after
