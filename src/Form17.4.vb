@@ -17,7 +17,7 @@ Partial Public Class Form17
             ' Apart from ra turning False, the loop ends only through the combo box test or an
             ' exception. ch gates just the step-by-step effects above the strip section.
             While ra
-                If ch = True Then
+                If Settings1.Default.ch = True Then
                     ' Ends generation once the combo box is not created, so the loop stops reading
                     ' controls of a form that is gone.
                     If ComboBox1.Created = False Then Exit While

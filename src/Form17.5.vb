@@ -237,8 +237,10 @@ Partial Public Class Form17
         hl = hle
         hu = hue
         hd = hde
-        righp = (mrl = rrp)
-        upp = (mud = uup)
+        mrl = rrp
+        righp = rrp
+        mud = uup
+        upp = uup
 
         fold = fol
         edit = editt

@@ -402,7 +402,9 @@ Partial Public Class Form17
     End Sub
     Private Sub AxShockwaveFlash2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ' The confirm button the status line asks for: it starts the chosen effect again.
+        Timer11.Enabled = True
     End Sub
     Private Sub ComboBox2_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         speed = ComboBox2.Text

@@ -183,6 +183,41 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
 
+    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
+        Timer4.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' "swf" and "windows" import a new animation through Form40 and Form50; any other entry is
+    ''' a folder under animation/ that backg draws behind the text.
+    ''' </summary>
+    Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
+        If ComboBox11.Text = "swf" Then
+            CloseToolStripMenuItem_Click(sender, e)
+        ElseIf ComboBox11.Text = "windows" Then
+            ImportWindowsToolStripMenuItem_Click(sender, e)
+        End If
+        Timer4.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' One-shot, enabled by Form1_Load: adds the border patterns saved in border/ to ComboBox5 and
+    ''' the animation folders in animation/ to ComboBox11, both relative to the working folder.
+    ''' </summary>
+    Private Sub Timer15_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer15.Tick
+        Timer15.Enabled = False
+        If Directory.Exists("border") Then
+            For Each f As String In Directory.GetFiles("border", "*.bmp")
+                ComboBox5.Items.Add(Path.GetFileNameWithoutExtension(f))
+            Next
+        End If
+        If Directory.Exists("animation") Then
+            For Each f As String In Directory.GetDirectories("animation")
+                ComboBox11.Items.Add(Path.GetFileName(f))
+            Next
+        End If
+    End Sub
+
     ''' <summary>
     ''' CheckedChanged also fires when the button is unchecked, so the Checked test keeps this
     ''' mode's setup from running when RadioButton10 takes over.
