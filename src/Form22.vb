@@ -256,6 +256,7 @@ Public Class Form22
         System.Runtime.InteropServices.Marshal.Copy(bufpi0, 0, ptbay, monB)
 
         test.UnlockBits(ba)
+        PictureBox1.Image = test
 
     End Sub
 

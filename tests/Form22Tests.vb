@@ -1,0 +1,52 @@
+Public Class Form22Tests
+    Private Shared Function Block(ByVal seed As Integer) As Byte()
+        Return Enumerable.Range(0, 90112).Select(Function(n) CByte((n * 7 + seed) Mod 256)).ToArray()
+    End Function
+
+    Private Shared Function Shown(ByVal picture As Bitmap) As Byte()
+        Dim bytes As New List(Of Byte)
+        For y = 0 To picture.Height - 1
+            For x = 0 To picture.Width - 1
+                Dim c = picture.GetPixel(x, y)
+                bytes.AddRange({c.B, c.G, c.R})
+            Next
+        Next
+        Return bytes.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub OpenedFileShowsItsBlocksOneAfterAnother()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "form22-" & Guid.NewGuid().ToString() & ".led")
+        Dim header(1023) As Byte
+        header(4) = 16
+        header(8) = 64
+        IO.File.WriteAllBytes(path, header.Concat(Block(1)).Concat(Block(2)).ToArray())
+        Settings1.Default.aniw = 64
+        Settings1.Default.anih = 16
+        Using window = Program.Start({"Form22"})
+            Dim preview = DirectCast(window, Form22)
+            preview.Show()
+            Ui.AnswerFileDialog(path)
+            preview.Button1.PerformClick()
+            For Each seed In {1, 2}
+                Dim expected = Block(seed).Take(64 * 16 * 3).ToArray()
+                Assert.True(Ui.Pump(Function() preview.PictureBox1.Image IsNot Nothing AndAlso Shown(preview.PictureBox1.Image).SequenceEqual(expected)))
+            Next
+        End Using
+        IO.File.Delete(path)
+    End Sub
+
+    <Fact>
+    Public Sub CancelledDialogChangesNothing()
+        Settings1.Default.aniw = 64
+        Settings1.Default.anih = 16
+        Using preview As New Form22()
+            preview.Show()
+            Ui.AnswerFileDialog(Nothing)
+            preview.Button1.PerformClick()
+            Ui.Wait(500)
+            Assert.False(preview.Timer2.Enabled)
+            Assert.Null(preview.PictureBox1.Image)
+        End Using
+    End Sub
+End Class
