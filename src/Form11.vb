@@ -318,6 +318,19 @@ Public Class Form11
 
     End Sub
 
+    ''' <summary>
+    ''' Saves the painted pattern, one pixel per cell, as border/N.bmp under the working folder,
+    ''' where Form17's pic_frm loads it. N is the first number not yet taken, from 1.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        System.IO.Directory.CreateDirectory("border")
+        fin = 1
+        While System.IO.File.Exists("border/" & fin & ".bmp")
+            fin += 1
+        End While
+        fbmpws.Save("border/" & fin & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
+        ToolStripStatusLabel1.Text = "border/" & fin & ".bmp"
+    End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ColorDialog1.ShowDialog()
         r = ColorDialog1.Color.R
