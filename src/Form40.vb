@@ -94,6 +94,34 @@ Public Class Form40
     End Sub
 
     ''' <summary>
+    ''' Starts a recording into a new numbered folder, one whose folder does not exist yet. colort 2
+    ''' records with Timer4, as Form4 does; every other colour type records with Timer2. The buttons
+    ''' stay off, and Timer3 closes the form after the last frame.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        aafolder = 1
+        While System.IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            aafolder += 1
+        End While
+        ' Save throws unless the frame folder exists.
+        System.IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+        ToolStripStatusLabel1.Text = "لطفا صبر کنید"
+        AxShockwaveFlash2.LoadMovie(0, Settings1.Default.fil)
+        ' Frame indexes run 0 to TotalFrames - 1, matching the Value the ticks set before they
+        ' advance i.
+        ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
+        i = 0
+        ProgressBar1.Visible = True
+        If Settings1.Default.colort = 2 Then
+            Timer4.Enabled = True
+        Else
+            Timer2.Enabled = True
+        End If
+        Button1.Enabled = False
+        Button2.Enabled = False
+    End Sub
+
+    ''' <summary>
     ''' One-shot. It is re-armed by the trackbar scroll handlers, re-centres the preview on
     ''' (320,148), resizes the capture area and reloads the movie from Settings1.Default.fil.
     ''' </summary>
@@ -322,7 +350,7 @@ Public Class Form40
             Else
                 AxShockwaveFlash2.StopPlay()
                 Timer3.Enabled = True
-                Timer2.Enabled = False
+                Timer4.Enabled = False
             End If
 
         Catch ex As Exception

@@ -98,6 +98,32 @@ Public Class Form50
         Timer1.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the colour
+    ''' type while the clip plays, and writes the summary and closes the form when it ends. The next
+    ''' click closes the player, which ends the recording the same way.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If bott = False Then
+            aafolder = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+                aafolder += 1
+            End While
+            ' Save throws unless the frame folder exists.
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            i = 0
+            clos = False
+            bott = True
+            AxWindowsMediaPlayer1.close()
+            AxWindowsMediaPlayer1.URL = Settings1.Default.fil
+            AxWindowsMediaPlayer1.Enabled = False
+            Timer3.Enabled = True
+        Else
+            AxWindowsMediaPlayer1.close()
+        End If
+    End Sub
+
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         ' Beeps once per Timer2 tick, every second, for as long as playback runs.
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
