@@ -140,6 +140,32 @@ Partial Public Class Form21
 
     End Sub
 
+    ''' <summary>
+    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' yet, and plays the clip again from its start. Timer3 then starts the capture timer of the
+    ''' colort while the clip plays, and writes the summary and closes the form when it ends. The next
+    ''' click closes the player, which ends the recording the same way.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If bott = False Then
+            aafolder = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+                aafolder = aafolder + 1
+            End While
+            ' Save throws unless the frame folder exists.
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            i = 0
+            clos = False
+            bott = True
+            Me.AxWindowsMediaPlayer1.close()
+            Me.AxWindowsMediaPlayer1.URL = Settings1.Default.fil
+            Me.AxWindowsMediaPlayer1.Enabled = False
+            Me.Timer3.Enabled = True
+        Else
+            Me.AxWindowsMediaPlayer1.close()
+        End If
+    End Sub
+
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         If Me.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
             Beep()
