@@ -286,12 +286,12 @@ Partial Class Form17
         Me.GroupBox12.Location = New System.Drawing.Point(613, 350)
         Me.GroupBox12.Size = New System.Drawing.Size(200, 130)
         Me.GroupBox12.Text = "زمینه"
-        Me.RadioButton10.AutoSize = True
         Me.RadioButton10.Checked = True
-        Me.RadioButton10.Location = New System.Drawing.Point(8, 20)
+        Me.RadioButton10.Location = New System.Drawing.Point(8, 18)
+        Me.RadioButton10.Size = New System.Drawing.Size(85, 22)
         Me.RadioButton10.Text = "رنگ"
-        Me.RadioButton6.AutoSize = True
-        Me.RadioButton6.Location = New System.Drawing.Point(100, 20)
+        Me.RadioButton6.Location = New System.Drawing.Point(100, 18)
+        Me.RadioButton6.Size = New System.Drawing.Size(92, 22)
         Me.RadioButton6.Text = "انیمیشن"
         Me.ComboBox11.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox11.Enabled = False
