@@ -169,6 +169,11 @@ Public Class Form5
                         filr.Flush()
                         filr.Close()
                     End If
+                    If Settings1.Default.colort = 1 Then
+                        Timer16.Enabled = False
+                        filr.Flush()
+                        filr.Close()
+                    End If
                     If Settings1.Default.colort = 2 Then
                         Timer14.Enabled = False
                         filr.Flush()
@@ -1225,6 +1230,15 @@ Public Class Form5
                 filr.Close()
                 Timer3.Enabled = False
                 Timer13.Enabled = False
+                Me.Close()
+
+            End If
+            If Settings1.Default.colort = 1 Then
+
+                clos = False
+                filr.Flush()
+                filr.Close()
+                Timer16.Enabled = False
                 Me.Close()
 
             End If

@@ -1,0 +1,76 @@
+Public Class Form4Tests
+    ''' <summary>Makes a GIF movie of 64x16 frames, one solid colour a frame, with ImageMagick.</summary>
+    Friend Shared Function Movie(ByVal delay As Integer, ParamArray colours As String()) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "movie-" & Guid.NewGuid().ToString() & ".gif")
+        Dim args = "-size 64x16 " & String.Join(" ", colours.Select(Function(c) "xc:" & c)) & " -set delay " & delay & " " & path
+        Using convert = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("convert", args) With {.UseShellExecute = False})
+            convert.WaitForExit()
+        End Using
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Opens the window with the settings, sets CheckBox1, presses its start button with the save
+    ''' dialog answered (a second press after stopAfter ms when given) and returns the written file
+    ''' once the window has closed.
+    ''' </summary>
+    Friend Shared Function Convert(ByVal settings As String(), ByVal formatBox As Boolean, Optional ByVal stopAfter As Integer = 0) As Byte()
+        Dim led = IO.Path.Combine(IO.Path.GetTempPath(), "out-" & Guid.NewGuid().ToString() & ".led")
+        Using window = Program.Start(settings)
+            window.Show()
+            Ui.Wait(300)
+            Dim start = DirectCast(window.Controls.Find(If(TypeOf window Is Form4, "Button1", "Button3"), True)(0), Button)
+            DirectCast(window.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = formatBox
+            Ui.AnswerFileDialog(led)
+            start.PerformClick()
+            If stopAfter > 0 Then
+                Ui.Wait(stopAfter)
+                start.PerformClick()
+            End If
+            Assert.True(Ui.Pump(Function() window.IsDisposed OrElse Not window.Visible, 30000))
+        End Using
+        Dim bytes = IO.File.ReadAllBytes(led)
+        IO.File.Delete(led)
+        Return bytes
+    End Function
+
+    ''' <summary>Splits what follows the header into frames, failing unless they are whole.</summary>
+    Friend Shared Function Frames(ByVal bytes As Byte(), ByVal header As Integer, ByVal size As Integer) As Byte()()
+        Assert.Equal(0, (bytes.Length - header) Mod size)
+        Return Enumerable.Range(0, (bytes.Length - header) \ size).Select(Function(n) bytes.Skip(header + n * size).Take(size).ToArray()).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ConvertsEachMovieFrameIntoTheLedFile()
+        Dim bytes = Convert({"Form4", "fil=" & Movie(10, "red", "black"), "colort=0", "w=2", "h=1", "cod=5", "srgb=False"}, True)
+        Assert.Equal({120, 120, 120, 120, 128}, bytes.Take(5).Select(Function(b) CInt(b)))
+        Assert.Equal(5, bytes(12))
+        Assert.Equal(0, bytes(16))
+        Assert.Equal({64, 0}, bytes.Skip(32).Take(2).Select(Function(b) CInt(b)))
+        Dim shown = Frames(bytes, 1129, 11 * 4096)
+        Assert.Equal(2, shown.Length)
+        Assert.Contains(shown(0), Function(b) b <> 0)
+        Assert.DoesNotContain(shown(1), Function(b) b <> 0)
+    End Sub
+
+    <Fact>
+    Public Sub FormatBoxOffWritesTheFlagAndOnOffFrames()
+        Dim bytes = Convert({"Form4", "fil=" & Movie(10, "red", "black", "red"), "colort=0", "w=2", "h=1", "srgb=False"}, False)
+        Assert.Equal(1, bytes(16))
+        Dim shown = Frames(bytes, 1129, 4096)
+        Assert.Equal({True, False, True}, shown.Select(Function(f) f.Any(Function(b) b <> 0)))
+    End Sub
+
+    <Fact>
+    Public Sub EachColourModeReadsItsOwnChannels()
+        Dim movie = Form4Tests.Movie(10, "lime", "black")
+        ' colort 0 keeps only red, so a green frame is dark; colort 1 and 2 light it.
+        For Each mode In {New With {.colort = 0, .header = 1129, .lit = False},
+                          New With {.colort = 1, .header = 1129, .lit = True},
+                          New With {.colort = 2, .header = 1149, .lit = True}}
+            Dim bytes = Convert({"Form4", "fil=" & movie, "colort=" & mode.colort, "w=2", "h=1", "srgb=False"}, True)
+            Dim shown = Frames(bytes, mode.header, If(mode.colort = 1, 4096, 11 * 4096))
+            Assert.Equal({mode.lit, False}, shown.Select(Function(f) f.Any(Function(b) b <> 0)))
+        Next
+    End Sub
+End Class
