@@ -256,7 +256,8 @@ Public Class Form22
         System.Runtime.InteropServices.Marshal.Copy(bufpi0, 0, ptbay, monB)
 
         test.UnlockBits(ba)
-        PictureBox1.Image = test
+        ' A copy is shown: Mono's libgdiplus draws a 24-bit bitmap written through LockBits blank.
+        PictureBox1.Image = New Bitmap(test)
 
     End Sub
 
