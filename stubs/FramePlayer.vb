@@ -29,16 +29,16 @@ Namespace Global.StandIns
             Try
                 Using img As Image = Image.FromFile(path)
                     Dim count As Integer = 1
-                    Dim times As Byte() = Nothing
-                    If img.FrameDimensionsList.Contains(FrameDimension.Time.Guid) Then
-                        count = img.GetFrameCount(FrameDimension.Time)
-                        If img.PropertyIdList.Contains(&H5100) Then times = img.GetPropertyItem(&H5100).Value
-                    End If
+                    If img.FrameDimensionsList.Contains(FrameDimension.Time.Guid) Then count = img.GetFrameCount(FrameDimension.Time)
                     For n As Integer = 0 To count - 1
                         If count > 1 Then img.SelectActiveFrame(FrameDimension.Time, n)
                         Frames.Add(New Bitmap(img))
+                        ' The GIF frame delay in 1/100 s: one entry a frame, or only the active frame's.
                         Dim delay As Integer = 0
-                        If times IsNot Nothing AndAlso times.Length >= 4 * n + 4 Then delay = BitConverter.ToInt32(times, 4 * n) * 10
+                        If img.PropertyIdList.Contains(&H5100) Then
+                            Dim times As Byte() = img.GetPropertyItem(&H5100).Value
+                            delay = BitConverter.ToInt32(times, If(times.Length >= 4 * n + 4, 4 * n, 0)) * 10
+                        End If
                         Delays.Add(If(delay > 0, delay, 100))
                     Next
                 End Using
