@@ -144,7 +144,7 @@ Partial Public Class Form21
     ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the capture timer of the
     ''' colort while the clip plays, and writes the summary and closes the form when it ends. The next
-    ''' click closes the player, which ends the recording the same way.
+    ''' click stops the frame timer and closes the player, which ends the recording the same way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If bott = False Then
@@ -162,6 +162,9 @@ Partial Public Class Form21
             Me.AxWindowsMediaPlayer1.Enabled = False
             Me.Timer3.Enabled = True
         Else
+            ' The frame timer stops at once, so the closed player is not recorded.
+            Me.Timer13.Enabled = False
+            Me.Timer4.Enabled = False
             Me.AxWindowsMediaPlayer1.close()
         End If
     End Sub

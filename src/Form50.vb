@@ -102,7 +102,7 @@ Public Class Form50
     ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the colour
     ''' type while the clip plays, and writes the summary and closes the form when it ends. The next
-    ''' click closes the player, which ends the recording the same way.
+    ''' click stops the frame timer and closes the player, which ends the recording the same way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If bott = False Then
@@ -120,6 +120,9 @@ Public Class Form50
             AxWindowsMediaPlayer1.Enabled = False
             Timer3.Enabled = True
         Else
+            ' The frame timer stops at once, so the closed player is not recorded.
+            Timer13.Enabled = False
+            Timer4.Enabled = False
             AxWindowsMediaPlayer1.close()
         End If
     End Sub
