@@ -1,0 +1,115 @@
+Public Class Form21Tests
+    Implements IDisposable
+
+    Private work As String
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If work IsNot Nothing Then Directory.Delete(work, True)
+    End Sub
+
+    ''' <summary>
+    ''' Sets what Form21 reads, with a movie of a red, a lime and a blue frame, each shown for ms,
+    ''' and a new base folder; returns the folder's first frame path without its number.
+    ''' </summary>
+    Private Function Prepare(ByVal colort As Byte, ByVal srgb As Boolean, ByVal ms As Integer) As String
+        work = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(work)
+        Dim gif = work & "a.gif"
+        Dim delay = ms \ 10
+        Using p = Diagnostics.Process.Start("convert", "-size 64x16 -delay " & delay & " xc:red xc:lime xc:blue " & gif)
+            p.WaitForExit()
+        End Using
+        Settings1.Default.fil = gif
+        Settings1.Default.work = work
+        Settings1.Default.prog = 0
+        Settings1.Default.naheye = 0
+        Settings1.Default.aniw = 64
+        Settings1.Default.anih = 16
+        Settings1.Default.colort = colort
+        Settings1.Default.srgb = srgb
+        ' The same strings the form writes with.
+        Return work & "animation\" & 0 & "\" & 0 & "\" & 1
+    End Function
+
+    ''' <summary>Shows the window, waits for its layout pass and presses its start button.</summary>
+    Private Function Start() As Form21
+        Dim window As New Form21
+        window.Show()
+        Assert.True(Pump(Function() Not window.Timer1.Enabled))
+        window.Button3.PerformClick()
+        Return window
+    End Function
+
+    ''' <summary>The colour of the middle of each numbered frame, 1 to count.</summary>
+    Private Function Middles(ByVal folder As String, ByVal count As Integer) As List(Of Color)
+        Dim all As New List(Of Color)
+        For n = 1 To count
+            Using b As New Bitmap(folder & "\" & n & ".bmp")
+                all.Add(b.GetPixel(30, 8))
+            End Using
+        Next
+        Return all
+    End Function
+
+    ''' <summary>The summary's lines: width, height, frame count.</summary>
+    Private Function Summary(ByVal folder As String) As String()
+        Return File.ReadAllLines(folder & ".txt")
+    End Function
+
+    <Fact>
+    Public Sub RecordsTheClipIntoNumberedFramesAndASummary()
+        Dim folder = Prepare(0, False, 300)
+        Using window = Start()
+            Assert.True(Pump(Function() window.IsDisposed))
+        End Using
+        Dim lines = Summary(folder)
+        Assert.Equal({"64", "16"}, lines.Take(2))
+        Dim count = CInt(lines(2))
+        Assert.True(File.Exists(folder & "\" & count & ".bmp"))
+        Assert.False(File.Exists(folder & "\" & (count + 1) & ".bmp"))
+        ' colort 0 keeps the red channel alone: red frames first, then lime and blue as black.
+        Dim reds = Middles(folder, count).Select(Function(c) c.ToArgb() And &HFFFFFF).ToList()
+        Assert.Equal(&HFF0000, reds.First())
+        Assert.Equal(0, reds.Last())
+        Assert.All(reds, Sub(c) Assert.Contains(c, {&HFF0000, 0}))
+    End Sub
+
+    <Fact>
+    Public Sub WeightedGreyGoesIntoTheRedChannelWithCheckBox1()
+        Dim folder = Prepare(0, True, 300)
+        Using window = Start()
+            Assert.True(window.CheckBox1.Checked)
+            Assert.True(Pump(Function() window.IsDisposed))
+        End Using
+        Dim seen = Middles(folder, CInt(Summary(folder)(2))).Select(Function(c) c.ToArgb() And &HFFFFFF).Distinct()
+        ' 0.3 of red 255, 0.6 of green 255 and 0.1 of blue 255 rounded, in the movie's order.
+        Assert.Equal({76 * 65536, 153 * 65536, 26 * 65536}, seen)
+    End Sub
+
+    <Fact>
+    Public Sub Colort2KeepsFullColour()
+        Dim folder = Prepare(2, False, 300)
+        Using window = Start()
+            Assert.True(Pump(Function() window.IsDisposed))
+        End Using
+        Dim seen = Middles(folder, CInt(Summary(folder)(2))).Select(Function(c) c.ToArgb() And &HFFFFFF).Distinct()
+        Assert.Equal({&HFF0000, &HFF00, &HFF}, seen)
+    End Sub
+
+    <Fact>
+    Public Sub SecondClickStopsTheRecordingAndWritesWhatItHas()
+        Dim folder = Prepare(2, False, 3000)
+        Using window = Start()
+            Assert.True(Pump(Function() File.Exists(folder & "\2.bmp")))
+            Assert.Equal("توقف", window.Button3.Text)
+            window.Button3.PerformClick()
+            ' The clip has seconds still to play.
+            Assert.True(Pump(Function() window.IsDisposed, 1000))
+        End Using
+        Dim count = CInt(Summary(folder)(2))
+        Assert.True(File.Exists(folder & "\" & count & ".bmp"))
+        Wait(300)
+        Assert.False(File.Exists(folder & "\" & (count + 1) & ".bmp"))
+        Assert.All(Middles(folder, count), Sub(c) Assert.Equal(&HFF0000, c.ToArgb() And &HFFFFFF))
+    End Sub
+End Class
