@@ -100,9 +100,10 @@ Public Class Form50
 
     ''' <summary>
     ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
-    ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the colour
-    ''' type while the clip plays, and writes the summary and closes the form when it ends. The next
-    ''' click stops the frame timer and closes the player, which ends the recording the same way.
+    ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the
+    ''' colour type while the clip plays, and writes the summary and closes the form when it ends.
+    ''' The next click stops the frame timer and closes the player, which ends the recording the
+    ''' same way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If bott = False Then

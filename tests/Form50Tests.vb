@@ -8,15 +8,18 @@ Public Class Form50Tests
     End Sub
 
     ''' <summary>
-    ''' Sets what Form50 reads, with a movie of a red, a lime and a blue frame, each shown for ms,
-    ''' and a new base folder; returns the folder's first frame path without its number.
+    ''' Sets what Form50 reads, with a movie of red, lime and blue, each shown for ms (in frames of
+    ''' the player's 100 ms), and a new base folder; returns the first frame folder's path.
     ''' </summary>
     Private Function Prepare(ByVal colort As Byte, ByVal srgb As Boolean, ByVal ms As Integer) As String
         work = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(work)
         Dim gif = work & "a.gif"
-        Dim delay = ms \ 10
-        Using p = Diagnostics.Process.Start("convert", "-size 64x16 -delay " & delay & " xc:red xc:lime xc:blue " & gif)
+        Dim frames = ""
+        For Each c In {"red", "lime", "blue"}
+            frames &= String.Concat(Enumerable.Repeat(" xc:" & c, ms \ 100))
+        Next
+        Using p = Diagnostics.Process.Start("convert", "-size 64x16 -delay 10" & frames & " " & gif)
             p.WaitForExit()
         End Using
         Settings1.Default.fil = gif
