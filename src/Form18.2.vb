@@ -15,6 +15,15 @@ Partial Public Class Form18
     Private bmout As Bitmap
     Private basxd() As Single
     Private basxu() As Single
+    ' The border pattern (border/<ComboBox5>.bmp) with its size, and its scroll offset and speed
+    ' count, as in Form17.
+    Private fbmpw As Bitmap
+    Private fbw, fbh As Byte
+    Private frm_marw As Byte = 1
+    Private frm_spedw As Integer
+    ' The current background animation frame and its number.
+    Private anibmpw As Bitmap
+    Private anico As Byte
 
     ''' <summary>
     ''' Composites the background under frames 1 through endr - 1. Unlike the loop in Timer1_Tick,
@@ -61,6 +70,167 @@ Partial Public Class Form18
             If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
         Next
     End Sub
+    ''' <summary>
+    ''' Draws the border into mybmp2, under the frame that the merge lays over it, as Form17's frm
+    ''' does into its mybmp. "ثابت" is a one-pixel line in the ColorDialog9 colour; any other entry but
+    ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
+    ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
+    ''' </summary>
+    Function frm()
+        Dim a, b, x, y As Integer
+        If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
+
+        ElseIf ComboBox5.Text = "ثابت" Then
+            b = 1
+            For a = 1 To CInt(Settings1.Default.aniw)
+                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            Next
+            b = CInt(Settings1.Default.anih)
+            For a = 1 To CInt(Settings1.Default.aniw)
+                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            Next
+            a = 1
+            For b = 1 To CInt(Settings1.Default.anih)
+                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            Next
+            a = CInt(Settings1.Default.aniw)
+            For b = 1 To CInt(Settings1.Default.anih)
+                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            Next
+        Else
+            ' The path is relative, so it resolves against the working folder.
+            fbmpw = New Bitmap("border/" + ComboBox5.Text + ".bmp")
+            fbw = fbmpw.Width
+            fbh = fbmpw.Height
+            If Not don Then
+                If ComboBox7.Text = "چپ گرد" Then
+                    If frm_marw < fbw Then
+                        If frm_spedw < ComboBox6.Text Then
+                            frm_spedw = frm_spedw + 1
+                        Else
+                            frm_spedw = 1
+                            frm_marw = frm_marw + 1
+                        End If
+                    Else
+                        frm_marw = 1
+                    End If
+                Else
+                    If frm_marw > 0 Then
+                        If frm_spedw < ComboBox6.Text Then
+                            frm_spedw = frm_spedw + 1
+                        Else
+                            frm_spedw = 1
+                            frm_marw = frm_marw - 1
+                        End If
+                    Else
+                        frm_marw = fbw - 1
+                    End If
+                End If
+            End If
+            ' Top band, then the bottom band turned 180 degrees, then the right and left bands,
+            ' which cover the corners.
+            For y = 0 To fbh - 1
+                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                    Dim colourr1 As Color
+                    For b = 0 To fbw - 1
+                        If (b + frm_marw) < fbw Then
+                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                        Else
+                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                        End If
+                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
+                            If (y < CInt(Settings1.Default.anih)) Then
+                                mybmp2.SetPixel((x + b), y, colourr1)
+                            End If
+                        End If
+                    Next
+                Next
+            Next
+            For y = 0 To fbh - 1
+                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                    Dim colourr1 As Color
+                    For b = 0 To fbw - 1
+                        If (b + frm_marw) < fbw Then
+                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                        Else
+                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                        End If
+                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
+                            If ((CInt(Settings1.Default.anih - y) > 0)) Then
+                                mybmp2.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                            End If
+                        End If
+                    Next
+                Next
+            Next
+            For y = 0 To fbh - 1
+                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                    Dim colourr1 As Color
+                    For b = 0 To fbw - 1
+                        If (b + frm_marw) < fbw Then
+                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                        Else
+                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                        End If
+                        If ((x + b) < CInt(Settings1.Default.anih)) Then
+                            mybmp2.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                        End If
+                    Next
+                Next
+            Next
+            For y = 0 To fbh - 1
+                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                    Dim colourr1 As Color
+                    For b = 0 To fbw - 1
+                        If (b + frm_marw) < fbw Then
+                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                        Else
+                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                        End If
+                        If ((x + b) < CInt(Settings1.Default.anih)) Then
+                            mybmp2.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                        End If
+                    Next
+                Next
+            Next
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Draws the next numbered frame of the chosen background animation,
+    ''' animation/<ComboBox11>/<n>.bmp, scaled onto mybmp2, as Form17's backg does. Form18 has no
+    ''' animation speed list, so every call takes the next frame; a missing number restarts at 1.
+    ''' </summary>
+    Function backg()
+        Do
+            If ComboBox11.Text <> "بدونه انیمیشن" Then
+                If anico < 255 Then
+                    anico = anico + 1
+                Else
+                    anico = 1
+                End If
+                If System.IO.File.Exists("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp") Then
+                    Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
+                    If anibmpw.Width <= 512 Then
+                        If anibmpw.Height <= 128 Then
+                            Dim g As Graphics = Graphics.FromImage(mybmp2)
+                            Dim scaleX As Single = mybmp2.Width / anibmpw.Width
+                            Dim scaleY As Single = mybmp2.Height / anibmpw.Height
+                            g.ResetTransform()
+                            g.ScaleTransform(scaleX, scaleY)
+                            g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
+                            g.DrawImage(anibmpw, scaleX, scaleY)
+                        End If
+                    End If
+                    Exit Do
+                End If
+                anico = 0
+                Continue Do
+            End If
+            Exit Do
+        Loop
+    End Function
+
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ComboBox11.Text <> "بدونه انیمیشن" Then
             ' bakpros makes the composite run once per request. It is cleared before the loop, so

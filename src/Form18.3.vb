@@ -166,7 +166,7 @@ Partial Public Class Form18
         Timer18.Enabled = True
     End Sub
 
-    Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick
+    Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick, Timer18.Tick
         If (cr < endr - 1) Then
             cr = cr + 1
             ProgressBar1.Value = cr
@@ -192,6 +192,7 @@ Partial Public Class Form18
             rro(cr) = bmout
         Else
             Timer7.Enabled = False
+            Timer18.Enabled = False
             ProgressBar1.Visible = False
             cr = 1
             Timer1.Enabled = True

@@ -35,6 +35,10 @@ Partial Public Class Form18
     Dim noef, edit, edit_sav As Boolean
     Dim fold As Byte
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     ''' <summary>
     ''' This stores the scroll bounds and start position from the caller. The drag copies (mrl, mud)
     ''' and the animation copies (righp, upp) get the same values.
@@ -54,13 +58,20 @@ Partial Public Class Form18
         edit_sav = editt
     End Sub
 
-    Private Sub Form18_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form18_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose()
     End Sub
 
-    Private Sub Form18_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form18_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.CenterToScreen()
+        ' The frame tables hold up to 10000 frames, as Form17's rr does. The effect tables hold one
+        ' row of the larger side for every frame and two more, the most the sweep presets
+        ' (Button26, Button27, Button44, Button45) fill: (endr + 2) * aniw entries.
+        ReDim rr(10000)
+        ReDim rro(10000)
+        ReDim basxd((UBound(rr) + 2) * Math.Max(Settings1.Default.aniw, Settings1.Default.anih))
+        ReDim basxu(UBound(basxd))
 
         ' When the first work file is not found, the work folder setting is reset to the work
         ' subfolder of the startup folder.
@@ -724,5 +735,113 @@ Partial Public Class Form18
         ' frame has been processed.
         Timer1.Enabled = True
     End Function
+
+    ''' <summary>
+    ''' One-shot palette at load, as Form17's Timer8 gives its strips: the text and border colours
+    ''' start from color1 (the text white with srgb) and the background black, and PictureBox5 gets
+    ''' the 192 x 24 strip of the sign's colour mode: with ch (always in mode 3) one gradient band
+    ''' per channel, values 64 to 255 drawn at x = value - 64; without it, equal blocks of the
+    ''' colours the mode shows, and the text colour button is off.
+    ''' </summary>
+    Private Sub Timer20_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer20.Tick
+        Timer20.Enabled = False
+        ColorDialog1.Color = Settings1.Default.color1
+        ColorDialog9.Color = Settings1.Default.color1
+        MyBackColor = Color.Black
+        Dim c1 As Color = Settings1.Default.color1
+        Dim c2 As Color = Settings1.Default.color2
+        Dim grey As Boolean = Settings1.Default.colort = 0 And Settings1.Default.srgb
+        If grey Then
+            ColorDialog1.Color = Color.White
+            c1 = Color.White
+        End If
+        Dim blocks() As Color
+        If Settings1.Default.colort = 0 Then
+            blocks = New Color() {Color.Black, c1}
+        ElseIf Settings1.Default.colort = 1 Then
+            blocks = New Color() {Color.Black, c1, c2, Color.FromArgb(Math.Min(CInt(c1.R) + c2.R, 255), Math.Min(CInt(c1.G) + c2.G, 255), Math.Min(CInt(c1.B) + c2.B, 255))}
+        Else
+            blocks = New Color() {Color.Black, Color.Red, Color.Lime, Color.Blue, Color.Yellow, Color.Magenta, Color.Cyan, Color.White}
+        End If
+        Dim gradient As Boolean = Settings1.Default.ch Or Settings1.Default.colort = 3
+        ' Mode 0 has one band (red, or grey with srgb), mode 1 red and green, modes 2 and 3 red,
+        ' green and blue.
+        Dim bands As Integer = Math.Min(Settings1.Default.colort + 1, 3)
+        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
+        For i As Integer = 0 To 23
+            Dim band As Integer = i \ (24 \ bands)
+            For k As Integer = 0 To 191
+                If gradient Then
+                    bm.SetPixel(k, i, Color.FromArgb(If(band = 0, k + 64, 0), If(band = 1 Or grey, k + 64, 0), If(band = 2 Or grey, k + 64, 0)))
+                Else
+                    bm.SetPixel(k, i, blocks(k \ (192 \ blocks.Length)))
+                End If
+            Next
+        Next
+        PictureBox5.Image = bm
+        Button4.Enabled = gradient
+    End Sub
+
+    ''' <summary>
+    ''' One-shot at load: adds the patterns in border/ to the border list and the folders in
+    ''' animation/ that hold a first frame (1.bmp) to the background list, after the fixed entries.
+    ''' Both folders are relative to the working folder, as frm and backg read them.
+    ''' </summary>
+    Private Sub Timer21_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer21.Tick
+        Timer21.Enabled = False
+        If System.IO.Directory.Exists("border") Then
+            Dim files() As String = System.IO.Directory.GetFiles("border", "*.bmp")
+            Array.Sort(files)
+            For Each f As String In files
+                ComboBox5.Items.Add(System.IO.Path.GetFileNameWithoutExtension(f))
+            Next
+        End If
+        If System.IO.Directory.Exists("animation") Then
+            Dim folders() As String = System.IO.Directory.GetDirectories("animation")
+            Array.Sort(folders)
+            For Each d As String In folders
+                If System.IO.File.Exists(d + "/1.bmp") Then ComboBox11.Items.Add(System.IO.Path.GetFileName(d))
+            Next
+        End If
+    End Sub
+
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
+        FontDialog1.ShowDialog()
+        sab = NumericUpDown4.Value * 20
+        Timer4.Enabled = True
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        ColorDialog1.ShowDialog()
+        Timer4.Enabled = True
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ' The colour of the "ثابت" border line that frm draws.
+        ColorDialog9.ShowDialog()
+        Timer4.Enabled = True
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Picks the text colour from the strip at the raw mouse position; PictureBox5 shows the
+    ''' 192 x 24 strip unscaled from its top-left corner.
+    ''' </summary>
+    Private Sub PictureBox5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseDown
+        Dim bm As Bitmap = PictureBox5.Image
+        ColorDialog1.Color = bm.GetPixel(e.X, e.Y)
+        Timer4.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Persian digits, outline, border pattern, speed and direction and the background animation
+    ''' all apply when Timer4 rebuilds the frames.
+    ''' </summary>
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged, NumericUpDown2.ValueChanged, ComboBox5.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBox7.SelectedIndexChanged, ComboBox11.SelectedIndexChanged
+        Timer4.Enabled = True
+    End Sub
 
 End Class
