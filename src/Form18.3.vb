@@ -166,6 +166,7 @@ Partial Public Class Form18
         Timer18.Enabled = True
     End Sub
 
+    ' Button17 starts Timer18; nothing starts Timer7.
     Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick, Timer18.Tick
         If (cr < endr - 1) Then
             cr = cr + 1
