@@ -219,7 +219,7 @@ Partial Public Class Form18
                             g.ResetTransform()
                             g.ScaleTransform(scaleX, scaleY)
                             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
-                            g.DrawImage(anibmpw, scaleX, scaleY)
+                            g.DrawImage(anibmpw, 0, 0, anibmpw.Width, anibmpw.Height)
                         End If
                     End If
                     Exit Do
