@@ -1,4 +1,5 @@
-Public Class Form50Tests
+''' <summary>The tests of the two video recorders, Form50 and Form21, which work alike.</summary>
+Public MustInherit Class RecorderTests
     Implements IDisposable
 
     Private work As String
@@ -8,7 +9,7 @@ Public Class Form50Tests
     End Sub
 
     ''' <summary>
-    ''' Sets what Form50 reads, with a movie of red, lime and blue, each shown for ms (in frames of
+    ''' Sets what the recorder reads, with a movie of red, lime and blue, each shown for ms (in frames of
     ''' the player's 100 ms), and a new base folder; returns the first frame folder's path.
     ''' </summary>
     Private Function Prepare(ByVal colort As Byte, ByVal srgb As Boolean, ByVal ms As Integer) As String
@@ -35,12 +36,10 @@ Public Class Form50Tests
     End Function
 
     ''' <summary>Shows the window, waits for its layout pass and presses its start button.</summary>
-    Private Function Start() As Form50
-        Dim window As New Form50
-        window.Show()
-        Assert.True(Pump(Function() Not window.Timer1.Enabled))
-        window.Button3.PerformClick()
-        Return window
+    Protected MustOverride Function Start() As Form
+
+    Private Shared Function Control(Of T As Control)(ByVal window As Form, ByVal name As String) As T
+        Return DirectCast(window.Controls.Find(name, True)(0), T)
     End Function
 
     ''' <summary>The colour of the middle of each numbered frame, 1 to count.</summary>
@@ -81,7 +80,7 @@ Public Class Form50Tests
     Public Sub WeightedGreyGoesIntoTheRedChannelWithCheckBox1()
         Dim folder = Prepare(0, True, 300)
         Using window = Start()
-            Assert.True(window.CheckBox1.Checked)
+            Assert.True(Control(Of CheckBox)(window, "CheckBox1").Checked)
             Assert.True(Pump(Function() window.IsDisposed))
         End Using
         Dim seen = Middles(folder, CInt(Summary(folder)(2))).Select(Function(c) c.ToArgb() And &HFFFFFF).Distinct()
@@ -104,8 +103,9 @@ Public Class Form50Tests
         Dim folder = Prepare(2, False, 3000)
         Using window = Start()
             Assert.True(Pump(Function() File.Exists(folder & "\2.bmp")))
-            Assert.Equal("توقف", window.Button3.Text)
-            window.Button3.PerformClick()
+            Dim button = Control(Of Button)(window, "Button3")
+            Assert.Equal("توقف", button.Text)
+            button.PerformClick()
             ' The clip has seconds still to play.
             Assert.True(Pump(Function() window.IsDisposed, 1000))
         End Using
@@ -115,4 +115,16 @@ Public Class Form50Tests
         Assert.False(File.Exists(folder & "\" & (count + 1) & ".bmp"))
         Assert.All(Middles(folder, count), Sub(c) Assert.Equal(&HFF0000, c.ToArgb() And &HFFFFFF))
     End Sub
+End Class
+
+Public Class Form50Tests
+    Inherits RecorderTests
+
+    Protected Overrides Function Start() As Form
+        Dim window As New Form50
+        window.Show()
+        Assert.True(Pump(Function() Not window.Timer1.Enabled))
+        window.Button3.PerformClick()
+        Return window
+    End Function
 End Class
