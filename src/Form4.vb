@@ -2512,32 +2512,32 @@ Public Class Form4
                                         If textcolor.R > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 7 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 7 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 15 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 15 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 23 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 23 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 31 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 31 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 39 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 39 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 47 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 47 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 55 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 55 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
 
 
@@ -2550,32 +2550,32 @@ Public Class Form4
                                         If textcolor.G > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 7 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 7 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 15 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 15 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 23 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 23 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 31 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 31 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 39 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 39 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 47 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 47 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 55 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 55 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
 
 

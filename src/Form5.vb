@@ -1920,47 +1920,47 @@ Public Class Form5
                                     tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 7 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 7 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 15 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 15 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 23 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 23 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 31 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 31 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 39 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 39 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 47 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 47 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 55 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 55 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 
@@ -1975,47 +1975,47 @@ Public Class Form5
                                     tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 7 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 7 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 15 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 15 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 23 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 23 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 31 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 31 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 39 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 39 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 47 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 47 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
-                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 55 + (ly * 4 + fy))
+                                    textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 55 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 

@@ -73,4 +73,20 @@ Public Class Form4Tests
             Assert.Equal({mode.lit, False}, shown.Select(Function(f) f.Any(Function(b) b <> 0)))
         Next
     End Sub
+
+    <Fact>
+    Public Sub BicolourBandsAreEightRowsEach()
+        ' A 32x16 sign (w=2 h=2) lit only on row 15, then only on row 7: bit 2 (band 1, rows
+        ' 8-15), then bit 1 (band 0, rows 0-7), in both windows.
+        Dim movie = IO.Path.Combine(IO.Path.GetTempPath(), "rows-" & Guid.NewGuid().ToString() & ".gif")
+        Dim args = "-size 32x16 -fill red ( xc:black -draw ""line 0,15 31,15"" ) ( xc:black -draw ""line 0,7 31,7"" ) -set delay 30 " & movie
+        Using convert = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("convert", args) With {.UseShellExecute = False})
+            convert.WaitForExit()
+        End Using
+        For Each window In {New With {.name = "Form4", .header = 1129}, New With {.name = "Form5", .header = 1058}}
+            Dim bytes = Form4Tests.Convert({window.name, "fil=" & movie, "colort=1", "w=2", "h=2", "speed=0", "srgb=False"}, False)
+            Dim bits = Frames(bytes, window.header, 4096).Select(Function(f) String.Join(",", f.Where(Function(b) b <> 0).Distinct()))
+            Assert.Equal({"2", "1"}, bits.Where(Function(s) s <> "").Distinct())
+        Next
+    End Sub
 End Class
