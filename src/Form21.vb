@@ -54,11 +54,9 @@ Partial Public Class Form21
         Dim gSave As Graphics = Graphics.FromImage(bm)
 
 
-        Dim hDC1 As IntPtr = g.GetHdc
         gSave.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
         Dim Cloned As Bitmap = bm.Clone
-        g.ReleaseHdc(hDC1)
         g.Dispose()
         gSave.Dispose()
         Return Cloned

@@ -57,9 +57,6 @@ Public Class Form4
         ' Get the graphics from the created bitmap to capture the screen 
         Dim g As Graphics = Graphics.FromImage(bb)
 
-        ' Get the device contexts of both the graphics 
-        Dim dc1 As IntPtr = g1.GetHdc()
-
         ' Copy what the screen shows over the given control, the player above it included
         g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
@@ -67,8 +64,7 @@ Public Class Form4
         Dim bb1 As Bitmap
         bb1 = bb.Clone()
 
-        ' Relese the device contexts and dispose graphics object 
-        g1.ReleaseHdc(dc1)
+        ' Dispose graphics objects
         g1.Dispose()
         g.Dispose()
         Return bb1

@@ -31,12 +31,9 @@ Public Class Form40
         Dim gsrc As Graphics = src.CreateGraphics()
         Dim b As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
         Dim g As Graphics = Graphics.FromImage(b)
-        Dim hsdc As IntPtr = gsrc.GetHdc()
         ' A straight copy of the screen pixels over src.
         g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim ret As Bitmap = b.Clone
-        ' Each GetHdc must be paired with ReleaseHdc before its Graphics is disposed.
-        gsrc.ReleaseHdc(hsdc)
         gsrc.Dispose()
         g.Dispose()
 

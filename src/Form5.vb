@@ -140,12 +140,8 @@ Public Class Form5
         Dim sourceGraphics As Graphics = src.CreateGraphics()
         Dim dest As New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         Dim destGraphics As Graphics = Graphics.FromImage(dest)
-        Dim h1 As IntPtr = sourceGraphics.GetHdc()
         destGraphics.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         copyFrame = dest.Clone()
-        ' Each HDC is released before its Graphics object is disposed; that order is required by
-        ' GDI+.
-        sourceGraphics.ReleaseHdc(h1)
         sourceGraphics.Dispose()
         destGraphics.Dispose()
     End Function

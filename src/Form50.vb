@@ -136,20 +136,17 @@ Public Class Form50
 
     End Sub
     ''' <summary>
-    ''' Reads pixels from the on-screen area of src through its window DC, so the copy holds
+    ''' Reads pixels from the on-screen area of src, so the copy holds
     ''' whatever is drawn there at that moment and not the control's Image.
     ''' </summary>
     Public Function copyFrame(ByVal src As PictureBox, ByVal rect As RectangleF) As Bitmap
         Dim srcGr As Graphics = src.CreateGraphics()
         Dim destBmp As Bitmap = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
         Dim destGr As Graphics = Graphics.FromImage(destBmp)
-        Dim srcHdc As IntPtr
-        srcHdc = srcGr.GetHdc
         ' A copy of the screen pixels over src. Only the selected width and height are copied, into the top-left
         ' corner of the aniw x anih bitmap.
         destGr.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim output As Bitmap = CType(destBmp.Clone, Bitmap)
-        srcGr.ReleaseHdc(srcHdc)
         srcGr.Dispose()
         destGr.Dispose()
         Return output
