@@ -113,10 +113,11 @@ Partial Class Form11
         'PictureBox7
         '
         Me.PictureBox7.BackColor = System.Drawing.Color.Black
+        Me.PictureBox7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox7.Cursor = System.Windows.Forms.Cursors.Hand
         Me.PictureBox7.Location = New System.Drawing.Point(7, 14)
         Me.PictureBox7.Name = "PictureBox7"
-        Me.PictureBox7.Size = New System.Drawing.Size(192, 24)
+        Me.PictureBox7.Size = New System.Drawing.Size(194, 26)
         Me.PictureBox7.TabIndex = 41
         Me.PictureBox7.TabStop = False
         '
@@ -172,8 +173,6 @@ Partial Class Form11
         '
         'Form11
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.ControlLight
         Me.ClientSize = New System.Drawing.Size(1065, 600)
         Me.Controls.Add(Me.PictureBox2)

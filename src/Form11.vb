@@ -67,7 +67,7 @@ Public Class Form11
 
     ''' <summary>
     ''' Builds the 192 x 24 palette strip for the colour mode in colort. The strip is the same size
-    ''' as PictureBox7, so click positions map one-to-one onto strip pixels.
+    ''' as PictureBox7's client area, so click positions map one-to-one onto strip pixels.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 

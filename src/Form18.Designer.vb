@@ -245,9 +245,10 @@ Partial Class Form18
         '
         'PictureBox5
         '
+        Me.PictureBox5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.PictureBox5.Location = New System.Drawing.Point(8, 20)
         Me.PictureBox5.Name = "PictureBox5"
-        Me.PictureBox5.Size = New System.Drawing.Size(192, 24)
+        Me.PictureBox5.Size = New System.Drawing.Size(194, 26)
         Me.PictureBox5.TabStop = False
         '
         'ProgressBar1
@@ -1051,8 +1052,6 @@ Partial Class Form18
         '
         'Form18
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1040, 740)
         Me.Controls.Add(Me.GroupBox10)
         Me.Controls.Add(Me.Panel1)

@@ -21,6 +21,7 @@ Public Class Form11Tests
             Using editor = DirectCast(Program.Start({"Form11", "colort=2", "ch=False", "borx=4", "bory=2"}), Form11)
                 editor.Show()
                 Assert.True(Ui.Pump(Function() editor.PictureBox7.Image IsNot Nothing))
+                Assert.Equal(editor.PictureBox7.Image.Size, editor.PictureBox7.ClientSize)
                 editor.NumericUpDown1.Value = 6
                 editor.NumericUpDown2.Value = 3
                 Assert.True(Ui.Pump(Function() editor.PictureBox1.Width = 96 AndAlso editor.PictureBox1.Height = 48 AndAlso Not editor.Timer2.Enabled))

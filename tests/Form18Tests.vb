@@ -190,6 +190,7 @@ Public Class Form18Tests
         ' Mode 2 without ch shows eight 24-pixel blocks: black, red, lime, blue, ...
         Run("Wave",
             Sub(window)
+                Assert.Equal(window.PictureBox5.Image.Size, window.PictureBox5.ClientSize)
                 Dim press = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 press.Invoke(window.PictureBox5, {New MouseEventArgs(MouseButtons.Left, 1, 60, 10, 0)})
                 Assert.Equal(Color.Lime.ToArgb(), window.ColorDialog1.Color.ToArgb())
