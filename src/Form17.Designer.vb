@@ -61,6 +61,7 @@ Partial Class Form17
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer4 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer6 = New System.Windows.Forms.Timer(Me.components)
+        Me.Timer7 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer8 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer10 = New System.Windows.Forms.Timer(Me.components)
         Me.Timer11 = New System.Windows.Forms.Timer(Me.components)
@@ -322,10 +323,12 @@ Partial Class Form17
         '
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1})
         '
-        'Timer1 plays the frames every 20 ms; Timer11 starts the effect 100 ms after a change.
+        'Timer1 plays the frames every 20 ms; Timer11 starts the effect 100 ms after a change;
+        'Timer7 ends edit mode once the window is open.
         '
         Me.Timer1.Interval = 20
         Me.Timer11.Interval = 100
+        Me.Timer7.Enabled = True
         '
         'Form17
         '

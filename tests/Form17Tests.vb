@@ -81,6 +81,24 @@ Public Class Form17Tests
         Played()
         Assert.Contains(Color.FromArgb(255, 255, 0), Pixels(editor.rr(2)))
     End Sub
+
+    <Fact>
+    Public Sub AnItemOpenedThroughVrebPlaysAtItsPlaceAndTakesChanges()
+        ' As the main window opens an item it holds: the text's bounds and place, in edit mode.
+        editor = DirectCast(Program.Start({"Form17", "aniw=128", "anih=32", "colort=0", "ch=True", "srgb=False", "color1=Red"}), Form17)
+        editor.vreb(128, -60, 40, -40, 4, -4, 1, True)
+        editor.TextBox8.Text = "I"
+        editor.Show()
+        Played()
+        Dim columns = Function() Enumerable.Range(0, 128).Where(Function(x) Enumerable.Range(0, 32).Any(Function(y) editor.rr(2).GetPixel(x, y).R > 100)).ToList()
+        ' Opened from the start, the text would begin near the middle (righp 44).
+        Dim one = columns()
+        Assert.InRange(one.First(), 4, 8)
+        editor.TextBox8.Text = "II"
+        Played()
+        Assert.True(columns().Last() > one.Last())
+    End Sub
+
     <Fact>
     Public Sub EveryListedEffectStopsWithinTheFrameStore()
         Open(32, 16)
