@@ -84,7 +84,7 @@ Public Class Form4Tests
             convert.WaitForExit()
         End Using
         For Each window In {New With {.name = "Form4", .header = 1129}, New With {.name = "Form5", .header = 1058}}
-            Dim bytes = Form4Tests.Convert({window.name, "fil=" & movie, "colort=1", "w=2", "h=2", "speed=0", "srgb=False"}, False)
+            Dim bytes = Convert({window.name, "fil=" & movie, "colort=1", "w=2", "h=2", "speed=0", "srgb=False"}, False)
             Dim bits = Frames(bytes, window.header, 4096).Select(Function(f) String.Join(",", f.Where(Function(b) b <> 0).Distinct()))
             Assert.Equal({"2", "1"}, bits.Where(Function(s) s <> "").Distinct())
         Next
