@@ -16,14 +16,17 @@ Module Ui
 
     ''' <summary>
     ''' Answers the next file dialog that opens: types path into its file name box and presses its
-    ''' OK button, or presses Cancel when path is Nothing.
+    ''' OK button, or presses Cancel when path is Nothing. It answers on a tick after the one that
+    ''' first saw the dialog shown, so the dialog is up and closes through its own loop.
     ''' </summary>
     Sub AnswerFileDialog(ByVal path As String)
         Dim watch As New Timer With {.Interval = 50}
+        Dim seen As Form = Nothing
         AddHandler watch.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms
-                    If f.Modal Then
+                    If f.Modal AndAlso f.Visible Then
+                        If seen IsNot f Then seen = f : Return
                         watch.Dispose()
                         Dim all = Controls(f).ToList()
                         If path IsNot Nothing Then all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
