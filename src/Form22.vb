@@ -51,18 +51,20 @@ Public Class Form22
             filudp.Read(bufpi0, 0, 1024)
 
             ' Timer ticks run on the UI thread, so the first Timer2 tick only comes after this
-            ' handler returns and the size below is already set.
+            ' handler returns and the size below is already set. Timer1 stops, so the header size
+            ' stays.
+            Timer1.Enabled = False
             Timer2.Enabled = True
-            PictureBox1.Location = New Point(388 - (PictureBox1.Width = bufpi0(8) + (bufpi0(9) * 256)) / 2, 20)
+            PictureBox1.Location = New Point(388 - (bufpi0(8) + (bufpi0(9) * 256)) / 2, 20)
             PictureBox1.Height = bufpi0(4)
             PictureBox1.Width = bufpi0(8) + (bufpi0(9) * 256)
         End If
     End Sub
 
     ''' <summary>
-    ''' Timer1 runs from Load and resets the preview to the saved aniw/anih on every tick, centred
-    ''' on x = 388; e.g. aniw 128 gives x = 324. Timer2 sizes its bitmaps from PictureBox1, so
-    ''' whichever timer set the size last decides the frame size.
+    ''' Timer1 runs from Load until a file is opened and sets the preview to the saved aniw/anih,
+    ''' centred on x = 388; e.g. aniw 128 gives x = 324. Timer2 sizes its bitmaps from PictureBox1,
+    ''' so an opened file's frames take the size from its header.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         PictureBox1.Location = New Point(388 - (Settings1.Default.aniw / 2), 20)
@@ -76,11 +78,15 @@ Public Class Form22
         Dim ymul As Integer
         Dim pass As Integer
 
-        ' Each tick reads the next 90112-byte block from the current stream position.
-        filudp.Read(bufpi0, 0, 90112)
+        ' Each tick reads the next 90112-byte block from the current stream position; at the end of
+        ' the file the last frame stays shown.
+        If filudp.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
 
+        ' The bitmaps of the last tick are let go as they are replaced; the one shown is a copy.
+        test.Dispose()
         test = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
+        mybmp3.Dispose()
         mybmp3 = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim a = mybmp3.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim ba = test.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
@@ -97,6 +103,8 @@ Public Class Form22
         Dim momarmeh(monB - 1) As Byte
 
         System.Runtime.InteropServices.Marshal.Copy(pta, momarmeh, 0, monB)
+        mybmp3.UnlockBits(a)
+        mybmp3.Dispose()
 
 
         mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
@@ -104,6 +112,7 @@ Public Class Form22
         mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         ' From here mybmp refers to test, so the height checks below use the preview height.
+        mybmp.Dispose()
         mybmp = test
 
         Dim bufr(8192) As Short
@@ -251,13 +260,18 @@ Public Class Form22
         For cols = 0 To (momarmeh.Length - 1) Step 3
         Next
 
-        ' This copies monB bytes from the start of bufpi0 into test, so monB must stay within
-        ' bufpi0's 90113 bytes; e.g. 320 * 64 * 3 = 61440 fits.
-        System.Runtime.InteropServices.Marshal.Copy(bufpi0, 0, ptbay, monB)
+        ' Each row of width * 3 bytes from the start of bufpi0 goes to its own line of test, whose
+        ' lines are Stride bytes apart. Rows past the 90112 bytes of a block stay black; e.g.
+        ' 512 * 64 needs 98304 bytes, so rows 58 to 63 stay black.
+        For row As Integer = 0 To Math.Min(test.Height, 90112 \ (test.Width * 3)) - 1
+            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * test.Width * 3, ptbay + row * ba.Stride, test.Width * 3)
+        Next
 
         test.UnlockBits(ba)
         ' A copy is shown: Mono's libgdiplus draws a 24-bit bitmap written through LockBits blank.
+        Dim shown As Image = PictureBox1.Image
         PictureBox1.Image = New Bitmap(test)
+        If shown IsNot Nothing Then shown.Dispose()
 
     End Sub
 
