@@ -78,8 +78,10 @@ Public Class Form11
             majolx = 16
             majoly = 8
         End If
-        ' The selected colour restarts from color1 each time the grid is rebuilt.
+        ' The selected colour, and the swatch that shows it, restart from color1 each time the grid
+        ' is rebuilt.
         ColorDialog1.Color = Settings1.Default.color1
+        PictureBox2.BackColor = ColorDialog1.Color
         r = Settings1.Default.color1.R
         g = Settings1.Default.color1.G
         b = Settings1.Default.color1.B

@@ -30,6 +30,10 @@ Public Class Form11Tests
                 editor.Button1.PerformClick()
                 editor.Button1.PerformClick()
                 Assert.Equal("border/2.bmp", editor.ToolStripStatusLabel1.Text)
+                ' A new size restarts the picked colour, and its swatch, from color1.
+                editor.NumericUpDown1.Value = 5
+                Assert.True(Ui.Pump(Function() editor.PictureBox1.Width = 80 AndAlso Not editor.Timer2.Enabled))
+                Assert.Equal(Color.Red.ToArgb(), editor.PictureBox2.BackColor.ToArgb())
             End Using
             Using saved As New Bitmap(IO.Path.Combine(work, "border", "1.bmp"))
                 Assert.Equal(New Size(6, 3), saved.Size)
