@@ -17,8 +17,8 @@ Public Class Form4
     Private nfil As Int16 = 1
     Dim textbox3 As String
     ''' <summary>
-    ''' Opened by Button1_Click and held across ticks. It is closed only when the converting tick
-    ''' passes the last frame.
+    ''' Opened by Button1_Click and held across ticks. It is closed when the converting tick passes
+    ''' the last frame or fails on one, or else when the form closes.
     ''' </summary>
     Dim filr As System.IO.FileStream
     Dim cc As Integer
@@ -64,9 +64,10 @@ Public Class Form4
         Dim bb1 As Bitmap
         bb1 = bb.Clone()
 
-        ' Dispose graphics objects
+        ' Dispose graphics objects and the capture bitmap, now cloned
         g1.Dispose()
         g.Dispose()
+        bb.Dispose()
         Return bb1
 
     End Function
@@ -76,8 +77,9 @@ Public Class Form4
     Handles Me.FormClosed
 
         ' Stops the movie when the form closes, before the ActiveX control goes away with the
-        ' form.
+        ' form. A conversion still running keeps the frames written so far.
         AxShockwaveFlash2.StopPlay()
+        If filr IsNot Nothing Then filr.Close()
     End Sub
     Private Sub Form4_FormClosing(ByVal sender As Object, _
    ByVal e As System.Windows.Forms.FormClosingEventArgs) _
@@ -89,8 +91,8 @@ Public Class Form4
 
     Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
-        ' Timer1 has no Interval set in the designer, so it ticks at the default 100 ms. Its
-        ' handler sizes the controls and loads the movie.
+        ' Timer1 has no Interval set in the designer, so it ticks once after the default 100 ms. Its
+        ' handler sizes the controls, loads the movie and disables the timer.
         Timer1.Enabled = True
 
     End Sub
@@ -114,7 +116,8 @@ Public Class Form4
 
     ''' <summary>
     ''' Module size per colort: 0 gives 32x16, 1 and 2 give 16x8, and 3 gives 16x12, since the
-    ''' second If overrides the Else branch.
+    ''' second If overrides the Else branch. Runs once, so the movie is not loaded again while it
+    ''' plays or is converted.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If Settings1.Default.colort = 0 Then
@@ -147,6 +150,7 @@ Public Class Form4
 
         ' Layer 0 is the main movie layer, so this replaces whatever was loaded there before.
         Me.AxShockwaveFlash2.LoadMovie(0, Settings1.Default.fil)
+        Timer1.Enabled = False
     End Sub
 
 
@@ -564,8 +568,8 @@ Public Class Form4
                 ' i is shared by all three ticks and must be reset before each start.
                 i = 0
                 ProgressBar1.Visible = True
-                ' The buttons are not enabled again. Timer3 closes the form after the last frame,
-                ' so filr cannot be replaced while a timer still writes to it.
+                ' The buttons are not enabled again. Timer3 closes the form after the last frame
+                ' or a failed one, so filr cannot be replaced while a timer still writes to it.
                 Button1.Enabled = False
                 Button2.Enabled = False
 
@@ -1408,8 +1412,8 @@ Public Class Form4
     ''' overlapping it.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        ' The empty Catch ends the tick on any exception. i has already advanced by then, so a
-        ' frame that throws is left out of the file, and the next tick moves on to the next frame.
+        ' The Catch ends the conversion on any exception and shows it, as the frame that threw
+        ' is missing from the file.
         Try
             If i < AxShockwaveFlash2.TotalFrames Then
                 ' Value is set before i advances, so it runs 0 to TotalFrames - 1 and stays within
@@ -1820,8 +1824,7 @@ Public Class Form4
                     ' Right-aligns the width*16 used entries at the end of each 4096-byte plane.
                     ' For a 128-pixel capture, entries 0-2047 move to 2048-4095. The leading
                     ' entries are not written here. A capture wider than 256 pixels makes the
-                    ' start index negative, and the tick ends in the Catch without writing that
-                    ' frame.
+                    ' start index negative, and the conversion ends in the Catch.
                     For jj = 0 To 10
 
                         For lx = 0 To CInt(mybmp.Size.Width) * 16 - 1
@@ -1895,14 +1898,19 @@ Public Class Form4
 
             End If
         Catch ex As Exception
+            ' The timer stops before the message, which would otherwise let more ticks run.
+            Timer2.Enabled = False
+            filr.Close()
+            MessageBox.Show(ex.Message)
+            Timer3.Enabled = True
         End Try
 
 
     End Sub
 
     ''' <summary>
-    ''' Closes the form once a conversion has ended. Timer3 is enabled only in the final branch of a
-    ''' converting tick, with the 500 ms interval set in the designer.
+    ''' Closes the form once a conversion has ended. Timer3 is enabled only in the final branch or
+    ''' the Catch of a converting tick, with the 500 ms interval set in the designer.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
 
@@ -2359,7 +2367,7 @@ Public Class Form4
 
                         ' Each column uses 32 entries, so width*32 entries are right-aligned. A
                         ' 64-pixel capture fills 2048-4095. Captures wider than 128 pixels make
-                        ' the start index negative, and the tick ends in the Catch.
+                        ' the start index negative, and the conversion ends in the Catch.
                         For lx = 0 To CInt(mybmp.Size.Width * 2 * 16) - 1
                             comp1(lx + CInt(4096 - CInt(mybmp.Size.Width * 2 * 16)), jj) = comp(lx, jj)
                         Next
@@ -2427,6 +2435,11 @@ Public Class Form4
             End If
 
         Catch ex As Exception
+            ' As in Timer2_Tick, a frame that fails ends the conversion with the error shown.
+            Timer4.Enabled = False
+            filr.Close()
+            MessageBox.Show(ex.Message)
+            Timer3.Enabled = True
         End Try
 
     End Sub
@@ -2590,7 +2603,7 @@ Public Class Form4
 
                 ' Right-aligns width*16 entries at the end of the 4096-byte frame. A 128-pixel
                 ' capture fills 2048-4095. A capture wider than 256 pixels makes the index
-                ' negative, and the tick ends in the Catch.
+                ' negative, and the conversion ends in the Catch.
                 For lx = 0 To CInt(mybmp.Size.Width * 16) - 1
                     tak1(lx + CInt(4096 - CInt(mybmp.Size.Width * 16))) = tak(lx)
                 Next
@@ -2618,6 +2631,11 @@ Public Class Form4
             End If
 
         Catch ex As Exception
+            ' As in Timer2_Tick, a frame that fails ends the conversion with the error shown.
+            Timer16.Enabled = False
+            filr.Close()
+            MessageBox.Show(ex.Message)
+            Timer3.Enabled = True
         End Try
     End Sub
 

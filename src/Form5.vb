@@ -112,9 +112,9 @@ Public Class Form5
         AxWindowsMediaPlayer1.close()
     End Sub
     Private Sub Form5_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is refused while Timer12, Timer13 or Timer14 is enabled. Every path that closes
-        ' the form has to disable its frame timer before calling Me.Close.
-        If Timer12.Enabled = True Or Timer13.Enabled = True Or Timer14.Enabled = True Then
+        ' Closing is refused while Timer12, Timer13, Timer14 or Timer16 is enabled. Every path that
+        ' closes the form has to disable its frame timer before calling Me.Close.
+        If Timer12.Enabled = True Or Timer13.Enabled = True Or Timer14.Enabled = True Or Timer16.Enabled = True Then
             e.Cancel = True
         Else
             AxWindowsMediaPlayer1.close()
@@ -144,6 +144,7 @@ Public Class Form5
         copyFrame = dest.Clone()
         sourceGraphics.Dispose()
         destGraphics.Dispose()
+        dest.Dispose()
     End Function
 
     ''' <summary>

@@ -89,4 +89,38 @@ Public Class Form4Tests
             Assert.Equal({"2", "1"}, bits.Where(Function(s) s <> "").Distinct())
         Next
     End Sub
+
+    <Fact>
+    Public Sub AFrameThatFailsEndsTheConversionWithItsError()
+        ' Captures wider than a mode's columns (256 for colort 0 and 1, 128 for 2) cannot be written.
+        Dim movie = Form4Tests.Movie(10, "red", "black")
+        For Each mode In {New With {.colort = 0, .w = 9}, New With {.colort = 1, .w = 17}, New With {.colort = 2, .w = 9}}
+            Dim shown = 0
+            Dim watch As New Timer With {.Interval = 50}
+            AddHandler watch.Tick, Sub()
+                                       For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                           shown += 1
+                                           box.Close()
+                                       Next
+                                   End Sub
+            watch.Start()
+            Convert({"Form4", "fil=" & movie, "colort=" & mode.colort, "w=" & mode.w, "h=1", "srgb=False"}, False)
+            watch.Dispose()
+            Assert.Equal(1, shown)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheMovieIsLoadedOnceAndConvertedWhole()
+        ' The movie file goes away while its 40 frames are converted.
+        Dim movie = Form4Tests.Movie(10, Enumerable.Repeat("red", 40).ToArray())
+        Dim remove As New Timer With {.Interval = 1000}
+        AddHandler remove.Tick, Sub()
+                                    remove.Dispose()
+                                    IO.File.Delete(movie)
+                                End Sub
+        remove.Start()
+        Dim bytes = Convert({"Form4", "fil=" & movie, "colort=0", "w=2", "h=1", "srgb=False"}, False)
+        Assert.Equal(40, Frames(bytes, 1129, 4096).Length)
+    End Sub
 End Class
