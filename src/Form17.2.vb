@@ -102,13 +102,14 @@ Partial Public Class Form17
         ' CInt rounds to the nearest even number, so a width of 10.5 becomes 10 and 11.5 becomes
         ' 12. Pixels outside the destination bitmap are clipped.
         BitBlt(hdc2, 0, 0, CInt(rect.Width), CInt(rect.Height), hdc, CInt(rect.X), CInt(rect.Y), CopyPixelOperation.SourceCopy)
-        copyFrame = bmp.Clone
         ' Each HDC must be released before its Graphics is disposed. While an HDC is held, that
-        ' Graphics cannot be drawn on.
+        ' Graphics cannot be drawn on, and the copied pixels reach bmp only when hdc2 is released.
         g.ReleaseHdc(hdc)
         gg.ReleaseHdc(hdc2)
         g.Dispose()
         gg.Dispose()
+        copyFrame = bmp.Clone
+        bmp.Dispose()
 
     End Function
 
@@ -130,6 +131,7 @@ Partial Public Class Form17
                     ' The path is relative, so it resolves against the current working directory.
                     ' A missing file throws. The loaded bitmap keeps the file locked while fbmpw
                     ' holds it.
+                    fbmpw.Dispose()
                     fbmpw = New Bitmap("border/" + ComboBox5.Text + ".bmp")
                     ' fbw and fbh are Byte, so a border image wider or taller than 255 pixels
                     ' throws an OverflowException here.

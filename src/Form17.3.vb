@@ -181,6 +181,7 @@ Partial Public Class Form17
                             ' Files are animation/<choice>/<n>.bmp relative to the working
                             ' directory, numbered without leading zeros.
                             If File.Exists("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp") Then
+                                anibmpw.Dispose()
                                 Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
                                 ' Frames larger than 512 by 128 are not drawn but still end the
                                 ' call, so the sequence moves on.
@@ -196,13 +197,15 @@ Partial Public Class Form17
                                         g.ScaleTransform(scaleX, scaleY)
                                         g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
                                         g.DrawImage(anibmpw, 0, 0, anibmpw.Width, anibmpw.Height)
+                                        g.Dispose()
                                     End If
                                 End If
                                 Exit Do
                             End If
                             ' A missing file restarts the sequence: anico reaches 1 again after
-                            ' ComboBox12 more passes. Once the mode checks pass, the loop ends
-                            ' only when a numbered file exists.
+                            ' ComboBox12 more passes. A missing first file leaves nothing to
+                            ' restart, so the call ends with nothing drawn.
+                            If anico = 1 Then Exit Do
                             anico = 0
                             Continue Do
                         End If
@@ -242,7 +245,7 @@ Partial Public Class Form17
                     ' that padding equals Width Mod 4, so p covers the whole locked buffer. For
                     ' example, width 10 gives 30 pixel bytes plus 2 padding, a stride of 32.
                     p = mybmp3.Width * mybmp3.Height * 3
-                    p += mybmp3.Width Mod 4 * mybmp3.Height
+                    p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
                     Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)
@@ -335,7 +338,7 @@ Partial Public Class Form17
                     Dim scan0 As IntPtr = bmData.Scan0
                     Dim p As Integer
                     p = mybmp3.Width * mybmp3.Height * 3
-                    p += mybmp3.Width Mod 4 * mybmp3.Height
+                    p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
                     Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)

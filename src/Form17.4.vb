@@ -752,6 +752,8 @@ Partial Public Class Form17
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _
                          btext, 0, 0)
                     End If
+                    c.Dispose()
+                    e.Dispose()
                 End If
                 ' mybmp2 is a blank target for the strip and comb effects, which copy from mybmp
                 ' into it and then make it the current frame.
@@ -1500,10 +1502,11 @@ Partial Public Class Form17
                 End If
 
                 ' Every pass stores its frame here, up to index 9998, and once cr reaches 9999
-                ' stopc is called instead. This also runs after the rotating entry, rotating exit
-                ' and fall, where mybmp is their last built frame, so that frame is stored a
-                ' second time.
-                If cr < 9999 Then
+                ' stopc is called instead. A pass that has called stopc, as the rotating entry,
+                ' rotating exit and fall always do, stores nothing, so rr(1) keeps its finished
+                ' frame. Nor is the whole text stored ahead of the entries below that reveal it.
+                If Not ra Or ComboBox1.Text Like "ورود از*" Then
+                ElseIf cr < 9999 Then
                     rr(cr) = mybmp
                     cr = cr + 1
                 Else
@@ -2189,7 +2192,9 @@ Partial Public Class Form17
                     stopc()
                 End If
 
-                If ComboBox1.Text = "ورود از راست" Then
+                ' The same entry's block above ends with stopc, which clears ra, so this one does
+                ' not build its frames a second time.
+                If ComboBox1.Text = "ورود از راست" And ra Then
                     Dim rty As Int16 = 0
                     For j As Int16 = 0 To Settings1.Default.aniw - 1
                         mybmp4 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
@@ -2237,7 +2242,7 @@ Partial Public Class Form17
 
 
                 If ComboBox1.Text = "1" Then
-                    mybmp4 = mybmp.Clone(New Rectangle(0, 0, 256, 128), Imaging.PixelFormat.Format24bppRgb)
+                    mybmp4 = mybmp.Clone(New Rectangle(0, 0, mybmp.Width, mybmp.Height), Imaging.PixelFormat.Format24bppRgb)
                     Dim rty As Int16 = 0
                     For j As Int16 = 0 To Settings1.Default.aniw - 1
                         mybmp4 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)

@@ -85,6 +85,7 @@ Partial Public Class Form17
                                 ' over the background.
                                 Marshal.Copy(B2, 0, Iptr, res)
                                 mybmp3.UnlockBits(BmpDat2)
+                                mybmp2.UnlockBits(BmpDat)
                                 rr(cr) = mybmp3
                             Next
                             Timer1.Enabled = True

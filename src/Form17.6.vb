@@ -323,6 +323,7 @@ Partial Public Class Form17
     ''' </summary>
     Private Sub PictureBox5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseDown
         Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
+        bm.Dispose()
         bm = PictureBox5.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
@@ -335,6 +336,7 @@ Partial Public Class Form17
     End Sub
     Private Sub PictureBox6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseDown
         Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
+        bm.Dispose()
         bm = PictureBox6.Image
 
         Dim c As Color
@@ -347,6 +349,7 @@ Partial Public Class Form17
     End Sub
     Private Sub PictureBox7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox7.MouseDown
         Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
+        bm.Dispose()
         bm = PictureBox7.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
@@ -421,10 +424,6 @@ Partial Public Class Form17
         Timer11.Enabled = False
         efc = True
         enef = False
-        If ComboBox1.Text = "افتادن" Then
-            up = hu
-            righ = righp
-        End If
         rahnema = 1
         ' CheckBox5 gives Down10 = 0 and CheckBox2 gives -40. If neither is checked, Down10 keeps
         ' its earlier value.
@@ -444,6 +443,10 @@ Partial Public Class Form17
         mud = upp
         sizy = NumericUpDown26.Value
         sizx = NumericUpDown8.Value
+        If ComboBox1.Text = "افتادن" Then
+            up = hu
+            righ = righp
+        End If
         If ComboBox1.SelectedItem = "چپ به راست" Then
             up = upp
             righ = hl
@@ -631,7 +634,7 @@ Partial Public Class Form17
     ''' the box that just changed is checked.
     ''' </summary>
     Private Sub CheckBox5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
-        CheckBox2.Checked = False
+        If CheckBox5.Checked Then CheckBox2.Checked = False
         If CheckBox5.Checked Then
             GroupBox3.Enabled = True
         Else
@@ -640,7 +643,7 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        CheckBox5.Checked = False
+        If CheckBox2.Checked Then CheckBox5.Checked = False
         Timer4.Enabled = True
         If CheckBox2.Checked Then
             GroupBox3.Enabled = True

@@ -28,8 +28,8 @@ Public Class Form17Tests
         End Using
     End Sub
 
-    Private Sub Open(ByVal aniw As Integer, ByVal anih As Integer)
-        editor = DirectCast(Program.Start({"Form17", "aniw=" & aniw, "anih=" & anih, "colort=0", "ch=True", "srgb=False", "color1=Red"}), Form17)
+    Private Sub Open(ByVal aniw As Integer, ByVal anih As Integer, Optional ByVal colort As Integer = 0)
+        editor = DirectCast(Program.Start({"Form17", "aniw=" & aniw, "anih=" & anih, "colort=" & colort, "ch=True", "srgb=False", "color1=Red"}), Form17)
         editor.Show()
         Assert.True(Ui.Pump(Function() Not editor.Timer15.Enabled AndAlso Not editor.Timer8.Enabled AndAlso editor.Timer1.Enabled))
     End Sub
@@ -47,6 +47,12 @@ Public Class Form17Tests
 
     Private Shared Function Pixels(ByVal frame As Bitmap) As IEnumerable(Of Color)
         Return From x In Enumerable.Range(0, frame.Width) From y In Enumerable.Range(0, frame.Height) Select frame.GetPixel(x, y)
+    End Function
+
+    ''' <summary>The frames of the last run as stopc finished them, rr(1) to rr(endr - 1).</summary>
+    Private Function Frames() As List(Of Bitmap)
+        Dim endr = CInt(GetType(Form17).GetField("endr", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(editor))
+        Return editor.rr.Skip(1).Take(endr - 1).ToList()
     End Function
 
     <Fact>
@@ -68,7 +74,8 @@ Public Class Form17Tests
         editor.Button3.PerformClick()
         Played()
 
-        ' rr(1) is stored again after stopc; rr(2) is a finished frame.
+        ' The first frame is finished as the others are.
+        Assert.Equal(Color.FromArgb(164, 0, 0), editor.rr(1).GetPixel(0, 0))
         Dim frame = Pixels(editor.rr(2)).ToList()
         Assert.Equal(Color.FromArgb(164, 0, 0), editor.rr(2).GetPixel(0, 0))
         Assert.Equal(Color.FromArgb(164, 0, 0), editor.rr(2).GetPixel(127, 31))
@@ -141,6 +148,60 @@ Public Class Form17Tests
         Assert.Equal(Color.FromArgb(1, 1, 1), outlined.GetPixel(x0 - 1, y))
         Assert.Equal(Color.FromArgb(1, 1, 1), outlined.GetPixel(x0 - 2, y))
         Assert.Equal(Color.FromArgb(0, 0, 0), outlined.GetPixel(x0 - 3, y))
+    End Sub
+
+    <Theory>
+    <InlineData(0)>
+    <InlineData(2)>
+    Public Sub OutlineTakesAWidthThatIsNoMultipleOfFour(ByVal colort As Integer)
+        Open(66, 16, colort)
+        editor.TextBox8.Text = "I"
+        editor.NumericUpDown1.Value = 1
+        Played()
+        Dim x0 = Enumerable.Range(0, 66).First(Function(x) editor.rr(2).GetPixel(x, 8).R > 5)
+        Assert.Equal(Color.FromArgb(1, 1, 1), editor.rr(2).GetPixel(x0 - 1, 8))
+    End Sub
+
+    <Fact>
+    Public Sub EntriesStartFromAnEmptySign()
+        Open(32, 16)
+        editor.TextBox8.Text = "I"
+        Dim run = Function(entry As String)
+                      editor.ComboBox1.SelectedItem = entry
+                      Played()
+                      Return Frames()
+                  End Function
+        Dim blank = Function(f As Bitmap) Pixels(f).All(Function(c) c.R = 0)
+        ' A reveal shows one more row or column a frame, then holds the text for NumericUpDown4 * 20 frames.
+        Dim rows = run("ورود ازپایین")
+        Assert.True(blank(rows(0)))
+        Assert.Equal(16 + 20, rows.Count)
+        Dim columns = run("ورود از راست")
+        Assert.True(blank(columns(0)))
+        Assert.Equal(32 + 20, columns.Count)
+        ' The fall starts above the sign and comes down onto it; its last frame is drawn back above.
+        Dim fall = run("افتادن")
+        Assert.True(blank(fall(0)))
+        Assert.False(blank(fall(fall.Count - 2)))
+    End Sub
+
+    <Fact>
+    Public Sub AnAnimationFolderWithoutFramesLeavesTheEditorWorking()
+        IO.Directory.CreateDirectory("animation/none")
+        Open(64, 16)
+        ' Should the editor wait for a frame that is not there, one is put there later, too late.
+        Dim late = IO.Path.Combine(work, "late.bmp")
+        Picture(late, 16, 8, Function(x, y) Color.Blue)
+        Dim cancel As New Threading.CancellationTokenSource()
+        Threading.Tasks.Task.Delay(8000, cancel.Token).ContinueWith(Sub(t) IO.File.Move(late, IO.Path.Combine(work, "animation/none/1.bmp")), Threading.Tasks.TaskContinuationOptions.OnlyOnRanToCompletion)
+        editor.TextBox8.Text = "I"
+        editor.RadioButton6.Checked = True
+        editor.ComboBox11.SelectedItem = "none"
+        Played()
+        Assert.True(Ui.Pump(Function() Not editor.bakpros))
+        cancel.Cancel()
+        Assert.True(IO.File.Exists(late))
+        Assert.Contains(Pixels(editor.rr(2)), Function(c) c.R > 100)
     End Sub
 
     <Fact>
