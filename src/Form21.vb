@@ -57,6 +57,7 @@ Partial Public Class Form21
         gSave.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
         Dim Cloned As Bitmap = bm.Clone
+        bm.Dispose()
         g.Dispose()
         gSave.Dispose()
         Return Cloned
@@ -183,8 +184,8 @@ Partial Public Class Form21
         Try
 
             ' i is advanced before anything can throw. A frame lost to the swallowed exception
-            ' still leaves a gap in the file numbers and still counts in the total written to the
-            ' summary.
+            ' is taken back in the Catch, so it leaves no gap in the file numbers and no count in
+            ' the total written to the summary.
             i = i + 1
             Me.Text = CStr(i)
             Dim widthr, heightr As Short
@@ -199,13 +200,16 @@ Partial Public Class Form21
             If widthr < 1 Then widthr = 1
             If heightr < 1 Then heightr = 1
 
+            Me.mybmp.Dispose()
             Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
             Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Me.mybmp1.Dispose()
             Me.mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             copw = widthr
             coph = heightr
 
+            Me.mybmp.Dispose()
             Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
             Dim g As Graphics
 
@@ -222,6 +226,7 @@ Partial Public Class Form21
             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
 
             g.DrawImage(mybmp, 0, 0)
+            g.Dispose()
 
 
             Dim rect As System.Drawing.Rectangle
@@ -289,10 +294,12 @@ Partial Public Class Form21
             mybmp3.UnlockBits(bmpData)
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch er As Exception
-
+            ' The lost frame is not counted. At the Short's limit the increment itself failed, and
+            ' i stays.
+            If i < Short.MaxValue Then i = i - 1
 
         End Try
     End Sub
@@ -317,14 +324,17 @@ Partial Public Class Form21
             If widthr < 1 Then widthr = 1
             If heightr < 1 Then heightr = 1
 
+            Me.mybmp.Dispose()
             Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
 
             Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Me.mybmp1.Dispose()
             Me.mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             copw = widthr
             coph = heightr
 
+            Me.mybmp.Dispose()
             Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
             Dim g As Graphics
 
@@ -338,12 +348,14 @@ Partial Public Class Form21
             g.ScaleTransform(scx, scy)
             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
             g.DrawImage(mybmp, 0, 0)
+            g.Dispose()
 
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch es As Exception
+            If i < Short.MaxValue Then i = i - 1
         End Try
     End Sub
 
@@ -433,11 +445,13 @@ Partial Public Class Form21
 
             Me.mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
+            Me.mybmp.Dispose()
             Me.mybmp = New Bitmap(widthr, heightr, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
             copw = widthr
             coph = heightr
 
+            Me.mybmp.Dispose()
             Me.mybmp = Me.copyFrame(Me.PictureBox3, New RectangleF(0, 0, widthr, heightr))
             Dim g As Graphics
 
@@ -451,6 +465,7 @@ Partial Public Class Form21
             g.ScaleTransform(scx, scy)
             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
             g.DrawImage(mybmp, 0, 0)
+            g.Dispose()
 
             PictureBox1.Image = mybmp3
         Catch ex As Exception
@@ -486,9 +501,9 @@ Partial Public Class Form21
             End If
             Me.txm = 640 - x3
         End If
-        If (355 - y4) > 0 Then
-            If (Me.ty > (355 - y4)) Then
-                Me.ty = 355 - y4
+        If (335 - y4) > 0 Then
+            If (Me.ty > (335 - y4)) Then
+                Me.ty = 335 - y4
             End If
 
             Me.tym = 335 - y4

@@ -34,6 +34,7 @@ Public Class Form40
         ' A straight copy of the screen pixels over src.
         g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim ret As Bitmap = b.Clone
+        b.Dispose()
         gsrc.Dispose()
         g.Dispose()
 
@@ -55,14 +56,14 @@ Public Class Form40
     End Sub
 
     ''' <summary>
-    ''' TrackBar1 spans 1..aniw and starts at full width. TrackBar2 spans 1..anih and starts at 1,
-    ''' so the default capture height is anih-1.
+    ''' TrackBar1 spans 1..aniw and starts at full width. TrackBar2 spans 1..anih-1 and starts at
+    ''' 1, so the default capture height is anih-1 and the least is 1.
     ''' </summary>
     Private Sub Form4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         TrackBar1.Maximum = Settings1.Default.aniw
         TrackBar1.Value = Settings1.Default.aniw
-        TrackBar2.Maximum = Settings1.Default.anih
+        TrackBar2.Maximum = Settings1.Default.anih - 1
         TrackBar2.Value = 1
         ' The checkbox only matters when colort is 0, the only case in which Timer2 reduces the
         ' frame to one channel.
@@ -134,8 +135,8 @@ Public Class Form40
         TrackBar2.Location = New Point(x - TrackBar2.Width, y - 10)
         AxShockwaveFlash2.Location = New Point(x, y)
         PictureBox3.Location = New Point(x, y)
-        ' The capture area is TrackBar1.Value wide and anih - TrackBar2.Value high. With TrackBar2
-        ' at anih the height is 0, and the New Bitmap in Timer2 throws.
+        ' The capture area is TrackBar1.Value wide and anih - TrackBar2.Value high. TrackBar2 stops
+        ' at anih - 1, so the height is at least 1.
         PictureBox3.Height = Settings1.Default.anih - TrackBar2.Value
         PictureBox3.Width = TrackBar1.Value
         AxShockwaveFlash2.Height = Settings1.Default.anih - TrackBar2.Value
@@ -158,9 +159,13 @@ Public Class Form40
                 AxShockwaveFlash2.Refresh()
                 i += 1
                 Me.Text = i
+                mybmp.Dispose()
                 mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
+                mybmp3.Dispose()
                 mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+                mybmp1.Dispose()
                 mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+                mybmp.Dispose()
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
                 Dim g As Graphics
                 g = System.Drawing.Graphics.FromImage(mybmp3)
@@ -179,6 +184,7 @@ Public Class Form40
                 ' x=2 scales to 4 and the -4 shift brings it to 0.
                 g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(mybmp, kofx, kofy)
+                g.Dispose()
                 If (Settings1.Default.colort = 0) Then
 
                     Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
@@ -214,7 +220,7 @@ Public Class Form40
                         ' bitmap that is still locked.
                         mybmp3.UnlockBits(bmData)
                         ' The target folder must already exist, or Save throws.
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     Else
                         ' Keeps only the red byte, unweighted, and leaves blue and green zero.
                         Dim stride, rowc, num As Integer
@@ -230,11 +236,11 @@ Public Class Form40
 
                         System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                         mybmp3.UnlockBits(bmData)
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     End If
                 Else
                     ' Other colour types keep the scaled full-colour frame.
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
 
 
@@ -253,9 +259,13 @@ Public Class Form40
             i += 1
             Me.Text = i
 
+            mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
+            mybmp3.Dispose()
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            mybmp1.Dispose()
             mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            mybmp.Dispose()
             mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
             Dim g As Graphics
 
@@ -270,6 +280,7 @@ Public Class Form40
             nesf = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
             g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
             g.DrawImage(mybmp, kofx, kofy)
+            g.Dispose()
             If (Settings1.Default.colort = 0) Then
 
                 Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
@@ -296,7 +307,7 @@ Public Class Form40
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 Else
                     Dim stride, rowc, num As Integer
                     Dim hav As Integer
@@ -311,10 +322,10 @@ Public Class Form40
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
             Else
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             End If
 
 
@@ -342,8 +353,9 @@ Public Class Form40
                 i += 1
                 Me.Text = i
 
+                mybmp3.Dispose()
                 mybmp3 = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp")
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 AxShockwaveFlash2.StopPlay()
                 Timer3.Enabled = True

@@ -30,7 +30,8 @@ Public Class Form50
 
     ''' <summary>
     ''' Layout pass that runs once per change. It turns itself off at the end, and each track bar
-    ''' scroll turns it on again.
+    ''' scroll turns it on again. The clip is loaded by the first pass only, so a scroll does not
+    ''' restart it.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If Settings1.Default.colort = 0 Then
@@ -39,7 +40,7 @@ Public Class Form50
         Else
             CheckBox1.Visible = False
         End If
-        AxWindowsMediaPlayer1.URL = Settings1.Default.fil
+        If AxWindowsMediaPlayer1.URL <> Settings1.Default.fil Then AxWindowsMediaPlayer1.URL = Settings1.Default.fil
 
         Dim linel As Int16
         Dim leftl As Int16
@@ -60,8 +61,8 @@ Public Class Form50
         TrackBar2.Location = New Point(linel - TrackBar2.Width, linet - 10)
         AxWindowsMediaPlayer1.Location = New Point(linel, linet)
         PictureBox3.Location = New Point(linel, linet)
-        ' TrackBar2 has a minimum of 1, so the capture area is at most anih - 1 rows tall. At its
-        ' maximum the height is 0 and the capture ticks fail inside their Try blocks.
+        ' TrackBar2 has a minimum of 1, so the capture area is at most anih - 1 rows tall. Its
+        ' maximum is anih - 1, so the area is at least 1 row tall.
         PictureBox3.Height = Settings1.Default.anih - TrackBar2.Value
         PictureBox3.Width = TrackBar1.Value
         ' The player is 64 rows taller than the capture area. Panel1 sits directly below that area
@@ -93,7 +94,7 @@ Public Class Form50
         ' of 1.
         TrackBar1.Maximum = Settings1.Default.aniw
         TrackBar1.Value = Settings1.Default.aniw
-        TrackBar2.Maximum = Settings1.Default.anih
+        TrackBar2.Maximum = Settings1.Default.anih - 1
         TrackBar2.Value = 1
         Timer1.Enabled = True
     End Sub
@@ -147,6 +148,7 @@ Public Class Form50
         ' corner of the aniw x anih bitmap.
         destGr.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
         Dim output As Bitmap = CType(destBmp.Clone, Bitmap)
+        destBmp.Dispose()
         srcGr.Dispose()
         destGr.Dispose()
         Return output
@@ -156,15 +158,18 @@ Public Class Form50
             ' The number is raised before the capture, so the first file is 1.bmp and, after
             ' stopping, i equals the frame count written to the text file. i is a Short, so past
             ' 32767 the increment throws and every later frame is dropped. Any other failure in
-            ' this tick is also swallowed after i has been raised, which leaves a gap in the
-            ' numbering.
+            ' this tick is also swallowed after i has been raised, and the Catch lowers i again,
+            ' so the lost frame leaves no gap in the numbering and is not counted.
             i = i + 1
             Me.Text = CType(i, Integer)
+            mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
 
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            mybmp1.Dispose()
             mybmp1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
 
+            mybmp.Dispose()
             mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
 
             Dim gr As Graphics = Graphics.FromImage(mybmp3)
@@ -181,6 +186,7 @@ Public Class Form50
             Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
             gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
+            gr.Dispose()
 
             Dim myrect As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
             Dim mybmp2 As Imaging.BitmapData
@@ -224,7 +230,7 @@ Public Class Form50
                 mybmp3.UnlockBits(mybmp2)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp")
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 Dim y As Integer = 0
                 Dim x As Integer = 0
@@ -247,10 +253,11 @@ Public Class Form50
                 mybmp3.UnlockBits(mybmp2)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp")
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
             End If
         Catch ex As Exception
-
+            ' At the Short's limit the increment itself failed, and i stays.
+            If i < Short.MaxValue Then i = i - 1
         End Try
     End Sub
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
@@ -260,8 +267,10 @@ Public Class Form50
             Timer5.Enabled = False
             i = i + 1
             Me.Text = CType(i, Integer)
+            mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            mybmp.Dispose()
             mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
             Dim gr As Graphics = Graphics.FromImage(mybmp3)
 
@@ -274,11 +283,12 @@ Public Class Form50
             Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
             gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
+            gr.Dispose()
             PictureBox1.Image = mybmp3
             ' Full colour mode saves the scaled frame with all three channels kept.
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp")
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
         Catch ex As Exception
-
+            If i < Short.MaxValue Then i = i - 1
         End Try
     End Sub
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
@@ -344,8 +354,10 @@ Public Class Form50
 
     Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Try
+            mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
+            mybmp.Dispose()
             mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
             Dim gr As Graphics = Graphics.FromImage(mybmp3)
 
@@ -358,6 +370,7 @@ Public Class Form50
             Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
             gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
+            gr.Dispose()
             PictureBox1.Image = mybmp3
         Catch ex As Exception
 

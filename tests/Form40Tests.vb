@@ -42,6 +42,8 @@ Public Class Form40Tests
         Dim all As New List(Of Integer)
         For n = 1 To 3
             Using b As New Bitmap(folder & "\" & n & ".bmp")
+                ' A .bmp file holds BMP data.
+                Assert.Equal(Imaging.ImageFormat.Bmp.Guid, b.RawFormat.Guid)
                 all.Add(b.GetPixel(30, 8).ToArgb() And &HFFFFFF)
             End Using
         Next
@@ -71,6 +73,22 @@ Public Class Form40Tests
         End Using
         ' 0.3 of red 255, 0.6 of green 255 and 0.1 of blue 255 rounded.
         Assert.Equal({76 * 65536, 153 * 65536, 26 * 65536}, Frames(folder))
+    End Sub
+
+    <Fact>
+    Public Sub RecordsAtTheLowestCaptureHeight()
+        Dim folder = Prepare(0, False, 1)
+        Using window As New Form40
+            window.Show()
+            Assert.True(Pump(Function() Not window.Timer1.Enabled))
+            ' The height bar dragged to its end, and the layout pass its scroll starts.
+            window.TrackBar2.Value = window.TrackBar2.Maximum
+            window.Timer1.Enabled = True
+            Start(window)
+            Assert.True(Pump(Function() window.IsDisposed))
+        End Using
+        ' One row stretched to the board blends a little: the high bit of each channel.
+        Assert.Equal({&H800000, 0, 0}, Frames(folder).Select(Function(c) c And &H808080))
     End Sub
 
     <Fact>

@@ -12,7 +12,7 @@ Public MustInherit Class RecorderTests
     ''' Sets what the recorder reads, with a movie of red, lime and blue, each shown for ms (in frames of
     ''' the player's 100 ms), and a new base folder; returns the first frame folder's path.
     ''' </summary>
-    Private Function Prepare(ByVal colort As Byte, ByVal srgb As Boolean, ByVal ms As Integer) As String
+    Protected Function Prepare(ByVal colort As Byte, ByVal srgb As Boolean, ByVal ms As Integer) As String
         work = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(work)
         Dim gif = work & "a.gif"
@@ -43,10 +43,12 @@ Public MustInherit Class RecorderTests
     End Function
 
     ''' <summary>The colour of the middle of each numbered frame, 1 to count.</summary>
-    Private Function Middles(ByVal folder As String, ByVal count As Integer) As List(Of Color)
+    Protected Function Middles(ByVal folder As String, ByVal count As Integer) As List(Of Color)
         Dim all As New List(Of Color)
         For n = 1 To count
             Using b As New Bitmap(folder & "\" & n & ".bmp")
+                ' A .bmp file holds BMP data.
+                Assert.Equal(Imaging.ImageFormat.Bmp.Guid, b.RawFormat.Guid)
                 all.Add(b.GetPixel(30, 8))
             End Using
         Next
@@ -54,7 +56,7 @@ Public MustInherit Class RecorderTests
     End Function
 
     ''' <summary>The summary's lines: width, height, frame count.</summary>
-    Private Function Summary(ByVal folder As String) As String()
+    Protected Function Summary(ByVal folder As String) As String()
         Return File.ReadAllLines(folder & ".txt")
     End Function
 
@@ -127,4 +129,22 @@ Public Class Form50Tests
         window.Button3.PerformClick()
         Return window
     End Function
+
+    <Fact>
+    Public Sub TheHeightBarMovedToItsEndWhileRecordingNeitherRestartsTheClipNorLosesFrames()
+        Dim folder = Prepare(2, False, 600)
+        Using window As Form50 = Start()
+            ' Once lime is being recorded, the height bar is dragged to its end and its scroll
+            ' starts the layout pass.
+            Assert.True(Pump(Function() window.PictureBox1.Image IsNot Nothing AndAlso
+                                 DirectCast(window.PictureBox1.Image, Bitmap).GetPixel(30, 8).ToArgb() = Color.Lime.ToArgb()))
+            window.TrackBar2.Value = window.TrackBar2.Maximum
+            window.Timer1.Enabled = True
+            Assert.True(Pump(Function() window.IsDisposed))
+        End Using
+        ' One row stretched to the board blends a little: the high bit of each channel.
+        Dim seen = Middles(folder, CInt(Summary(folder)(2))).Select(Function(c) c.ToArgb() And &H808080).ToList()
+        ' The clip once through: each colour in one run.
+        Assert.Equal({&H800000, &H8000, &H80}, seen.Where(Function(c, n) n = 0 OrElse c <> seen(n - 1)))
+    End Sub
 End Class
