@@ -67,6 +67,8 @@ Partial Public Class Form18
             Next
             Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
             mybmp3.UnlockBits(bmpData)
+            mybmp2.UnlockBits(bmpData2)
+            mybmp2.Dispose()
             If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
         Next
     End Sub
@@ -271,6 +273,8 @@ Partial Public Class Form18
                     Next
                     Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
                     mybmp3.UnlockBits(bmpData)
+                    mybmp2.UnlockBits(bmpData2)
+                    mybmp2.Dispose()
                     If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
                 Next
                 Timer1.Enabled = True
@@ -421,6 +425,7 @@ End Sub
             ProgressBar1.Value = cr
             Dim bmb As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(1, Settings1.Default.anih)
+            bmb.Dispose()
             bmb = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             If loos = 900 Then loos = 0 Else loos += 1
@@ -440,7 +445,9 @@ End Sub
                     ' times basxu and the column height is anih times basxu. x is not scaled.
                     .DrawImage(bm2, inx, basxd(inx + nm19))
                 Next
+                .Dispose()
             End With
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer2.Enabled = False
@@ -735,6 +742,7 @@ End Sub
             ProgressBar1.Value = cr
             Dim bmb As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(1, Settings1.Default.anih)
+            bmb.Dispose()
             bmb = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             loos += 1
@@ -742,7 +750,7 @@ End Sub
                 For inx = 0 To bmb.Width - 1
                     For iny = 0 To bmb.Height - 1
                         Dim pxcol As Color = bmb.GetPixel(inx, iny)
-                        If iny < bm2.Height - 1 Then bm2.SetPixel(0, iny, pxcol)
+                        If iny < bm2.Height Then bm2.SetPixel(0, iny, pxcol)
 
                     Next
                     .ResetTransform()
@@ -750,7 +758,9 @@ End Sub
                     .TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
                     .DrawImage(bm2, inx, basxd(inx + loos))
                 Next
+                .Dispose()
             End With
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer3.Enabled = False

@@ -11,6 +11,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             loos = loos + 1
@@ -32,6 +33,8 @@ Partial Public Class Form18
                 ' times basxu. y is unchanged because the y scale is 1.
                 g.DrawImage(bm2, basxd(iny + loos), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             ' This finish branch is the only place that unlocks the edit controls and restarts
@@ -88,17 +91,19 @@ Partial Public Class Form18
             cr = cr + 1
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             loos = loos + 1
             bm2 = New Bitmap(1, Settings1.Default.anih)
+            bmout.Dispose()
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             Dim g As Graphics = Graphics.FromImage(bmout)
             Dim p As Color
             For inx = 0 To bm.Width - 1
                 For iny = 0 To bm.Height - 1
                     p = bm.GetPixel(inx, iny)
-                    If iny < (bm2.Height - 1) Then
+                    If iny < bm2.Height Then
                         bm2.SetPixel(0, iny, p)
                     End If
                 Next
@@ -112,6 +117,7 @@ Partial Public Class Form18
             ' The second pass takes the column-warped image as its source and draws its rows onto
             ' the same bmout through the same g.
             bm = bmout
+            bm2.Dispose()
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
             For iny = 0 To bm.Height - 1
                 For inx = 0 To bm.Width - 1
@@ -125,6 +131,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, basxd(iny + loos), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer6.Enabled = False
@@ -173,6 +181,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(1, Settings1.Default.anih)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             loos = loos + 1
@@ -181,7 +190,7 @@ Partial Public Class Form18
             For inx = 0 To bm.Width - 1
                 For iny = 0 To bm.Height - 1
                     p = bm.GetPixel(inx, iny)
-                    If iny < (bm2.Height - 1) Then
+                    If iny < bm2.Height Then
                         bm2.SetPixel(0, iny, p)
                     End If
                 Next
@@ -190,6 +199,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, inx, basxd(inx + loos))
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer7.Enabled = False
@@ -238,6 +249,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             If loos = 900 Then
@@ -257,6 +269,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, (basxd(iny + nm19)), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer8.Enabled = False
@@ -362,6 +376,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             ' loos is not reset in Button20, so a value left by an earlier effect can arrive here.
@@ -384,6 +399,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, (basxd(iny + (loos * bm.Height))), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer9.Enabled = False
@@ -429,6 +446,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             If loos = 900 Then
@@ -448,6 +466,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, (basxd(iny + nm19)), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer12.Enabled = False
@@ -500,6 +520,7 @@ Partial Public Class Form18
             ProgressBar1.Value = cr
             Dim bm As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm.Dispose()
             bm = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             If loos = 900 Then
@@ -519,6 +540,8 @@ Partial Public Class Form18
                 g.TranslateTransform(0.0, 0.0, Drawing2D.MatrixOrder.Append)
                 g.DrawImage(bm2, (basxd(iny + nm19)), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer13.Enabled = False

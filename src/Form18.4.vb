@@ -13,6 +13,7 @@ Partial Public Class Form18
             Dim c1 As Color
             bm1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(Settings1.Default.aniw, 1)
+            bm1.Dispose()
             bm1 = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
 
@@ -36,6 +37,8 @@ Partial Public Class Form18
                 ' nm19.
                 g.DrawImage(bm2, basxd(iny + nm19), iny)
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             Timer14.Enabled = False
@@ -117,6 +120,7 @@ Partial Public Class Form18
             ' image vertically.
             bm2 = New Bitmap(1, Settings1.Default.anih)
 
+            bm1.Dispose()
             bm1 = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
 
@@ -149,6 +153,8 @@ Partial Public Class Form18
 
                 g.DrawImage(bm2, inx, basxd(inx + (loos * bm1.Width)))
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
             endr = endr
@@ -434,7 +440,7 @@ Partial Public Class Form18
             basxu(inx) = 1
         Next
         For inx = midd To (bm2.Width) + 1
-            basxd(inx) = ((-Settings1.Default.anih) / 4) + (inx * nm10)
+            basxd(inx) = ((-Settings1.Default.anih) / 4) + ((inx - midd) * nm10)
             fall = 1 + (bm2.Width - inx) * nm10
             basxu(inx) = 1
         Next
@@ -507,6 +513,7 @@ Partial Public Class Form18
             bm1 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
             bm2 = New Bitmap(1, Settings1.Default.anih)
 
+            bm1.Dispose()
             bm1 = rr(cr)
             bmout = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
 
@@ -537,6 +544,8 @@ Partial Public Class Form18
 
                 g.DrawImage(bm2, inx, basxd(inx + (loos * bm1.Width)))
             Next
+            g.Dispose()
+            bm2.Dispose()
             rro(cr) = bmout
         Else
 Xxx:

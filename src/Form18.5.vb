@@ -30,6 +30,7 @@ Partial Public Class Form18
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
             basxu(inx) = (1) - ((nm11) * c)
         Next
+        newpic.Dispose()
         cr = 0
         ' Value is checked against the previous Maximum. If endr is smaller, setting Maximum then
         ' pulls Value down to match.
@@ -199,6 +200,7 @@ Partial Public Class Form18
             basxd(inx) = (-Settings1.Default.anih / 4) + (he * nm10)
             basxu(inx) = (1)
         Next
+        newpic.Dispose()
         cr = 0
         ProgressBar1.Value = 1
         ProgressBar1.Visible = True
@@ -273,9 +275,9 @@ Partial Public Class Form18
             basxu(inx) = (1)
         Next
         For inx = he To newpic.Width + 1
-            ' Unlike the other split buttons, the right half keeps rising with inx instead of
-            ' falling back toward the edge.
-            basxd(inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
+            ' Unlike the other split buttons, the right half rises again from the middle instead
+            ' of falling back toward the edge.
+            basxd(inx) = (-Settings1.Default.anih / 4) + ((inx - he) * nm10)
             Dim c As Single = 1 + (newpic.Width - inx) * nm10
             basxu(inx) = (1)
         Next
@@ -413,6 +415,7 @@ Partial Public Class Form18
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             basxu(inx) = (1) - (((newpic.Height / 2) - inx) / newpic.Height)
         Next
+        newpic.Dispose()
         cr = 0
         ProgressBar1.Value = 1
         ProgressBar1.Visible = True

@@ -73,9 +73,9 @@ Partial Public Class Form18
         ReDim basxd((UBound(rr) + 2) * Math.Max(Settings1.Default.aniw, Settings1.Default.anih))
         ReDim basxu(UBound(basxd))
 
-        ' When the first work file is not found, the work folder setting is reset to the work
-        ' subfolder of the startup folder.
-        If System.IO.File.Exists(work & 1 & ".leds") = False Then
+        ' When the first work file is not found in the saved work folder, the work folder setting
+        ' is reset to the work subfolder of the startup folder.
+        If System.IO.File.Exists(Settings1.Default.work & 1 & ".leds") = False Then
             Settings1.Default.work = Application.StartupPath & "\work\"
             work = Settings1.Default.work
         Else
@@ -404,7 +404,7 @@ Partial Public Class Form18
 
 
             ' stopc can run in the middle of a pass. The rest of that pass still renders and
-            ' stores into rr(cr), and by then stopc has reset cr to 1.
+            ' stores into rr(cr), and stopc has left cr at endr, just past the frames it holds.
             mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
             Dim g As Graphics
             Dim m As New Matrix
@@ -431,7 +431,12 @@ Partial Public Class Form18
             brush = New SolidBrush(ColorDialog1.Color)
             g.Clear(Me.MyBackColor)
             ' Only the font name and style come from FontDialog1. The size is fixed at 16 pixels.
-            g.DrawString(myre, New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), brush, 0, 0)
+            Dim myFont As New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel)
+            g.DrawString(myre, myFont, brush, 0, 0)
+            myFont.Dispose()
+            brush.Dispose()
+            m.Dispose()
+            g.Dispose()
             rr(cr) = mybmp
 
 
@@ -726,7 +731,7 @@ Partial Public Class Form18
                 Loop
             End If
         End If
-        cr = 1
+        cr = endr
 
         noef = True
 

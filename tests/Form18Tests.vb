@@ -209,4 +209,50 @@ Public Class Form18Tests
                 Assert.False(window.ProgressBar1.Visible)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub EveryHeldFrameKeepsItsOutline()
+        Run("Wave",
+            Sub(window)
+                Dim mark As Func(Of Color, Boolean) = Function(p) p.R = 1 AndAlso p.G = 1 AndAlso p.B = 1
+                window.NumericUpDown2.Value = 2D
+                Assert.True(Ui.Pump(Function() Count(Shown(window), mark) > 40))
+                ' The still mode plays its 61 held frames at 40 ms each: watch two rounds.
+                Assert.False(Ui.Pump(Function() Count(Shown(window), mark) = 0, 6000))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheSavedWorkFolderIsKeptWhenItHoldsTheFirstWorkFile()
+        Dim work As String = Path.Combine(Path.GetTempPath(), "form18work-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(work)
+        File.WriteAllText(work & "1.leds", "")
+        Try
+            Run("Wave", Sub(window) Assert.Equal(work, Settings1.Default.work), "work=" & work)
+        Finally
+            Directory.Delete(work, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSplitCurvesMeetAtTheMiddleColumn()
+        ' Button30 (left to right) and Button41 (right to left) lower the left half towards the
+        ' middle and raise the right half from it, a step of anih / 256 per column.
+        Run("__________",
+            Sub(window)
+                For Each button In {window.Button30, window.Button41}
+                    button.PerformClick()
+                    Assert.True(Ui.Pump(Function() window.Panel1.Enabled, 60000))
+                    Ui.Wait(200)
+                    Dim t As Integer() = Nothing
+                    Assert.True(Ui.Pump(Function()
+                                            t = Tops(Shown(window))
+                                            Return Enumerable.Range(58, 12).All(Function(x) t(x) >= 0)
+                                        End Function))
+                    For x As Integer = 59 To 69
+                        Assert.InRange(t(x) - t(x - 1), -1, 1)
+                    Next
+                Next
+            End Sub)
+    End Sub
 End Class
