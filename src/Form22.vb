@@ -91,18 +91,12 @@ Public Class Form22
         Dim a = mybmp3.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim ba = test.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        Dim pta As IntPtr
-        pta = a.Scan0
-
-        Dim ptbay As IntPtr
-        ptbay = ba.Scan0
-
         ' This counts width * 3 bytes per row. That matches the locked stride only when width * 3
         ' is a multiple of 4; e.g. 128 wide gives 384-byte rows and 12288 bytes for 32 rows.
         Dim monB As Integer = mybmp3.Width * mybmp3.Height * 3
         Dim momarmeh(monB - 1) As Byte
 
-        System.Runtime.InteropServices.Marshal.Copy(pta, momarmeh, 0, monB)
+        System.Runtime.InteropServices.Marshal.Copy(a.Scan0, momarmeh, 0, monB)
         mybmp3.UnlockBits(a)
         mybmp3.Dispose()
 
@@ -264,7 +258,7 @@ Public Class Form22
         ' lines are Stride bytes apart. Rows past the 90112 bytes of a block stay black; e.g.
         ' 512 * 64 needs 98304 bytes, so rows 58 to 63 stay black.
         For row As Integer = 0 To Math.Min(test.Height, 90112 \ (test.Width * 3)) - 1
-            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * test.Width * 3, ptbay + row * ba.Stride, test.Width * 3)
+            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * test.Width * 3, ba.Scan0 + row * ba.Stride, test.Width * 3)
         Next
 
         test.UnlockBits(ba)
