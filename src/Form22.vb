@@ -11,7 +11,7 @@ Public Class Form22
     Dim cc As Integer
     Dim mybmp As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim mybmp3 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-    Dim test As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim frame As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim mybmp1 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim textcolor As System.Drawing.Color
     Dim mybmp10 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
@@ -83,13 +83,13 @@ Public Class Form22
         If filudp.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
 
         ' The bitmaps of the last tick are let go as they are replaced; the one shown is a copy.
-        test.Dispose()
-        test = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        frame.Dispose()
+        frame = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         mybmp3.Dispose()
         mybmp3 = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim a = mybmp3.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim ba = test.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim frameData = frame.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         ' This counts width * 3 bytes per row. That matches the locked stride only when width * 3
         ' is a multiple of 4; e.g. 128 wide gives 384-byte rows and 12288 bytes for 32 rows.
@@ -105,9 +105,9 @@ Public Class Form22
 
         mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        ' From here mybmp refers to test, so the height checks below use the preview height.
+        ' From here mybmp refers to frame, so the height checks below use the preview height.
         mybmp.Dispose()
-        mybmp = test
+        mybmp = frame
 
         Dim bufr(8192) As Short
         Dim bufrb(8192) As Short
@@ -254,17 +254,17 @@ Public Class Form22
         For cols = 0 To (momarmeh.Length - 1) Step 3
         Next
 
-        ' Each row of width * 3 bytes from the start of bufpi0 goes to its own line of test, whose
+        ' Each row of width * 3 bytes from the start of bufpi0 goes to its own line of frame, whose
         ' lines are Stride bytes apart. Rows past the 90112 bytes of a block stay black; e.g.
         ' 512 * 64 needs 98304 bytes, so rows 58 to 63 stay black.
-        For row As Integer = 0 To Math.Min(test.Height, 90112 \ (test.Width * 3)) - 1
-            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * test.Width * 3, ba.Scan0 + row * ba.Stride, test.Width * 3)
+        For row As Integer = 0 To Math.Min(frame.Height, 90112 \ (frame.Width * 3)) - 1
+            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * frame.Width * 3, frameData.Scan0 + row * frameData.Stride, frame.Width * 3)
         Next
 
-        test.UnlockBits(ba)
+        frame.UnlockBits(frameData)
         ' A copy is shown: Mono's libgdiplus draws a 24-bit bitmap written through LockBits blank.
         Dim shown As Image = PictureBox1.Image
-        PictureBox1.Image = New Bitmap(test)
+        PictureBox1.Image = New Bitmap(frame)
         If shown IsNot Nothing Then shown.Dispose()
 
     End Sub
