@@ -30,7 +30,7 @@ Public Class Form22
         Timer1.Enabled = True
     End Sub
 
-    Dim filudp As System.IO.FileStream
+    Dim ledFile As System.IO.FileStream
     ''' <summary>
     ''' VB bounds are inclusive, so this holds 90113 bytes. That is one more than the 90112 that
     ''' Timer2 reads into it per tick.
@@ -44,11 +44,11 @@ Public Class Form22
 
 
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            filudp = New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
+            ledFile = New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
             ' The first 1024 bytes are the header. Byte 4 is the height (0 to 255), and bytes 8
             ' and 9 form a little-endian width; e.g. 64 and 1 give 64 + 256 = 320. Later reads
             ' continue after the header.
-            filudp.Read(bufpi0, 0, 1024)
+            ledFile.Read(bufpi0, 0, 1024)
 
             ' Timer ticks run on the UI thread, so the first Timer2 tick only comes after this
             ' handler returns and the size below is already set. Timer1 stops, so the header size
@@ -80,7 +80,7 @@ Public Class Form22
 
         ' Each tick reads the next 90112-byte block from the current stream position; at the end of
         ' the file the last frame stays shown.
-        If filudp.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
+        If ledFile.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
 
         ' The bitmaps of the last tick are let go as they are replaced; the one shown is a copy.
         frame.Dispose()
