@@ -10,7 +10,7 @@ Public Class Form22
     Dim filr As System.IO.FileStream
     Dim cc As Integer
     Dim mybmp As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim scratch As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim frame As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim mybmp1 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim textcolor As System.Drawing.Color
@@ -86,24 +86,24 @@ Public Class Form22
         frame.Dispose()
         frame = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        mybmp3.Dispose()
-        mybmp3 = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim a = mybmp3.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim frameData = frame.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        scratch.Dispose()
+        scratch = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim scratchData = scratch.LockBits(New Rectangle(0, 0, scratch.Width, scratch.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim frameData = frame.LockBits(New Rectangle(0, 0, scratch.Width, scratch.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         ' This counts width * 3 bytes per row. That matches the locked stride only when width * 3
         ' is a multiple of 4; e.g. 128 wide gives 384-byte rows and 12288 bytes for 32 rows.
-        Dim monB As Integer = mybmp3.Width * mybmp3.Height * 3
-        Dim momarmeh(monB - 1) As Byte
+        Dim byteCount As Integer = scratch.Width * scratch.Height * 3
+        Dim momarmeh(byteCount - 1) As Byte
 
-        System.Runtime.InteropServices.Marshal.Copy(a.Scan0, momarmeh, 0, monB)
-        mybmp3.UnlockBits(a)
-        mybmp3.Dispose()
+        System.Runtime.InteropServices.Marshal.Copy(scratchData.Scan0, momarmeh, 0, byteCount)
+        scratch.UnlockBits(scratchData)
+        scratch.Dispose()
 
 
         mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        scratch = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         ' From here mybmp refers to frame, so the height checks below use the preview height.
         mybmp.Dispose()
