@@ -10,8 +10,8 @@ Public Class Form22
     Dim filr As System.IO.FileStream
     Dim cc As Integer
     Dim mybmp As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-    Dim test As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim scratch As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim frame As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim mybmp1 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
     Dim textcolor As System.Drawing.Color
     Dim mybmp10 As New System.Drawing.Bitmap(128, 32, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
@@ -30,7 +30,7 @@ Public Class Form22
         Timer1.Enabled = True
     End Sub
 
-    Dim filudp As System.IO.FileStream
+    Dim ledFile As System.IO.FileStream
     ''' <summary>
     ''' VB bounds are inclusive, so this holds 90113 bytes. That is one more than the 90112 that
     ''' Timer2 reads into it per tick.
@@ -44,11 +44,11 @@ Public Class Form22
 
 
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            filudp = New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
+            ledFile = New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
             ' The first 1024 bytes are the header. Byte 4 is the height (0 to 255), and bytes 8
             ' and 9 form a little-endian width; e.g. 64 and 1 give 64 + 256 = 320. Later reads
             ' continue after the header.
-            filudp.Read(bufpi0, 0, 1024)
+            ledFile.Read(bufpi0, 0, 1024)
 
             ' Timer ticks run on the UI thread, so the first Timer2 tick only comes after this
             ' handler returns and the size below is already set. Timer1 stops, so the header size
@@ -80,40 +80,34 @@ Public Class Form22
 
         ' Each tick reads the next 90112-byte block from the current stream position; at the end of
         ' the file the last frame stays shown.
-        If filudp.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
+        If ledFile.Read(bufpi0, 0, 90112) = 0 Then Timer2.Enabled = False : Return
 
         ' The bitmaps of the last tick are let go as they are replaced; the one shown is a copy.
-        test.Dispose()
-        test = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        frame.Dispose()
+        frame = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        mybmp3.Dispose()
-        mybmp3 = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim a = mybmp3.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim ba = test.LockBits(New Rectangle(0, 0, mybmp3.Width, mybmp3.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-
-        Dim pta As IntPtr
-        pta = a.Scan0
-
-        Dim ptbay As IntPtr
-        ptbay = ba.Scan0
+        scratch.Dispose()
+        scratch = New System.Drawing.Bitmap(PictureBox1.Width, PictureBox1.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim scratchData = scratch.LockBits(New Rectangle(0, 0, scratch.Width, scratch.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        Dim frameData = frame.LockBits(New Rectangle(0, 0, scratch.Width, scratch.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         ' This counts width * 3 bytes per row. That matches the locked stride only when width * 3
         ' is a multiple of 4; e.g. 128 wide gives 384-byte rows and 12288 bytes for 32 rows.
-        Dim monB As Integer = mybmp3.Width * mybmp3.Height * 3
-        Dim momarmeh(monB - 1) As Byte
+        Dim byteCount As Integer = scratch.Width * scratch.Height * 3
+        Dim momarmeh(byteCount - 1) As Byte
 
-        System.Runtime.InteropServices.Marshal.Copy(pta, momarmeh, 0, monB)
-        mybmp3.UnlockBits(a)
-        mybmp3.Dispose()
+        System.Runtime.InteropServices.Marshal.Copy(scratchData.Scan0, momarmeh, 0, byteCount)
+        scratch.UnlockBits(scratchData)
+        scratch.Dispose()
 
 
         mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        scratch = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        ' From here mybmp refers to test, so the height checks below use the preview height.
+        ' From here mybmp refers to frame, so the height checks below use the preview height.
         mybmp.Dispose()
-        mybmp = test
+        mybmp = frame
 
         Dim bufr(8192) As Short
         Dim bufrb(8192) As Short
@@ -260,17 +254,17 @@ Public Class Form22
         For cols = 0 To (momarmeh.Length - 1) Step 3
         Next
 
-        ' Each row of width * 3 bytes from the start of bufpi0 goes to its own line of test, whose
+        ' Each row of width * 3 bytes from the start of bufpi0 goes to its own line of frame, whose
         ' lines are Stride bytes apart. Rows past the 90112 bytes of a block stay black; e.g.
         ' 512 * 64 needs 98304 bytes, so rows 58 to 63 stay black.
-        For row As Integer = 0 To Math.Min(test.Height, 90112 \ (test.Width * 3)) - 1
-            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * test.Width * 3, ptbay + row * ba.Stride, test.Width * 3)
+        For row As Integer = 0 To Math.Min(frame.Height, 90112 \ (frame.Width * 3)) - 1
+            System.Runtime.InteropServices.Marshal.Copy(bufpi0, row * frame.Width * 3, frameData.Scan0 + row * frameData.Stride, frame.Width * 3)
         Next
 
-        test.UnlockBits(ba)
+        frame.UnlockBits(frameData)
         ' A copy is shown: Mono's libgdiplus draws a 24-bit bitmap written through LockBits blank.
         Dim shown As Image = PictureBox1.Image
-        PictureBox1.Image = New Bitmap(test)
+        PictureBox1.Image = New Bitmap(frame)
         If shown IsNot Nothing Then shown.Dispose()
 
     End Sub
