@@ -43,14 +43,12 @@ Public Class Form11
         ' majoly.
         majolx = 16
         majoly = 16
-        Dim l As Int16 = 1
-        Dim h As Int16 = 1
 
-        PictureBox1.Height = Settings1.Default.bory * majoly * h
-        ofy1 = 308 - Settings1.Default.bory * majoly / 2 * l
+        PictureBox1.Height = Settings1.Default.bory * majoly
+        ofy1 = 308 - Settings1.Default.bory * majoly / 2
 
-        PictureBox1.Width = Settings1.Default.borx * majolx * l
-        ofx1 = 533 - Settings1.Default.borx * majolx / 2 * l
+        PictureBox1.Width = Settings1.Default.borx * majolx
+        ofx1 = 533 - Settings1.Default.borx * majolx / 2
 
         PictureBox1.Location = New Point(ofx1, ofy1)
         ' ValueChanged fires only when the value differs. After Timer3 has saved these same
@@ -90,7 +88,6 @@ Public Class Form11
 
         Dim bmp As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim bmp2 As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim bmp3 As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         If Settings1.Default.colort = 0 Then
             If Settings1.Default.ch = True Then
@@ -351,9 +348,8 @@ Public Class Form11
     End Sub
 
     Private Sub PictureBox7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox7.MouseDown
-        Dim bmp As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
         ' The colour is taken from the strip pixel under the cursor.
-        bmp = PictureBox7.Image
+        Dim bmp As Bitmap = PictureBox7.Image
         Dim clr As Color = bmp.GetPixel(e.X, e.Y)
         ColorDialog1.Color = clr
         r = clr.R
