@@ -6,7 +6,7 @@ Public Class Form11
 
 
     Private majolx, majoly As Int16
-    Dim ofx1, ofy1, ofx, ofy As Int16
+    Dim gridLeft, gridTop As Int16
 
     Dim r, g, b As Byte
     ''' <summary>
@@ -45,12 +45,12 @@ Public Class Form11
         majoly = 16
 
         PictureBox1.Height = Settings1.Default.bory * majoly
-        ofy1 = 308 - Settings1.Default.bory * majoly / 2
+        gridTop = 308 - Settings1.Default.bory * majoly / 2
 
         PictureBox1.Width = Settings1.Default.borx * majolx
-        ofx1 = 533 - Settings1.Default.borx * majolx / 2
+        gridLeft = 533 - Settings1.Default.borx * majolx / 2
 
-        PictureBox1.Location = New Point(ofx1, ofy1)
+        PictureBox1.Location = New Point(gridLeft, gridTop)
         ' ValueChanged fires only when the value differs. After Timer3 has saved these same
         ' values, this does not start Timer3 again. The saved sizes must stay within the control
         ' ranges (1-64 and 1-32), or setting Value throws.
