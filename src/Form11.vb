@@ -18,7 +18,7 @@ Public Class Form11
     ''' True while a mouse button is held on the grid, so that MouseMove keeps painting during a
     ''' drag.
     ''' </summary>
-    Dim don As Boolean
+    Dim dragging As Boolean
     Dim xm, ym As Int16
     Dim fin As Integer
 
@@ -374,7 +374,7 @@ Public Class Form11
                 PictureBox1.Image = fbmpw
             End If
         End If
-        don = True
+        dragging = True
 
     End Sub
 
@@ -384,7 +384,7 @@ Public Class Form11
         xm = e.X \ 16
         ym = e.Y \ 16
         ToolStripStatusLabel1.Text = xm & "    " & ym
-        If don = True Then
+        If dragging = True Then
             ' While dragging, the mouse can report positions past the grid, so the cell is
             ' range-checked before painting.
             If xm < NumericUpDown1.Value And xm >= 0 Then
@@ -427,6 +427,6 @@ Public Class Form11
 
     Private Sub PictureBox1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
         ' Ends drag painting.
-        don = False
+        dragging = False
     End Sub
 End Class
