@@ -19,7 +19,7 @@ Public Class Form11
     ''' drag.
     ''' </summary>
     Dim dragging As Boolean
-    Dim xm, ym As Int16
+    Dim cellX, cellY As Int16
     Dim fin As Integer
 
     Public Sub New()
@@ -360,17 +360,17 @@ Public Class Form11
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         ' The cell comes from the last MouseMove, not from this event's coordinates.
-        If xm < NumericUpDown1.Value And xm >= 0 Then
-            If ym < NumericUpDown2.Value And ym >= 0 Then
+        If cellX < NumericUpDown1.Value And cellX >= 0 Then
+            If cellY < NumericUpDown2.Value And cellY >= 0 Then
                 ' Fills only the interior pixels 1..14 of the cell, so the grid lines stay
-                ' visible. Example: xm = 2 fills x 33..46.
-                For o As Integer = xm * 16 + 1 To xm * 16 + 16 - 2
-                    For i As Integer = ym * 16 + 1 To ym * 16 + 16 - 2
+                ' visible. Example: cellX = 2 fills x 33..46.
+                For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
+                    For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
                         fbmpw.SetPixel(o, i, ColorDialog1.Color)
                     Next
                 Next
                 ' Keeps the one-pixel-per-cell copy in step with the enlarged grid.
-                fbmpws.SetPixel(xm, ym, ColorDialog1.Color)
+                fbmpws.SetPixel(cellX, cellY, ColorDialog1.Color)
                 PictureBox1.Image = fbmpw
             End If
         End If
@@ -381,20 +381,20 @@ Public Class Form11
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         ' Integer division turns a pixel position into a cell index. Example: e.X = 40 gives cell
         ' 2.
-        xm = e.X \ 16
-        ym = e.Y \ 16
-        ToolStripStatusLabel1.Text = xm & "    " & ym
+        cellX = e.X \ 16
+        cellY = e.Y \ 16
+        ToolStripStatusLabel1.Text = cellX & "    " & cellY
         If dragging = True Then
             ' While dragging, the mouse can report positions past the grid, so the cell is
             ' range-checked before painting.
-            If xm < NumericUpDown1.Value And xm >= 0 Then
-                If ym < NumericUpDown2.Value And ym >= 0 Then
-                    For o As Integer = xm * 16 + 1 To xm * 16 + 16 - 2
-                        For i As Integer = ym * 16 + 1 To ym * 16 + 16 - 2
+            If cellX < NumericUpDown1.Value And cellX >= 0 Then
+                If cellY < NumericUpDown2.Value And cellY >= 0 Then
+                    For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
+                        For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
                             fbmpw.SetPixel(o, i, ColorDialog1.Color)
                         Next
                     Next
-                    fbmpws.SetPixel(xm, ym, ColorDialog1.Color)
+                    fbmpws.SetPixel(cellX, cellY, ColorDialog1.Color)
                     PictureBox1.Image = fbmpw
                 End If
             End If
