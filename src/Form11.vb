@@ -20,7 +20,7 @@ Public Class Form11
     ''' </summary>
     Dim dragging As Boolean
     Dim cellX, cellY As Int16
-    Dim fin As Integer
+    Dim borderNumber As Integer
 
     Public Sub New()
         InitializeComponent()
@@ -323,12 +323,12 @@ Public Class Form11
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         System.IO.Directory.CreateDirectory("border")
-        fin = 1
-        While System.IO.File.Exists("border/" & fin & ".bmp")
-            fin += 1
+        borderNumber = 1
+        While System.IO.File.Exists("border/" & borderNumber & ".bmp")
+            borderNumber += 1
         End While
-        fbmpws.Save("border/" & fin & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
-        ToolStripStatusLabel1.Text = "border/" & fin & ".bmp"
+        fbmpws.Save("border/" & borderNumber & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
+        ToolStripStatusLabel1.Text = "border/" & borderNumber & ".bmp"
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ColorDialog1.ShowDialog()
