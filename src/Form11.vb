@@ -10,10 +10,10 @@ Public Class Form11
 
     Dim r, g, b As Byte
     ''' <summary>
-    ''' fbmpw is the enlarged grid at 16 px per cell with white grid lines. fbmpws holds one pixel
+    ''' gridBitmap is the enlarged grid at 16 px per cell with white grid lines. patternBitmap holds one pixel
     ''' per cell. Both are replaced whenever the frame size changes.
     ''' </summary>
-    Dim fbmpw, fbmpws As New Bitmap(16, 4, Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim gridBitmap, patternBitmap As New Bitmap(16, 4, Drawing.Imaging.PixelFormat.Format24bppRgb)
     ''' <summary>
     ''' True while a mouse button is held on the grid, so that MouseMove keeps painting during a
     ''' drag.
@@ -297,22 +297,22 @@ Public Class Form11
 
         ' The grid line sits on pixel 15 of each cell (15, 31, 47, ...), so the cell interior is
         ' pixels 1..14.
-        fbmpw = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        fbmpws = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        gridBitmap = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        patternBitmap = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        For i As Integer = 15 To fbmpw.Width - 1 Step 16
-            For u As Integer = 0 To fbmpw.Height - 1
-                fbmpw.SetPixel(i, u, Color.White)
+        For i As Integer = 15 To gridBitmap.Width - 1 Step 16
+            For u As Integer = 0 To gridBitmap.Height - 1
+                gridBitmap.SetPixel(i, u, Color.White)
             Next
         Next
 
-        For o As Integer = 0 To fbmpw.Width - 1
-            For i As Integer = 15 To fbmpw.Height - 1 Step 16
-                fbmpw.SetPixel(o, i, Color.White)
+        For o As Integer = 0 To gridBitmap.Width - 1
+            For i As Integer = 15 To gridBitmap.Height - 1 Step 16
+                gridBitmap.SetPixel(o, i, Color.White)
             Next
         Next
 
-        PictureBox1.Image = fbmpw
+        PictureBox1.Image = gridBitmap
 
 
     End Sub
@@ -327,7 +327,7 @@ Public Class Form11
         While System.IO.File.Exists("border/" & borderNumber & ".bmp")
             borderNumber += 1
         End While
-        fbmpws.Save("border/" & borderNumber & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
+        patternBitmap.Save("border/" & borderNumber & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
         ToolStripStatusLabel1.Text = "border/" & borderNumber & ".bmp"
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
@@ -366,12 +366,12 @@ Public Class Form11
                 ' visible. Example: cellX = 2 fills x 33..46.
                 For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
                     For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
-                        fbmpw.SetPixel(o, i, ColorDialog1.Color)
+                        gridBitmap.SetPixel(o, i, ColorDialog1.Color)
                     Next
                 Next
                 ' Keeps the one-pixel-per-cell copy in step with the enlarged grid.
-                fbmpws.SetPixel(cellX, cellY, ColorDialog1.Color)
-                PictureBox1.Image = fbmpw
+                patternBitmap.SetPixel(cellX, cellY, ColorDialog1.Color)
+                PictureBox1.Image = gridBitmap
             End If
         End If
         dragging = True
@@ -391,11 +391,11 @@ Public Class Form11
                 If cellY < NumericUpDown2.Value And cellY >= 0 Then
                     For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
                         For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
-                            fbmpw.SetPixel(o, i, ColorDialog1.Color)
+                            gridBitmap.SetPixel(o, i, ColorDialog1.Color)
                         Next
                     Next
-                    fbmpws.SetPixel(cellX, cellY, ColorDialog1.Color)
-                    PictureBox1.Image = fbmpw
+                    patternBitmap.SetPixel(cellX, cellY, ColorDialog1.Color)
+                    PictureBox1.Image = gridBitmap
                 End If
             End If
 
@@ -409,9 +409,9 @@ Public Class Form11
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         ' Any size change discards the painted cells. Timer2 replaces these bitmaps again at the
         ' new size.
-        fbmpws = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        fbmpw = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        PictureBox1.Image = fbmpw
+        patternBitmap = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        gridBitmap = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        PictureBox1.Image = gridBitmap
 
         Settings1.Default.borx = NumericUpDown1.Value
         Settings1.Default.bory = NumericUpDown2.Value
