@@ -116,19 +116,19 @@ Public Class Form11
             Dim col4 As Color = Settings1.Default.color2
 
 
-            Dim rd As Int16 = Settings1.Default.color1.R
-            Dim rg As Int16 = Settings1.Default.color1.G
-            Dim rb As Int16 = Settings1.Default.color1.B
+            Dim red1 As Int16 = Settings1.Default.color1.R
+            Dim green1 As Int16 = Settings1.Default.color1.G
+            Dim blue1 As Int16 = Settings1.Default.color1.B
 
-            Dim tar As Int16 = Settings1.Default.color2.R
-            Dim tag As Int16 = Settings1.Default.color2.G
-            Dim tab As Int16 = Settings1.Default.color2.B
+            Dim red2 As Int16 = Settings1.Default.color2.R
+            Dim green2 As Int16 = Settings1.Default.color2.G
+            Dim blue2 As Int16 = Settings1.Default.color2.B
 
             ' The mixed swatch is the per-channel sum clamped to 255. Int16 holds the sum without
             ' Byte overflow. Example: 200 + 100 = 300, which becomes 255.
-            Dim fr As Int16 = rd + tar
-            Dim fg As Int16 = rg + tag
-            Dim fb As Int16 = rb + tab
+            Dim fr As Int16 = red1 + red2
+            Dim fg As Int16 = green1 + green2
+            Dim fb As Int16 = blue1 + blue2
 
             If fr > 255 Then fr = 255
             If fg > 255 Then fg = 255
