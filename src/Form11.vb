@@ -6,21 +6,21 @@ Public Class Form11
 
 
     Private majolx, majoly As Int16
-    Dim ofx1, ofy1, ofx, ofy As Int16
+    Dim gridLeft, gridTop As Int16
 
     Dim r, g, b As Byte
     ''' <summary>
-    ''' fbmpw is the enlarged grid at 16 px per cell with white grid lines. fbmpws holds one pixel
+    ''' gridBitmap is the enlarged grid at 16 px per cell with white grid lines. patternBitmap holds one pixel
     ''' per cell. Both are replaced whenever the frame size changes.
     ''' </summary>
-    Dim fbmpw, fbmpws As New Bitmap(16, 4, Drawing.Imaging.PixelFormat.Format24bppRgb)
+    Dim gridBitmap, patternBitmap As New Bitmap(16, 4, Drawing.Imaging.PixelFormat.Format24bppRgb)
     ''' <summary>
     ''' True while a mouse button is held on the grid, so that MouseMove keeps painting during a
     ''' drag.
     ''' </summary>
-    Dim don As Boolean
-    Dim xm, ym As Int16
-    Dim fin As Integer
+    Dim dragging As Boolean
+    Dim cellX, cellY As Int16
+    Dim borderNumber As Integer
 
     Public Sub New()
         InitializeComponent()
@@ -43,16 +43,14 @@ Public Class Form11
         ' majoly.
         majolx = 16
         majoly = 16
-        Dim l As Int16 = 1
-        Dim h As Int16 = 1
 
-        PictureBox1.Height = Settings1.Default.bory * majoly * h
-        ofy1 = 308 - Settings1.Default.bory * majoly / 2 * l
+        PictureBox1.Height = Settings1.Default.bory * majoly
+        gridTop = 308 - Settings1.Default.bory * majoly / 2
 
-        PictureBox1.Width = Settings1.Default.borx * majolx * l
-        ofx1 = 533 - Settings1.Default.borx * majolx / 2 * l
+        PictureBox1.Width = Settings1.Default.borx * majolx
+        gridLeft = 533 - Settings1.Default.borx * majolx / 2
 
-        PictureBox1.Location = New Point(ofx1, ofy1)
+        PictureBox1.Location = New Point(gridLeft, gridTop)
         ' ValueChanged fires only when the value differs. After Timer3 has saved these same
         ' values, this does not start Timer3 again. The saved sizes must stay within the control
         ' ranges (1-64 and 1-32), or setting Value throws.
@@ -90,7 +88,6 @@ Public Class Form11
 
         Dim bmp As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim bmp2 As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim bmp3 As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
 
         If Settings1.Default.colort = 0 Then
             If Settings1.Default.ch = True Then
@@ -119,19 +116,19 @@ Public Class Form11
             Dim col4 As Color = Settings1.Default.color2
 
 
-            Dim rd As Int16 = Settings1.Default.color1.R
-            Dim rg As Int16 = Settings1.Default.color1.G
-            Dim rb As Int16 = Settings1.Default.color1.B
+            Dim red1 As Int16 = Settings1.Default.color1.R
+            Dim green1 As Int16 = Settings1.Default.color1.G
+            Dim blue1 As Int16 = Settings1.Default.color1.B
 
-            Dim tar As Int16 = Settings1.Default.color2.R
-            Dim tag As Int16 = Settings1.Default.color2.G
-            Dim tab As Int16 = Settings1.Default.color2.B
+            Dim red2 As Int16 = Settings1.Default.color2.R
+            Dim green2 As Int16 = Settings1.Default.color2.G
+            Dim blue2 As Int16 = Settings1.Default.color2.B
 
             ' The mixed swatch is the per-channel sum clamped to 255. Int16 holds the sum without
             ' Byte overflow. Example: 200 + 100 = 300, which becomes 255.
-            Dim fr As Int16 = rd + tar
-            Dim fg As Int16 = rg + tag
-            Dim fb As Int16 = rb + tab
+            Dim fr As Int16 = red1 + red2
+            Dim fg As Int16 = green1 + green2
+            Dim fb As Int16 = blue1 + blue2
 
             If fr > 255 Then fr = 255
             If fg > 255 Then fg = 255
@@ -300,22 +297,22 @@ Public Class Form11
 
         ' The grid line sits on pixel 15 of each cell (15, 31, 47, ...), so the cell interior is
         ' pixels 1..14.
-        fbmpw = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        fbmpws = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        gridBitmap = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        patternBitmap = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        For i As Integer = 15 To fbmpw.Width - 1 Step 16
-            For u As Integer = 0 To fbmpw.Height - 1
-                fbmpw.SetPixel(i, u, Color.White)
+        For i As Integer = 15 To gridBitmap.Width - 1 Step 16
+            For u As Integer = 0 To gridBitmap.Height - 1
+                gridBitmap.SetPixel(i, u, Color.White)
             Next
         Next
 
-        For o As Integer = 0 To fbmpw.Width - 1
-            For i As Integer = 15 To fbmpw.Height - 1 Step 16
-                fbmpw.SetPixel(o, i, Color.White)
+        For o As Integer = 0 To gridBitmap.Width - 1
+            For i As Integer = 15 To gridBitmap.Height - 1 Step 16
+                gridBitmap.SetPixel(o, i, Color.White)
             Next
         Next
 
-        PictureBox1.Image = fbmpw
+        PictureBox1.Image = gridBitmap
 
 
     End Sub
@@ -326,12 +323,12 @@ Public Class Form11
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         System.IO.Directory.CreateDirectory("border")
-        fin = 1
-        While System.IO.File.Exists("border/" & fin & ".bmp")
-            fin += 1
+        borderNumber = 1
+        While System.IO.File.Exists("border/" & borderNumber & ".bmp")
+            borderNumber += 1
         End While
-        fbmpws.Save("border/" & fin & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
-        ToolStripStatusLabel1.Text = "border/" & fin & ".bmp"
+        patternBitmap.Save("border/" & borderNumber & ".bmp", Drawing.Imaging.ImageFormat.Bmp)
+        ToolStripStatusLabel1.Text = "border/" & borderNumber & ".bmp"
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ColorDialog1.ShowDialog()
@@ -351,9 +348,8 @@ Public Class Form11
     End Sub
 
     Private Sub PictureBox7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox7.MouseDown
-        Dim bmp As New Bitmap(192, 24, Drawing.Imaging.PixelFormat.Format24bppRgb)
         ' The colour is taken from the strip pixel under the cursor.
-        bmp = PictureBox7.Image
+        Dim bmp As Bitmap = PictureBox7.Image
         Dim clr As Color = bmp.GetPixel(e.X, e.Y)
         ColorDialog1.Color = clr
         r = clr.R
@@ -364,42 +360,42 @@ Public Class Form11
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         ' The cell comes from the last MouseMove, not from this event's coordinates.
-        If xm < NumericUpDown1.Value And xm >= 0 Then
-            If ym < NumericUpDown2.Value And ym >= 0 Then
+        If cellX < NumericUpDown1.Value And cellX >= 0 Then
+            If cellY < NumericUpDown2.Value And cellY >= 0 Then
                 ' Fills only the interior pixels 1..14 of the cell, so the grid lines stay
-                ' visible. Example: xm = 2 fills x 33..46.
-                For o As Integer = xm * 16 + 1 To xm * 16 + 16 - 2
-                    For i As Integer = ym * 16 + 1 To ym * 16 + 16 - 2
-                        fbmpw.SetPixel(o, i, ColorDialog1.Color)
+                ' visible. Example: cellX = 2 fills x 33..46.
+                For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
+                    For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
+                        gridBitmap.SetPixel(o, i, ColorDialog1.Color)
                     Next
                 Next
                 ' Keeps the one-pixel-per-cell copy in step with the enlarged grid.
-                fbmpws.SetPixel(xm, ym, ColorDialog1.Color)
-                PictureBox1.Image = fbmpw
+                patternBitmap.SetPixel(cellX, cellY, ColorDialog1.Color)
+                PictureBox1.Image = gridBitmap
             End If
         End If
-        don = True
+        dragging = True
 
     End Sub
 
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         ' Integer division turns a pixel position into a cell index. Example: e.X = 40 gives cell
         ' 2.
-        xm = e.X \ 16
-        ym = e.Y \ 16
-        ToolStripStatusLabel1.Text = xm & "    " & ym
-        If don = True Then
+        cellX = e.X \ 16
+        cellY = e.Y \ 16
+        ToolStripStatusLabel1.Text = cellX & "    " & cellY
+        If dragging = True Then
             ' While dragging, the mouse can report positions past the grid, so the cell is
             ' range-checked before painting.
-            If xm < NumericUpDown1.Value And xm >= 0 Then
-                If ym < NumericUpDown2.Value And ym >= 0 Then
-                    For o As Integer = xm * 16 + 1 To xm * 16 + 16 - 2
-                        For i As Integer = ym * 16 + 1 To ym * 16 + 16 - 2
-                            fbmpw.SetPixel(o, i, ColorDialog1.Color)
+            If cellX < NumericUpDown1.Value And cellX >= 0 Then
+                If cellY < NumericUpDown2.Value And cellY >= 0 Then
+                    For o As Integer = cellX * 16 + 1 To cellX * 16 + 16 - 2
+                        For i As Integer = cellY * 16 + 1 To cellY * 16 + 16 - 2
+                            gridBitmap.SetPixel(o, i, ColorDialog1.Color)
                         Next
                     Next
-                    fbmpws.SetPixel(xm, ym, ColorDialog1.Color)
-                    PictureBox1.Image = fbmpw
+                    patternBitmap.SetPixel(cellX, cellY, ColorDialog1.Color)
+                    PictureBox1.Image = gridBitmap
                 End If
             End If
 
@@ -413,9 +409,9 @@ Public Class Form11
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         ' Any size change discards the painted cells. Timer2 replaces these bitmaps again at the
         ' new size.
-        fbmpws = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        fbmpw = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
-        PictureBox1.Image = fbmpw
+        patternBitmap = New Bitmap(Settings1.Default.borx, Settings1.Default.bory, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        gridBitmap = New Bitmap(Settings1.Default.borx * 16, Settings1.Default.bory * 16, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        PictureBox1.Image = gridBitmap
 
         Settings1.Default.borx = NumericUpDown1.Value
         Settings1.Default.bory = NumericUpDown2.Value
@@ -431,6 +427,6 @@ Public Class Form11
 
     Private Sub PictureBox1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
         ' Ends drag painting.
-        don = False
+        dragging = False
     End Sub
 End Class
