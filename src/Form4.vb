@@ -15,7 +15,7 @@ Public Class Form4
     ''' a cancelled dialog the same name is offered again.
     ''' </summary>
     Private nfil As Int16 = 1
-    Dim textbox3 As String
+    Dim ledPath As String
     ''' <summary>
     ''' Opened by Button1_Click and held across ticks. It is closed when the converting tick passes
     ''' the last frame or fails on one, or else when the form closes.
@@ -166,17 +166,17 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
+                ledPath = SaveFileDialog1.FileName
                 ' OpenOrCreate does not truncate, so the old file is deleted first. Otherwise a
                 ' shorter conversion would leave the tail of a longer earlier file behind.
                 ' File.Delete does nothing when the file does not exist.
-                System.IO.File.Delete(textbox3)
+                System.IO.File.Delete(ledPath)
 
                 ' Header layout by byte offset. Offsets 0-3 hold 120, offset 4 holds 128, 5-8 are
                 ' zero, 9 holds 1, and 10-11 are zero. Offset 12 holds Settings1.Default.cod,
                 ' 13-15 are zero, 16 is the CheckBox1 flag, 17-31 are zero, and 32-33 hold the
                 ' width.
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
@@ -585,10 +585,10 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
-                System.IO.File.Delete(textbox3)
+                ledPath = SaveFileDialog1.FileName
+                System.IO.File.Delete(ledPath)
 
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
@@ -986,10 +986,10 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
-                System.IO.File.Delete(textbox3)
+                ledPath = SaveFileDialog1.FileName
+                System.IO.File.Delete(ledPath)
 
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)

@@ -15,7 +15,7 @@ Public Class Form5
     ''' confirmed save.
     ''' </summary>
     Private nfil As Int16 = 1
-    Private textbox3 As String
+    Private ledPath As String
     ''' <summary>
     ''' Output stream for the current recording. It is opened in Button3_Click and closed either
     ''' there or in Timer3_Tick.
@@ -196,12 +196,12 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
+                    ledPath = SaveFileDialog1.FileName
                     ' OpenOrCreate does not truncate, so the old file is deleted first. Otherwise
                     ' a longer earlier file would keep its tail after the new data. File.Delete
                     ' does not throw when the file does not exist.
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' Header offsets 0 to 15 are fixed bytes, with Settings cod at offset 12. The
                     ' whole header is 1175 bytes in this mode, so frame data starts at offset
                     ' 1175.
@@ -612,9 +612,9 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    ledPath = SaveFileDialog1.FileName
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' The first 32 bytes match colort 0. The header is 1058 bytes in this mode.
                     filr.WriteByte(120)
                     filr.WriteByte(120)
@@ -895,9 +895,9 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    ledPath = SaveFileDialog1.FileName
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' The first 32 bytes match the other modes. The header is 1090 bytes in this
                     ' mode.
                     filr.WriteByte(120)
