@@ -4,12 +4,12 @@ Public Class Form5
     ''' Set once the player has been seen playing. Timer3 ends the recording only after this is
     ''' True, so the time before playback starts is not taken as the end of the clip.
     ''' </summary>
-    Private clos As Boolean
+    Private playbackSeen As Boolean
     ''' <summary>
     ''' True while a recording is in progress. Button3 then takes its stop branch, and Timer3 may
     ''' close the form when playback ends.
     ''' </summary>
-    Private bott As Boolean
+    Private recording As Boolean
     ''' <summary>
     ''' Number for the default file name offered by the save dialog. It goes up by one after each
     ''' confirmed save.
@@ -148,16 +148,16 @@ Public Class Form5
     End Function
 
     ''' <summary>
-    ''' Watches for the end of playback. clos is set while the player is playing. Once the clip has
-    ''' played and then stopped while a recording runs (bott), the frame timer is stopped, the
+    ''' Watches for the end of playback. playbackSeen is set while the player is playing. Once the clip has
+    ''' played and then stopped while a recording runs (recording), the frame timer is stopped, the
     ''' stream flushed and closed, and the form closed.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            playbackSeen = True
         Else
-            If bott = True Then
-                If clos = True Then
+            If recording = True Then
+                If playbackSeen = True Then
                     Timer3.Enabled = False
                     If Settings1.Default.colort = 0 Then
                         ' The frame timer must be off before Me.Close, or Form5_FormClosing
@@ -183,12 +183,12 @@ Public Class Form5
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) asks for a file, writes the header for the current colort and
+    ''' The first click (recording False) asks for a file, writes the header for the current colort and
     ''' starts that mode's frame timer. The next click stops and closes. All modes share the same
     ''' first 32 header bytes, and the rest of the header differs in length from mode to mode.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If bott = False Then
+        If recording = False Then
             Dim a As Short
             If Settings1.Default.colort = 0 Then
                 SaveFileDialog1.Filter = "led file (*.led)|*.led"
@@ -598,10 +598,10 @@ Public Class Form5
                         filr.WriteByte(1)
                     Next
 
-                    ' Frames for colort 0 come from Timer13_Tick. Setting bott makes the next
+                    ' Frames for colort 0 come from Timer13_Tick. Setting recording makes the next
                     ' click take the stop branch.
                     Timer13.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -884,7 +884,7 @@ Public Class Form5
                     Next
                     ' Frames for colort 1 come from Timer16_Tick.
                     Timer16.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -1201,7 +1201,7 @@ Public Class Form5
 
                     ' Frames for colort 2 come from Timer14_Tick.
                     Timer14.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -1222,7 +1222,7 @@ Public Class Form5
             Timer3.Enabled = False
             If Settings1.Default.colort = 0 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer3.Enabled = False
@@ -1232,7 +1232,7 @@ Public Class Form5
             End If
             If Settings1.Default.colort = 1 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer16.Enabled = False
@@ -1241,7 +1241,7 @@ Public Class Form5
             End If
             If Settings1.Default.colort = 2 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer3.Enabled = False
