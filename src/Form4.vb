@@ -1426,8 +1426,6 @@ Public Class Form4
                 i = i + 1
                 ' The title shows how many frames have been taken so far.
                 Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 ' The band arrays are allocated on every tick, so the += sums below start from
@@ -1932,8 +1930,6 @@ Public Class Form4
                 AxShockwaveFlash2.Refresh()
                 i = i + 1
                 Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 Dim last(4096) As Int16
@@ -2452,7 +2448,6 @@ Public Class Form4
     Private fx As Int16
     Private fy As Int16
     Private lx As Int16
-    Private lmo As Int16
 
     Private ly As Int16
     ''' <summary>
@@ -2468,7 +2463,6 @@ Public Class Form4
     Private i As Long
 
 
-    Private buf As New Bitmap(16 * 4, 6 * 4, PixelFormat.Format24bppRgb)
 
 
     ''' <summary>
@@ -2486,7 +2480,6 @@ Public Class Form4
                 AxShockwaveFlash2.Refresh()
                 i = i + 1
                 Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
                 mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 

@@ -41,7 +41,6 @@ Public Class Form5
     Private fx As Int16
     Private fy As Int16
     Private lx As Int16
-    Private lmo As Int16
 
     Private ly As Int16
     ''' <summary>
@@ -1256,7 +1255,6 @@ Public Class Form5
     ''' the stream. Timer12 is still one of the timers that block closing the form.
     ''' </summary>
     Private Sub Timer12_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer12.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
         PictureBox1.Image = mybmp
@@ -1271,8 +1269,6 @@ Public Class Form5
     ''' written either as 11 bit planes or as one on/off plane.
     ''' </summary>
     Private Sub Timer13_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer13.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim dir() As Int16
         Dim dir1() As Int16
@@ -1882,7 +1878,6 @@ Public Class Form5
     ''' pixels are painted red in mybmp3, which is shown in PictureBox1 as a preview.
     ''' </summary>
     Private Sub Timer16_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer16.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim i As Int16
@@ -2047,8 +2042,6 @@ Public Class Form5
     ''' and curve as in Timer13_Tick, then into 11 planes or one on/off plane.
     ''' </summary>
     Private Sub Timer14_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer14.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim dir() As Int16
         Dim dir1() As Int16
