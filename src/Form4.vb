@@ -23,7 +23,7 @@ Public Class Form4
     Dim filr As System.IO.FileStream
     Dim cc As Integer
     Dim mybmp As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
+    Dim litPixels As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
     Dim textcolor As Color
     ''' <summary>
     ''' tak and tak1 have 4097 entries because VB array bounds are inclusive. Timer16_Tick uses
@@ -2480,7 +2480,7 @@ Public Class Form4
                 AxShockwaveFlash2.Refresh()
                 i = i + 1
                 Me.Text = i
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+                litPixels = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
 
@@ -2511,35 +2511,35 @@ Public Class Form4
                                         textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
                                         ' Red above 100 sets bit 0 of the red entry; each further
                                         ' band sets the next bit, up to bit 7.
-                                        If textcolor.R > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.R > 100 Then tak(cc) += 1 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 2 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 4 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 8 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 16 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 32 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 64 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.R > 100 Then tak(cc) += 128 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
 
 
@@ -2549,35 +2549,35 @@ Public Class Form4
                                         textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
                                         ' Green above 100 sets the matching bit of the entry after
                                         ' the red one.
-                                        If textcolor.G > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.G > 100 Then tak(cc) += 1 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 2 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 4 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 8 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 16 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 32 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 64 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
                                             textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            If textcolor.G > 100 Then tak(cc) += 128 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
                                         End If
 
 

@@ -24,7 +24,7 @@ Public Class Form5
     Private cc As Integer
 
     Dim mybmp As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
+    Dim litPixels As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
     Dim textcolor As Color
     ''' <summary>
     ''' VB array bounds are upper bounds, so tak and tak1 hold 4097 entries. The frame code uses
@@ -1875,10 +1875,10 @@ Public Class Form5
     ''' <summary>
     ''' Encodes one frame for colort 1, with a capture area of w*16 by h*8. Each pixel gives two
     ''' bytes. The first has bit k set when red is lit in band k, the second the same for green. Lit
-    ''' pixels are painted red in mybmp3, which is shown in PictureBox1 as a preview.
+    ''' pixels are painted red in litPixels, which is shown in PictureBox1 as a preview.
     ''' </summary>
     Private Sub Timer16_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer16.Tick
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
+        litPixels = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim i As Int16
         ly = 0
@@ -1909,50 +1909,50 @@ Public Class Form5
                                 ' A channel counts as lit when it is 20 or more. No curve is
                                 ' applied in this mode.
                                 If textcolor.R > 19 Then
-                                    tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
+                                    tak(cc) += &H1 : litPixels.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : litPixels.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : litPixels.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : litPixels.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : litPixels.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : litPixels.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : litPixels.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : litPixels.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 
@@ -1964,50 +1964,50 @@ Public Class Form5
                                 If textcolor.G > 19 Then
                                     ' Green hits are painted red in the preview as well, so the
                                     ' preview shows any lit pixel in one color.
-                                    tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
+                                    tak(cc) += &H1 : litPixels.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : litPixels.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : litPixels.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : litPixels.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : litPixels.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : litPixels.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : litPixels.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : litPixels.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 
@@ -2033,7 +2033,7 @@ Public Class Form5
             Next
         Next
 
-        PictureBox1.Image = mybmp3
+        PictureBox1.Image = litPixels
     End Sub
     ''' <summary>
     ''' Encodes one frame for colort 2, with a capture area of w*16 by h*8. Each column gives 32
