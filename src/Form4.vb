@@ -1825,8 +1825,8 @@ Public Class Form4
                     ' start index negative, and the conversion ends in the Catch.
                     For jj = 0 To 10
 
-                        For lx = 0 To CInt(mybmp.Size.Width) * 16 - 1
-                            comp1(lx + CInt(4096 - CInt(mybmp.Size.Width) * 16), jj) = comp(lx, jj)
+                        For lx = 0 To mybmp.Size.Width * 16 - 1
+                            comp1(lx + 4096 - mybmp.Size.Width * 16, jj) = comp(lx, jj)
                         Next
                     Next
 
@@ -1874,8 +1874,8 @@ Public Class Form4
 
                     Next
 
-                    For lx = 0 To CInt(mybmp.Size.Width) * 16 - 1
-                        comp1(lx + CInt(4096 - CInt(mybmp.Size.Width) * 16), 0) = comp(lx, 0)
+                    For lx = 0 To mybmp.Size.Width * 16 - 1
+                        comp1(lx + 4096 - mybmp.Size.Width * 16, 0) = comp(lx, 0)
                     Next
 
                     ' An on/off frame is 4096 bytes, one bit per band in each byte.
@@ -2364,8 +2364,8 @@ Public Class Form4
                         ' Each column uses 32 entries, so width*32 entries are right-aligned. A
                         ' 64-pixel capture fills 2048-4095. Captures wider than 128 pixels make
                         ' the start index negative, and the conversion ends in the Catch.
-                        For lx = 0 To CInt(mybmp.Size.Width * 2 * 16) - 1
-                            comp1(lx + CInt(4096 - CInt(mybmp.Size.Width * 2 * 16)), jj) = comp(lx, jj)
+                        For lx = 0 To mybmp.Size.Width * 2 * 16 - 1
+                            comp1(lx + 4096 - mybmp.Size.Width * 2 * 16, jj) = comp(lx, jj)
                         Next
                     Next
 
@@ -2411,8 +2411,8 @@ Public Class Form4
                     Next
 
                     ' Same right-alignment for the single on/off plane, 4096 bytes per frame.
-                    For lx = 0 To CInt(mybmp.Size.Width * 2 * 16) - 1
-                        comp1(lx + CInt(4096 - CInt(mybmp.Size.Width * 2 * 16)), 0) = comp(lx, 0)
+                    For lx = 0 To mybmp.Size.Width * 2 * 16 - 1
+                        comp1(lx + 4096 - mybmp.Size.Width * 2 * 16, 0) = comp(lx, 0)
                     Next
 
                     For ly = 0 To 4095
@@ -2508,76 +2508,76 @@ Public Class Form4
                                     ' inside the capture.
                                     If lx < mybmp.Size.Width Then
 
-                                        textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
+                                        textcolor = mybmp.GetPixel(lx + fx + (c * 4), ((ly * 4) + fy))
                                         ' Red above 100 sets bit 0 of the red entry; each further
                                         ' band sets the next bit, up to bit 7.
-                                        If textcolor.R > 100 Then tak(cc) += 1 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.R > 100 Then tak(cc) += 1 : litPixels.SetPixel(lx + fx + (c * 4), (ly * 4) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 2 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 2 : litPixels.SetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 4 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 4 : litPixels.SetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 8 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 8 : litPixels.SetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 16 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 16 : litPixels.SetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 32 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 32 : litPixels.SetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 64 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 64 : litPixels.SetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 128 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 128 : litPixels.SetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy), Color.Red)
                                         End If
 
 
                                     End If
                                     cc += 1
                                     If lx < mybmp.Size.Width Then
-                                        textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
+                                        textcolor = mybmp.GetPixel(lx + fx + (c * 4), ((ly * 4) + fy))
                                         ' Green above 100 sets the matching bit of the entry after
                                         ' the red one.
-                                        If textcolor.G > 100 Then tak(cc) += 1 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.G > 100 Then tak(cc) += 1 : litPixels.SetPixel(lx + fx + (c * 4), (ly * 4) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 2 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 2 : litPixels.SetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 4 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 4 : litPixels.SetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 8 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 8 : litPixels.SetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 16 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 16 : litPixels.SetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 32 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 32 : litPixels.SetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 64 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 64 : litPixels.SetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 128 : litPixels.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 128 : litPixels.SetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy), Color.Red)
                                         End If
 
 
@@ -2597,8 +2597,8 @@ Public Class Form4
                 ' Right-aligns width*16 entries at the end of the 4096-byte frame. A 128-pixel
                 ' capture fills 2048-4095. A capture wider than 256 pixels makes the index
                 ' negative, and the conversion ends in the Catch.
-                For lx = 0 To CInt(mybmp.Size.Width * 16) - 1
-                    tak1(lx + CInt(4096 - CInt(mybmp.Size.Width * 16))) = tak(lx)
+                For lx = 0 To mybmp.Size.Width * 16 - 1
+                    tak1(lx + 4096 - mybmp.Size.Width * 16) = tak(lx)
                 Next
 
 
