@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 ''' Plays the Flash movie named by Settings1.Default.fil frame by frame and writes panel data to a
 ''' .led file. Settings1.Default.colort picks the scheme: 0 runs Timer2_Tick, 1 runs Timer16_Tick
 ''' and 2 runs Timer4_Tick. Button1_Click writes the header and starts the matching timer. The
-''' stream filr, the frame index i and the loop fields are shared by all three ticks, so only one
+''' stream filr, the frame index frameIndex and the loop fields are shared by all three ticks, so only one
 ''' conversion may run per form.
 ''' </summary>
 Public Class Form4
@@ -563,10 +563,10 @@ Public Class Form4
 
 
                 ' Frame indexes run 0 to TotalFrames - 1, matching the Value the tick sets before
-                ' it advances i.
+                ' it advances frameIndex.
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                ' i is shared by all three ticks and must be reset before each start.
-                i = 0
+                ' frameIndex is shared by all three ticks and must be reset before each start.
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 ' The buttons are not enabled again. Timer3 closes the form after the last frame
                 ' or a failed one, so filr cannot be replaced while a timer still writes to it.
@@ -968,7 +968,7 @@ Public Class Form4
 
 
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                i = 0
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 Button1.Enabled = False
                 Button2.Enabled = False
@@ -1390,7 +1390,7 @@ Public Class Form4
 
 
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                i = 0
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 Button1.Enabled = False
                 Button2.Enabled = False
@@ -1415,17 +1415,17 @@ Public Class Form4
         ' The Catch ends the conversion on any exception and shows it, as the frame that threw
         ' is missing from the file.
         Try
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ' Value is set before i advances, so it runs 0 to TotalFrames - 1 and stays within
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ' Value is set before frameIndex advances, so it runs 0 to TotalFrames - 1 and stays within
                 ' Maximum.
-                ProgressBar1.Value = i
+                ProgressBar1.Value = frameIndex
                 ' Refresh repaints the control after the jump, so the capture below reads the
                 ' frame just selected.
-                AxShockwaveFlash2.GotoFrame(i)
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
+                frameIndex = frameIndex + 1
                 ' The title shows how many frames have been taken so far.
-                Me.Text = i
+                Me.Text = frameIndex
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 ' The band arrays are allocated on every tick, so the += sums below start from
@@ -1924,12 +1924,12 @@ Public Class Form4
         Try
 
 
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ProgressBar1.Value = i
-                AxShockwaveFlash2.GotoFrame(i)
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ProgressBar1.Value = frameIndex
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
-                Me.Text = i
+                frameIndex = frameIndex + 1
+                Me.Text = frameIndex
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 Dim last(4096) As Int16
@@ -2460,7 +2460,7 @@ Public Class Form4
     ''' Index of the next frame to capture, reset to 0 by Button1_Click and shared by Timer2, Timer4
     ''' and Timer16.
     ''' </summary>
-    Private i As Long
+    Private frameIndex As Long
 
 
 
@@ -2474,12 +2474,12 @@ Public Class Form4
         Try
 
 
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ProgressBar1.Value = i
-                AxShockwaveFlash2.GotoFrame(i)
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ProgressBar1.Value = frameIndex
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
-                Me.Text = i
+                frameIndex = frameIndex + 1
+                Me.Text = frameIndex
                 litPixels = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
