@@ -1940,21 +1940,21 @@ Public Class Form4
                 Dim last5(4096) As Int16
                 Dim last6(4096) As Int16
                 Dim last7(4096) As Int16
-                Dim f As Byte
+                Dim pair As Byte
 
                 fx = 0
                 ly = 0
                 cc = 0
 
-                ' Entry order within one column: for f = 0, each row from the band's bottom gives
-                ' a red entry then a green entry (16 entries). For f = 1, each row gives a blue
-                ' entry then a red entry again (16 more). So cc = 32*lx + 16*f + 2*fy + slot, and
+                ' Entry order within one column: for pair = 0, each row from the band's bottom gives
+                ' a red entry then a green entry (16 entries). For pair = 1, each row gives a blue
+                ' entry then a red entry again (16 more). So cc = 32*lx + 16*pair + 2*fy + slot, and
                 ' column 127 ends at cc 4095.
                 For lx = 0 To 127
-                    For f = 0 To 1
+                    For pair = 0 To 1
                         For fy = 0 To 7
 
-                            If f = 0 Then
+                            If pair = 0 Then
                                 If lx < mybmp.Size.Width Then
                                     ' Bands are 8 rows here. Band N covers rows 8N to 8N+7 and is
                                     ' read bottom row first (7 - fy). Rows beyond 64 are not
@@ -1999,7 +1999,7 @@ Public Class Form4
 
                                 End If
                                 ' cc advances whether or not the column was sampled, so entry
-                                ' positions depend only on lx, f and fy.
+                                ' positions depend only on lx, pair and fy.
                                 cc += 1
 
                                 If lx < mybmp.Size.Width Then

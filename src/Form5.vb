@@ -2060,16 +2060,16 @@ Public Class Form5
         ReDim dir6(4096)
         ReDim dir7(4096)
         fx = 0 : ly = 0 : cc = 0 : lx = 0
-        Dim cc1 As Byte
-        ' Entry index cc = lx * 32 + cc1 * 16 + fy * 2, plus 0 or 1 for the second value of the
+        Dim pair As Byte
+        ' Entry index cc = lx * 32 + pair * 16 + fy * 2, plus 0 or 1 for the second value of the
         ' pair. Rows are read bottom-up within a band: fy = 0 is row 7. Example: red of column 1,
         ' row 7 is entry 32, and its green is entry 33. 128 columns fill all 4096 entries.
         While lx <= 127
-            cc1 = 0
-            While cc1 <= 1
+            pair = 0
+            While pair <= 1
                 fy = 0
                 While fy <= 7
-                    If cc1 = 0 Then
+                    If pair = 0 Then
                         If lx < mybmp.Size.Width Then
                             textcolor = mybmp.GetPixel(lx + fx, 7 - (ly + fy))
                             dir(cc) = textcolor.R
@@ -2207,7 +2207,7 @@ Public Class Form5
                     End If
                     fy += 1
                 End While
-                cc1 += 1
+                pair += 1
             End While
             lx += 1
         End While
