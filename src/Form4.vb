@@ -49,26 +49,26 @@ Public Class Form4
 
 
         ' Get the graphics of object from which we want to copy the frame 
-        Dim g1 As Graphics = src.CreateGraphics()
+        Dim sourceGraphics As Graphics = src.CreateGraphics()
 
         ' Create a bitmap to capture the screen 
-        Dim bb As New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+        Dim dest As New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
 
         ' Get the graphics from the created bitmap to capture the screen 
-        Dim g As Graphics = Graphics.FromImage(bb)
+        Dim destGraphics As Graphics = Graphics.FromImage(dest)
 
         ' Copy what the screen shows over the given control, the player above it included
-        g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
+        destGraphics.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
-        ' Create another image and clone the contents of Bitmap 'bb' 
-        Dim bb1 As Bitmap
-        bb1 = bb.Clone()
+        ' Create another image and clone the contents of Bitmap 'dest' 
+        Dim copy As Bitmap
+        copy = dest.Clone()
 
         ' Dispose graphics objects and the capture bitmap, now cloned
-        g1.Dispose()
-        g.Dispose()
-        bb.Dispose()
-        Return bb1
+        sourceGraphics.Dispose()
+        destGraphics.Dispose()
+        dest.Dispose()
+        Return copy
 
     End Function
 
