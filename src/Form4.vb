@@ -1756,7 +1756,7 @@ Public Class Form4
 
                 Next
 
-                Dim s As Integer = 0
+                Dim mask As Integer = 0
                 Dim jj As Integer = 0
 
                 ' Checked: 11 planes per frame, plane jj holding bit jj of each mapped brightness.
@@ -1769,49 +1769,49 @@ Public Class Form4
                     For fy = 0 To 4095
                         For jj = 0 To 10
 
-                            s = 0
+                            mask = 0
 
 
-                            ' s is 2 to the power jj, from 1 for jj = 0 up to 1024 for jj = 10,
+                            ' mask is 2 to the power jj, from 1 for jj = 0 up to 1024 for jj = 10,
                             ' matching the 0-2047 output of the curve.
-                            If (jj = 0) Then s = 1
-                            If (jj = 1) Then s = 2
-                            If (jj = 2) Then s = 4
-                            If (jj = 3) Then s = 8
-                            If (jj = 4) Then s = 16
-                            If (jj = 5) Then s = 32
-                            If (jj = 6) Then s = 64
-                            If (jj = 7) Then s = 128
-                            If (jj = 8) Then s = 256
-                            If (jj = 9) Then s = 512
-                            If (jj = 10) Then s = 1024
+                            If (jj = 0) Then mask = 1
+                            If (jj = 1) Then mask = 2
+                            If (jj = 2) Then mask = 4
+                            If (jj = 3) Then mask = 8
+                            If (jj = 4) Then mask = 16
+                            If (jj = 5) Then mask = 32
+                            If (jj = 6) Then mask = 64
+                            If (jj = 7) Then mask = 128
+                            If (jj = 8) Then mask = 256
+                            If (jj = 9) Then mask = 512
+                            If (jj = 10) Then mask = 1024
 
                             ' Byte layout: bit N of comp(fy, jj) is bit jj of band N's value, so
                             ' one byte carries the same sample position for all 8 bands. Example:
                             ' band 0 value 538 = 512 + 16 + 8 + 2 sets bit 0 in planes 1, 3, 4 and
                             ' 9. The And gives a nonzero Int16, which converts to True.
-                            If (last(fy) And s) Then
+                            If (last(fy) And mask) Then
                                 comp(fy, jj) += 1
                             End If
-                            If (last1(fy) And s) Then
+                            If (last1(fy) And mask) Then
                                 comp(fy, jj) += 2
                             End If
-                            If (last2(fy) And s) Then
+                            If (last2(fy) And mask) Then
                                 comp(fy, jj) += 4
                             End If
-                            If (last3(fy) And s) Then
+                            If (last3(fy) And mask) Then
                                 comp(fy, jj) += 8
                             End If
-                            If (last4(fy) And s) Then
+                            If (last4(fy) And mask) Then
                                 comp(fy, jj) += 16
                             End If
-                            If (last5(fy) And s) Then
+                            If (last5(fy) And mask) Then
                                 comp(fy, jj) += 32
                             End If
-                            If (last6(fy) And s) Then
+                            If (last6(fy) And mask) Then
                                 comp(fy, jj) += 64
                             End If
-                            If (last7(fy) And s) Then
+                            If (last7(fy) And mask) Then
                                 comp(fy, jj) += 128
                             End If
 
@@ -2306,7 +2306,7 @@ Public Class Form4
 
                 Next
 
-                Dim s As Integer = 0
+                Dim mask As Integer = 0
                 Dim jj As Integer = 0
 
                 If CheckBox1.Checked = True Then
@@ -2315,43 +2315,43 @@ Public Class Form4
                     For fy = 0 To 4095
                         For jj = 0 To 10
 
-                            s = 0
+                            mask = 0
 
 
-                            If (jj = 0) Then s = 1
-                            If (jj = 1) Then s = 2
-                            If (jj = 2) Then s = 4
-                            If (jj = 3) Then s = 8
-                            If (jj = 4) Then s = 16
-                            If (jj = 5) Then s = 32
-                            If (jj = 6) Then s = 64
-                            If (jj = 7) Then s = 128
-                            If (jj = 8) Then s = 256
-                            If (jj = 9) Then s = 512
-                            If (jj = 10) Then s = 1024
+                            If (jj = 0) Then mask = 1
+                            If (jj = 1) Then mask = 2
+                            If (jj = 2) Then mask = 4
+                            If (jj = 3) Then mask = 8
+                            If (jj = 4) Then mask = 16
+                            If (jj = 5) Then mask = 32
+                            If (jj = 6) Then mask = 64
+                            If (jj = 7) Then mask = 128
+                            If (jj = 8) Then mask = 256
+                            If (jj = 9) Then mask = 512
+                            If (jj = 10) Then mask = 1024
 
-                            If (last(fy) And s) Then
+                            If (last(fy) And mask) Then
                                 comp(fy, jj) += 1
                             End If
-                            If (last1(fy) And s) Then
+                            If (last1(fy) And mask) Then
                                 comp(fy, jj) += 2
                             End If
-                            If (last2(fy) And s) Then
+                            If (last2(fy) And mask) Then
                                 comp(fy, jj) += 4
                             End If
-                            If (last3(fy) And s) Then
+                            If (last3(fy) And mask) Then
                                 comp(fy, jj) += 8
                             End If
-                            If (last4(fy) And s) Then
+                            If (last4(fy) And mask) Then
                                 comp(fy, jj) += 16
                             End If
-                            If (last5(fy) And s) Then
+                            If (last5(fy) And mask) Then
                                 comp(fy, jj) += 32
                             End If
-                            If (last6(fy) And s) Then
+                            If (last6(fy) And mask) Then
                                 comp(fy, jj) += 64
                             End If
-                            If (last7(fy) And s) Then
+                            If (last7(fy) And mask) Then
                                 comp(fy, jj) += 128
                             End If
 

@@ -1771,7 +1771,7 @@ Public Class Form5
                 comp(fy, fx) = 0
             Next
         Next
-        Dim i As Integer
+        Dim mask As Integer
         Dim j As Integer
         ' CheckBox1 selects the output. Checked writes 11 planes of 4096 bytes, 45056 bytes per
         ' frame. Unchecked writes one plane of 4096 bytes. Header offset 16 records which one, so
@@ -1781,33 +1781,33 @@ Public Class Form5
             While fy <= 4095
                 j = 0
                 While j <= 10
-                    i = 0
-                    ' i is 2 ^ j, the bit tested in each curved value. Eleven bits are enough
+                    mask = 0
+                    ' mask is 2 ^ j, the bit tested in each curved value. Eleven bits are enough
                     ' because the curve never exceeds 2047.
-                    If j = 0 Then i = 1
-                    If j = 1 Then i = 2
-                    If j = 2 Then i = 4
-                    If j = 3 Then i = 8
-                    If j = 4 Then i = 16
-                    If j = 5 Then i = 32
-                    If j = 6 Then i = 64
-                    If j = 7 Then i = 128
-                    If j = 8 Then i = 256
-                    If j = 9 Then i = 512
-                    If j = 10 Then i = 1024
+                    If j = 0 Then mask = 1
+                    If j = 1 Then mask = 2
+                    If j = 2 Then mask = 4
+                    If j = 3 Then mask = 8
+                    If j = 4 Then mask = 16
+                    If j = 5 Then mask = 32
+                    If j = 6 Then mask = 64
+                    If j = 7 Then mask = 128
+                    If j = 8 Then mask = 256
+                    If j = 9 Then mask = 512
+                    If j = 10 Then mask = 1024
 
                     ' comp(fy, j) packs bit j of the same entry from all eight bands. Bit 0 comes
                     ' from dir (rows 0-15) and bit 7 from dir7 (rows 112-127). Example: dir(5) =
                     ' 380 is binary 101111100, so bit 0 of comp(5, j) is set for j = 2, 3, 4, 5, 6
                     ' and 8.
-                    If (dir(fy) And i) <> 0 Then comp(fy, j) += &H1
-                    If (dir1(fy) And i) <> 0 Then comp(fy, j) += &H2
-                    If (dir2(fy) And i) <> 0 Then comp(fy, j) += &H4
-                    If (dir3(fy) And i) <> 0 Then comp(fy, j) += &H8
-                    If (dir4(fy) And i) <> 0 Then comp(fy, j) += &H10
-                    If (dir5(fy) And i) <> 0 Then comp(fy, j) += &H20
-                    If (dir6(fy) And i) <> 0 Then comp(fy, j) += &H40
-                    If (dir7(fy) And i) <> 0 Then comp(fy, j) += &H80
+                    If (dir(fy) And mask) <> 0 Then comp(fy, j) += &H1
+                    If (dir1(fy) And mask) <> 0 Then comp(fy, j) += &H2
+                    If (dir2(fy) And mask) <> 0 Then comp(fy, j) += &H4
+                    If (dir3(fy) And mask) <> 0 Then comp(fy, j) += &H8
+                    If (dir4(fy) And mask) <> 0 Then comp(fy, j) += &H10
+                    If (dir5(fy) And mask) <> 0 Then comp(fy, j) += &H20
+                    If (dir6(fy) And mask) <> 0 Then comp(fy, j) += &H40
+                    If (dir7(fy) And mask) <> 0 Then comp(fy, j) += &H80
                     j = j + 1
                 End While
                 fy = fy + 1
@@ -2558,34 +2558,34 @@ Public Class Form5
                 comp(fy, fx) = 0
             Next
         Next
-        Dim i As Integer
+        Dim mask As Integer
         Dim j As Integer
         If CheckBox1.Checked = True Then
             fy = 0
             While fy <= 4095
                 j = 0
                 While j <= 10
-                    i = 0
-                    If j = 0 Then i = 1
-                    If j = 1 Then i = 2
-                    If j = 2 Then i = 4
-                    If j = 3 Then i = 8
-                    If j = 4 Then i = 16
-                    If j = 5 Then i = 32
-                    If j = 6 Then i = 64
-                    If j = 7 Then i = 128
-                    If j = 8 Then i = 256
-                    If j = 9 Then i = 512
-                    If j = 10 Then i = 1024
+                    mask = 0
+                    If j = 0 Then mask = 1
+                    If j = 1 Then mask = 2
+                    If j = 2 Then mask = 4
+                    If j = 3 Then mask = 8
+                    If j = 4 Then mask = 16
+                    If j = 5 Then mask = 32
+                    If j = 6 Then mask = 64
+                    If j = 7 Then mask = 128
+                    If j = 8 Then mask = 256
+                    If j = 9 Then mask = 512
+                    If j = 10 Then mask = 1024
 
-                    If (dir(fy) And i) <> 0 Then comp(fy, j) += &H1
-                    If (dir1(fy) And i) <> 0 Then comp(fy, j) += &H2
-                    If (dir2(fy) And i) <> 0 Then comp(fy, j) += &H4
-                    If (dir3(fy) And i) <> 0 Then comp(fy, j) += &H8
-                    If (dir4(fy) And i) <> 0 Then comp(fy, j) += &H10
-                    If (dir5(fy) And i) <> 0 Then comp(fy, j) += &H20
-                    If (dir6(fy) And i) <> 0 Then comp(fy, j) += &H40
-                    If (dir7(fy) And i) <> 0 Then comp(fy, j) += &H80
+                    If (dir(fy) And mask) <> 0 Then comp(fy, j) += &H1
+                    If (dir1(fy) And mask) <> 0 Then comp(fy, j) += &H2
+                    If (dir2(fy) And mask) <> 0 Then comp(fy, j) += &H4
+                    If (dir3(fy) And mask) <> 0 Then comp(fy, j) += &H8
+                    If (dir4(fy) And mask) <> 0 Then comp(fy, j) += &H10
+                    If (dir5(fy) And mask) <> 0 Then comp(fy, j) += &H20
+                    If (dir6(fy) And mask) <> 0 Then comp(fy, j) += &H40
+                    If (dir7(fy) And mask) <> 0 Then comp(fy, j) += &H80
                     j = j + 1
                 End While
                 fy = fy + 1
