@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 ''' Plays the Flash movie named by Settings1.Default.fil frame by frame and writes panel data to a
 ''' .led file. Settings1.Default.colort picks the scheme: 0 runs Timer2_Tick, 1 runs Timer16_Tick
 ''' and 2 runs Timer4_Tick. Button1_Click writes the header and starts the matching timer. The
-''' stream filr, the frame index i and the loop fields are shared by all three ticks, so only one
+''' stream filr, the frame index frameIndex and the loop fields are shared by all three ticks, so only one
 ''' conversion may run per form.
 ''' </summary>
 Public Class Form4
@@ -15,7 +15,7 @@ Public Class Form4
     ''' a cancelled dialog the same name is offered again.
     ''' </summary>
     Private nfil As Int16 = 1
-    Dim textbox3 As String
+    Dim ledPath As String
     ''' <summary>
     ''' Opened by Button1_Click and held across ticks. It is closed when the converting tick passes
     ''' the last frame or fails on one, or else when the form closes.
@@ -23,7 +23,7 @@ Public Class Form4
     Dim filr As System.IO.FileStream
     Dim cc As Integer
     Dim mybmp As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
+    Dim litPixels As New Bitmap(128, 32, PixelFormat.Format24bppRgb)
     Dim textcolor As Color
     ''' <summary>
     ''' tak and tak1 have 4097 entries because VB array bounds are inclusive. Timer16_Tick uses
@@ -49,26 +49,26 @@ Public Class Form4
 
 
         ' Get the graphics of object from which we want to copy the frame 
-        Dim g1 As Graphics = src.CreateGraphics()
+        Dim sourceGraphics As Graphics = src.CreateGraphics()
 
         ' Create a bitmap to capture the screen 
-        Dim bb As New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+        Dim dest As New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
 
         ' Get the graphics from the created bitmap to capture the screen 
-        Dim g As Graphics = Graphics.FromImage(bb)
+        Dim destGraphics As Graphics = Graphics.FromImage(dest)
 
         ' Copy what the screen shows over the given control, the player above it included
-        g.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
+        destGraphics.CopyFromScreen(src.PointToScreen(Point.Round(rect.Location)), Point.Empty, Size.Round(rect.Size))
 
-        ' Create another image and clone the contents of Bitmap 'bb' 
-        Dim bb1 As Bitmap
-        bb1 = bb.Clone()
+        ' Create another image and clone the contents of Bitmap 'dest' 
+        Dim copy As Bitmap
+        copy = dest.Clone()
 
         ' Dispose graphics objects and the capture bitmap, now cloned
-        g1.Dispose()
-        g.Dispose()
-        bb.Dispose()
-        Return bb1
+        sourceGraphics.Dispose()
+        destGraphics.Dispose()
+        dest.Dispose()
+        Return copy
 
     End Function
 
@@ -166,17 +166,17 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
+                ledPath = SaveFileDialog1.FileName
                 ' OpenOrCreate does not truncate, so the old file is deleted first. Otherwise a
                 ' shorter conversion would leave the tail of a longer earlier file behind.
                 ' File.Delete does nothing when the file does not exist.
-                System.IO.File.Delete(textbox3)
+                System.IO.File.Delete(ledPath)
 
                 ' Header layout by byte offset. Offsets 0-3 hold 120, offset 4 holds 128, 5-8 are
                 ' zero, 9 holds 1, and 10-11 are zero. Offset 12 holds Settings1.Default.cod,
                 ' 13-15 are zero, 16 is the CheckBox1 flag, 17-31 are zero, and 32-33 hold the
                 ' width.
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
@@ -563,10 +563,10 @@ Public Class Form4
 
 
                 ' Frame indexes run 0 to TotalFrames - 1, matching the Value the tick sets before
-                ' it advances i.
+                ' it advances frameIndex.
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                ' i is shared by all three ticks and must be reset before each start.
-                i = 0
+                ' frameIndex is shared by all three ticks and must be reset before each start.
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 ' The buttons are not enabled again. Timer3 closes the form after the last frame
                 ' or a failed one, so filr cannot be replaced while a timer still writes to it.
@@ -585,10 +585,10 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
-                System.IO.File.Delete(textbox3)
+                ledPath = SaveFileDialog1.FileName
+                System.IO.File.Delete(ledPath)
 
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
@@ -968,7 +968,7 @@ Public Class Form4
 
 
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                i = 0
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 Button1.Enabled = False
                 Button2.Enabled = False
@@ -986,10 +986,10 @@ Public Class Form4
             If (SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
                 nfil = nfil + 1
                 ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                textbox3 = SaveFileDialog1.FileName
-                System.IO.File.Delete(textbox3)
+                ledPath = SaveFileDialog1.FileName
+                System.IO.File.Delete(ledPath)
 
-                filr = New System.IO.FileStream(textbox3, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                filr = New System.IO.FileStream(ledPath, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
                 filr.WriteByte(120)
@@ -1390,7 +1390,7 @@ Public Class Form4
 
 
                 ProgressBar1.Maximum = AxShockwaveFlash2.TotalFrames - 1
-                i = 0
+                frameIndex = 0
                 ProgressBar1.Visible = True
                 Button1.Enabled = False
                 Button2.Enabled = False
@@ -1415,19 +1415,17 @@ Public Class Form4
         ' The Catch ends the conversion on any exception and shows it, as the frame that threw
         ' is missing from the file.
         Try
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ' Value is set before i advances, so it runs 0 to TotalFrames - 1 and stays within
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ' Value is set before frameIndex advances, so it runs 0 to TotalFrames - 1 and stays within
                 ' Maximum.
-                ProgressBar1.Value = i
+                ProgressBar1.Value = frameIndex
                 ' Refresh repaints the control after the jump, so the capture below reads the
                 ' frame just selected.
-                AxShockwaveFlash2.GotoFrame(i)
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
+                frameIndex = frameIndex + 1
                 ' The title shows how many frames have been taken so far.
-                Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+                Me.Text = frameIndex
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 ' The band arrays are allocated on every tick, so the += sums below start from
@@ -1758,7 +1756,7 @@ Public Class Form4
 
                 Next
 
-                Dim s As Integer = 0
+                Dim mask As Integer = 0
                 Dim jj As Integer = 0
 
                 ' Checked: 11 planes per frame, plane jj holding bit jj of each mapped brightness.
@@ -1771,49 +1769,49 @@ Public Class Form4
                     For fy = 0 To 4095
                         For jj = 0 To 10
 
-                            s = 0
+                            mask = 0
 
 
-                            ' s is 2 to the power jj, from 1 for jj = 0 up to 1024 for jj = 10,
+                            ' mask is 2 to the power jj, from 1 for jj = 0 up to 1024 for jj = 10,
                             ' matching the 0-2047 output of the curve.
-                            If (jj = 0) Then s = 1
-                            If (jj = 1) Then s = 2
-                            If (jj = 2) Then s = 4
-                            If (jj = 3) Then s = 8
-                            If (jj = 4) Then s = 16
-                            If (jj = 5) Then s = 32
-                            If (jj = 6) Then s = 64
-                            If (jj = 7) Then s = 128
-                            If (jj = 8) Then s = 256
-                            If (jj = 9) Then s = 512
-                            If (jj = 10) Then s = 1024
+                            If (jj = 0) Then mask = 1
+                            If (jj = 1) Then mask = 2
+                            If (jj = 2) Then mask = 4
+                            If (jj = 3) Then mask = 8
+                            If (jj = 4) Then mask = 16
+                            If (jj = 5) Then mask = 32
+                            If (jj = 6) Then mask = 64
+                            If (jj = 7) Then mask = 128
+                            If (jj = 8) Then mask = 256
+                            If (jj = 9) Then mask = 512
+                            If (jj = 10) Then mask = 1024
 
                             ' Byte layout: bit N of comp(fy, jj) is bit jj of band N's value, so
                             ' one byte carries the same sample position for all 8 bands. Example:
                             ' band 0 value 538 = 512 + 16 + 8 + 2 sets bit 0 in planes 1, 3, 4 and
                             ' 9. The And gives a nonzero Int16, which converts to True.
-                            If (last(fy) And s) Then
+                            If (last(fy) And mask) Then
                                 comp(fy, jj) += 1
                             End If
-                            If (last1(fy) And s) Then
+                            If (last1(fy) And mask) Then
                                 comp(fy, jj) += 2
                             End If
-                            If (last2(fy) And s) Then
+                            If (last2(fy) And mask) Then
                                 comp(fy, jj) += 4
                             End If
-                            If (last3(fy) And s) Then
+                            If (last3(fy) And mask) Then
                                 comp(fy, jj) += 8
                             End If
-                            If (last4(fy) And s) Then
+                            If (last4(fy) And mask) Then
                                 comp(fy, jj) += 16
                             End If
-                            If (last5(fy) And s) Then
+                            If (last5(fy) And mask) Then
                                 comp(fy, jj) += 32
                             End If
-                            If (last6(fy) And s) Then
+                            If (last6(fy) And mask) Then
                                 comp(fy, jj) += 64
                             End If
-                            If (last7(fy) And s) Then
+                            If (last7(fy) And mask) Then
                                 comp(fy, jj) += 128
                             End If
 
@@ -1827,8 +1825,8 @@ Public Class Form4
                     ' start index negative, and the conversion ends in the Catch.
                     For jj = 0 To 10
 
-                        For lx = 0 To CInt(mybmp.Size.Width) * 16 - 1
-                            comp1(lx + CInt(4096 - CInt(mybmp.Size.Width) * 16), jj) = comp(lx, jj)
+                        For lx = 0 To mybmp.Size.Width * 16 - 1
+                            comp1(lx + 4096 - mybmp.Size.Width * 16, jj) = comp(lx, jj)
                         Next
                     Next
 
@@ -1876,8 +1874,8 @@ Public Class Form4
 
                     Next
 
-                    For lx = 0 To CInt(mybmp.Size.Width) * 16 - 1
-                        comp1(lx + CInt(4096 - CInt(mybmp.Size.Width) * 16), 0) = comp(lx, 0)
+                    For lx = 0 To mybmp.Size.Width * 16 - 1
+                        comp1(lx + 4096 - mybmp.Size.Width * 16, 0) = comp(lx, 0)
                     Next
 
                     ' An on/off frame is 4096 bytes, one bit per band in each byte.
@@ -1926,14 +1924,12 @@ Public Class Form4
         Try
 
 
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ProgressBar1.Value = i
-                AxShockwaveFlash2.GotoFrame(i)
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ProgressBar1.Value = frameIndex
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
-                Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+                frameIndex = frameIndex + 1
+                Me.Text = frameIndex
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
                 Dim last(4096) As Int16
@@ -1944,21 +1940,21 @@ Public Class Form4
                 Dim last5(4096) As Int16
                 Dim last6(4096) As Int16
                 Dim last7(4096) As Int16
-                Dim f As Byte
+                Dim pair As Byte
 
                 fx = 0
                 ly = 0
                 cc = 0
 
-                ' Entry order within one column: for f = 0, each row from the band's bottom gives
-                ' a red entry then a green entry (16 entries). For f = 1, each row gives a blue
-                ' entry then a red entry again (16 more). So cc = 32*lx + 16*f + 2*fy + slot, and
+                ' Entry order within one column: for pair = 0, each row from the band's bottom gives
+                ' a red entry then a green entry (16 entries). For pair = 1, each row gives a blue
+                ' entry then a red entry again (16 more). So cc = 32*lx + 16*pair + 2*fy + slot, and
                 ' column 127 ends at cc 4095.
                 For lx = 0 To 127
-                    For f = 0 To 1
+                    For pair = 0 To 1
                         For fy = 0 To 7
 
-                            If f = 0 Then
+                            If pair = 0 Then
                                 If lx < mybmp.Size.Width Then
                                     ' Bands are 8 rows here. Band N covers rows 8N to 8N+7 and is
                                     ' read bottom row first (7 - fy). Rows beyond 64 are not
@@ -2003,7 +1999,7 @@ Public Class Form4
 
                                 End If
                                 ' cc advances whether or not the column was sampled, so entry
-                                ' positions depend only on lx, f and fy.
+                                ' positions depend only on lx, pair and fy.
                                 cc += 1
 
                                 If lx < mybmp.Size.Width Then
@@ -2310,7 +2306,7 @@ Public Class Form4
 
                 Next
 
-                Dim s As Integer = 0
+                Dim mask As Integer = 0
                 Dim jj As Integer = 0
 
                 If CheckBox1.Checked = True Then
@@ -2319,43 +2315,43 @@ Public Class Form4
                     For fy = 0 To 4095
                         For jj = 0 To 10
 
-                            s = 0
+                            mask = 0
 
 
-                            If (jj = 0) Then s = 1
-                            If (jj = 1) Then s = 2
-                            If (jj = 2) Then s = 4
-                            If (jj = 3) Then s = 8
-                            If (jj = 4) Then s = 16
-                            If (jj = 5) Then s = 32
-                            If (jj = 6) Then s = 64
-                            If (jj = 7) Then s = 128
-                            If (jj = 8) Then s = 256
-                            If (jj = 9) Then s = 512
-                            If (jj = 10) Then s = 1024
+                            If (jj = 0) Then mask = 1
+                            If (jj = 1) Then mask = 2
+                            If (jj = 2) Then mask = 4
+                            If (jj = 3) Then mask = 8
+                            If (jj = 4) Then mask = 16
+                            If (jj = 5) Then mask = 32
+                            If (jj = 6) Then mask = 64
+                            If (jj = 7) Then mask = 128
+                            If (jj = 8) Then mask = 256
+                            If (jj = 9) Then mask = 512
+                            If (jj = 10) Then mask = 1024
 
-                            If (last(fy) And s) Then
+                            If (last(fy) And mask) Then
                                 comp(fy, jj) += 1
                             End If
-                            If (last1(fy) And s) Then
+                            If (last1(fy) And mask) Then
                                 comp(fy, jj) += 2
                             End If
-                            If (last2(fy) And s) Then
+                            If (last2(fy) And mask) Then
                                 comp(fy, jj) += 4
                             End If
-                            If (last3(fy) And s) Then
+                            If (last3(fy) And mask) Then
                                 comp(fy, jj) += 8
                             End If
-                            If (last4(fy) And s) Then
+                            If (last4(fy) And mask) Then
                                 comp(fy, jj) += 16
                             End If
-                            If (last5(fy) And s) Then
+                            If (last5(fy) And mask) Then
                                 comp(fy, jj) += 32
                             End If
-                            If (last6(fy) And s) Then
+                            If (last6(fy) And mask) Then
                                 comp(fy, jj) += 64
                             End If
-                            If (last7(fy) And s) Then
+                            If (last7(fy) And mask) Then
                                 comp(fy, jj) += 128
                             End If
 
@@ -2368,8 +2364,8 @@ Public Class Form4
                         ' Each column uses 32 entries, so width*32 entries are right-aligned. A
                         ' 64-pixel capture fills 2048-4095. Captures wider than 128 pixels make
                         ' the start index negative, and the conversion ends in the Catch.
-                        For lx = 0 To CInt(mybmp.Size.Width * 2 * 16) - 1
-                            comp1(lx + CInt(4096 - CInt(mybmp.Size.Width * 2 * 16)), jj) = comp(lx, jj)
+                        For lx = 0 To mybmp.Size.Width * 2 * 16 - 1
+                            comp1(lx + 4096 - mybmp.Size.Width * 2 * 16, jj) = comp(lx, jj)
                         Next
                     Next
 
@@ -2415,8 +2411,8 @@ Public Class Form4
                     Next
 
                     ' Same right-alignment for the single on/off plane, 4096 bytes per frame.
-                    For lx = 0 To CInt(mybmp.Size.Width * 2 * 16) - 1
-                        comp1(lx + CInt(4096 - CInt(mybmp.Size.Width * 2 * 16)), 0) = comp(lx, 0)
+                    For lx = 0 To mybmp.Size.Width * 2 * 16 - 1
+                        comp1(lx + 4096 - mybmp.Size.Width * 2 * 16, 0) = comp(lx, 0)
                     Next
 
                     For ly = 0 To 4095
@@ -2452,7 +2448,6 @@ Public Class Form4
     Private fx As Int16
     Private fy As Int16
     Private lx As Int16
-    Private lmo As Int16
 
     Private ly As Int16
     ''' <summary>
@@ -2465,10 +2460,9 @@ Public Class Form4
     ''' Index of the next frame to capture, reset to 0 by Button1_Click and shared by Timer2, Timer4
     ''' and Timer16.
     ''' </summary>
-    Private i As Long
+    Private frameIndex As Long
 
 
-    Private buf As New Bitmap(16 * 4, 6 * 4, PixelFormat.Format24bppRgb)
 
 
     ''' <summary>
@@ -2480,14 +2474,13 @@ Public Class Form4
         Try
 
 
-            If i < AxShockwaveFlash2.TotalFrames Then
-                ProgressBar1.Value = i
-                AxShockwaveFlash2.GotoFrame(i)
+            If frameIndex < AxShockwaveFlash2.TotalFrames Then
+                ProgressBar1.Value = frameIndex
+                AxShockwaveFlash2.GotoFrame(frameIndex)
                 AxShockwaveFlash2.Refresh()
-                i = i + 1
-                Me.Text = i
-                mybmp = New Bitmap(Settings1.Default.w * (majolx), Settings1.Default.h * (majoly), PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
+                frameIndex = frameIndex + 1
+                Me.Text = frameIndex
+                litPixels = New Bitmap(Settings1.Default.w * majolx, Settings1.Default.h * majoly, PixelFormat.Format24bppRgb)
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
 
@@ -2515,76 +2508,76 @@ Public Class Form4
                                     ' inside the capture.
                                     If lx < mybmp.Size.Width Then
 
-                                        textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
+                                        textcolor = mybmp.GetPixel(lx + fx + (c * 4), ((ly * 4) + fy))
                                         ' Red above 100 sets bit 0 of the red entry; each further
                                         ' band sets the next bit, up to bit 7.
-                                        If textcolor.R > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.R > 100 Then tak(cc) += 1 : litPixels.SetPixel(lx + fx + (c * 4), (ly * 4) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 2 : litPixels.SetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 4 : litPixels.SetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 8 : litPixels.SetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 16 : litPixels.SetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 32 : litPixels.SetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 64 : litPixels.SetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.R > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy))
+                                            If textcolor.R > 100 Then tak(cc) += 128 : litPixels.SetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy), Color.Red)
                                         End If
 
 
                                     End If
                                     cc += 1
                                     If lx < mybmp.Size.Width Then
-                                        textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), ((ly * (3 + 1)) + fy))
+                                        textcolor = mybmp.GetPixel(lx + fx + (c * 4), ((ly * 4) + fy))
                                         ' Green above 100 sets the matching bit of the entry after
                                         ' the red one.
-                                        If textcolor.G > 100 Then tak(cc) += 1 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), (ly * (3 + 1)) + fy, Color.Red)
+                                        If textcolor.G > 100 Then tak(cc) += 1 : litPixels.SetPixel(lx + fx + (c * 4), (ly * 4) + fy, Color.Red)
 
                                         If mybmp.Size.Height > 8 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 2 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 8 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 2 : litPixels.SetPixel(lx + fx + (c * 4), 8 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 16 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 4 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 16 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 4 : litPixels.SetPixel(lx + fx + (c * 4), 16 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 24 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 8 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 24 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 8 : litPixels.SetPixel(lx + fx + (c * 4), 24 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 32 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 16 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 32 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 16 : litPixels.SetPixel(lx + fx + (c * 4), 32 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 40 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 32 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 40 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 32 : litPixels.SetPixel(lx + fx + (c * 4), 40 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 48 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 64 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 48 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 64 : litPixels.SetPixel(lx + fx + (c * 4), 48 + ((ly * 4) + fy), Color.Red)
                                         End If
                                         If mybmp.Size.Height > 56 Then
-                                            textcolor = mybmp.GetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy))
-                                            If textcolor.G > 100 Then tak(cc) += 128 : mybmp3.SetPixel(CInt(lx + fx + (c * 4)), 56 + ((ly * (3 + 1)) + fy), Color.Red)
+                                            textcolor = mybmp.GetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy))
+                                            If textcolor.G > 100 Then tak(cc) += 128 : litPixels.SetPixel(lx + fx + (c * 4), 56 + ((ly * 4) + fy), Color.Red)
                                         End If
 
 
@@ -2604,8 +2597,8 @@ Public Class Form4
                 ' Right-aligns width*16 entries at the end of the 4096-byte frame. A 128-pixel
                 ' capture fills 2048-4095. A capture wider than 256 pixels makes the index
                 ' negative, and the conversion ends in the Catch.
-                For lx = 0 To CInt(mybmp.Size.Width * 16) - 1
-                    tak1(lx + CInt(4096 - CInt(mybmp.Size.Width * 16))) = tak(lx)
+                For lx = 0 To mybmp.Size.Width * 16 - 1
+                    tak1(lx + 4096 - mybmp.Size.Width * 16) = tak(lx)
                 Next
 
 

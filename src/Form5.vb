@@ -4,18 +4,18 @@ Public Class Form5
     ''' Set once the player has been seen playing. Timer3 ends the recording only after this is
     ''' True, so the time before playback starts is not taken as the end of the clip.
     ''' </summary>
-    Private clos As Boolean
+    Private playbackSeen As Boolean
     ''' <summary>
     ''' True while a recording is in progress. Button3 then takes its stop branch, and Timer3 may
     ''' close the form when playback ends.
     ''' </summary>
-    Private bott As Boolean
+    Private recording As Boolean
     ''' <summary>
     ''' Number for the default file name offered by the save dialog. It goes up by one after each
     ''' confirmed save.
     ''' </summary>
     Private nfil As Int16 = 1
-    Private textbox3 As String
+    Private ledPath As String
     ''' <summary>
     ''' Output stream for the current recording. It is opened in Button3_Click and closed either
     ''' there or in Timer3_Tick.
@@ -24,7 +24,7 @@ Public Class Form5
     Private cc As Integer
 
     Dim mybmp As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
-    Dim mybmp3 As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
+    Dim litPixels As New Bitmap(128, 32, Imaging.PixelFormat.Format24bppRgb)
     Dim textcolor As Color
     ''' <summary>
     ''' VB array bounds are upper bounds, so tak and tak1 hold 4097 entries. The frame code uses
@@ -41,7 +41,6 @@ Public Class Form5
     Private fx As Int16
     Private fy As Int16
     Private lx As Int16
-    Private lmo As Int16
 
     Private ly As Int16
     ''' <summary>
@@ -148,16 +147,16 @@ Public Class Form5
     End Function
 
     ''' <summary>
-    ''' Watches for the end of playback. clos is set while the player is playing. Once the clip has
-    ''' played and then stopped while a recording runs (bott), the frame timer is stopped, the
+    ''' Watches for the end of playback. playbackSeen is set while the player is playing. Once the clip has
+    ''' played and then stopped while a recording runs (recording), the frame timer is stopped, the
     ''' stream flushed and closed, and the form closed.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            playbackSeen = True
         Else
-            If bott = True Then
-                If clos = True Then
+            If recording = True Then
+                If playbackSeen = True Then
                     Timer3.Enabled = False
                     If Settings1.Default.colort = 0 Then
                         ' The frame timer must be off before Me.Close, or Form5_FormClosing
@@ -183,12 +182,12 @@ Public Class Form5
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) asks for a file, writes the header for the current colort and
+    ''' The first click (recording False) asks for a file, writes the header for the current colort and
     ''' starts that mode's frame timer. The next click stops and closes. All modes share the same
     ''' first 32 header bytes, and the rest of the header differs in length from mode to mode.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If bott = False Then
+        If recording = False Then
             Dim a As Short
             If Settings1.Default.colort = 0 Then
                 SaveFileDialog1.Filter = "led file (*.led)|*.led"
@@ -196,12 +195,12 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
+                    ledPath = SaveFileDialog1.FileName
                     ' OpenOrCreate does not truncate, so the old file is deleted first. Otherwise
                     ' a longer earlier file would keep its tail after the new data. File.Delete
                     ' does not throw when the file does not exist.
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' Header offsets 0 to 15 are fixed bytes, with Settings cod at offset 12. The
                     ' whole header is 1175 bytes in this mode, so frame data starts at offset
                     ' 1175.
@@ -598,10 +597,10 @@ Public Class Form5
                         filr.WriteByte(1)
                     Next
 
-                    ' Frames for colort 0 come from Timer13_Tick. Setting bott makes the next
+                    ' Frames for colort 0 come from Timer13_Tick. Setting recording makes the next
                     ' click take the stop branch.
                     Timer13.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -612,9 +611,9 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    ledPath = SaveFileDialog1.FileName
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' The first 32 bytes match colort 0. The header is 1058 bytes in this mode.
                     filr.WriteByte(120)
                     filr.WriteByte(120)
@@ -884,7 +883,7 @@ Public Class Form5
                     Next
                     ' Frames for colort 1 come from Timer16_Tick.
                     Timer16.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -895,9 +894,9 @@ Public Class Form5
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     nfil += 1
                     ToolStripStatusLabel1.Text = "لطفا صبر کنید"
-                    textbox3 = SaveFileDialog1.FileName
-                    File.Delete(textbox3)
-                    filr = New FileStream(textbox3, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                    ledPath = SaveFileDialog1.FileName
+                    File.Delete(ledPath)
+                    filr = New FileStream(ledPath, FileMode.OpenOrCreate, FileAccess.ReadWrite)
                     ' The first 32 bytes match the other modes. The header is 1090 bytes in this
                     ' mode.
                     filr.WriteByte(120)
@@ -1201,7 +1200,7 @@ Public Class Form5
 
                     ' Frames for colort 2 come from Timer14_Tick.
                     Timer14.Enabled = True
-                    bott = True
+                    recording = True
                     Button3.Text = "توقف"
                 Else
                 End If
@@ -1222,7 +1221,7 @@ Public Class Form5
             Timer3.Enabled = False
             If Settings1.Default.colort = 0 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer3.Enabled = False
@@ -1232,7 +1231,7 @@ Public Class Form5
             End If
             If Settings1.Default.colort = 1 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer16.Enabled = False
@@ -1241,7 +1240,7 @@ Public Class Form5
             End If
             If Settings1.Default.colort = 2 Then
 
-                clos = False
+                playbackSeen = False
                 filr.Flush()
                 filr.Close()
                 Timer3.Enabled = False
@@ -1256,7 +1255,6 @@ Public Class Form5
     ''' the stream. Timer12 is still one of the timers that block closing the form.
     ''' </summary>
     Private Sub Timer12_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer12.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
 
         PictureBox1.Image = mybmp
@@ -1271,8 +1269,6 @@ Public Class Form5
     ''' written either as 11 bit planes or as one on/off plane.
     ''' </summary>
     Private Sub Timer13_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer13.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim dir() As Int16
         Dim dir1() As Int16
@@ -1775,7 +1771,7 @@ Public Class Form5
                 comp(fy, fx) = 0
             Next
         Next
-        Dim i As Integer
+        Dim mask As Integer
         Dim j As Integer
         ' CheckBox1 selects the output. Checked writes 11 planes of 4096 bytes, 45056 bytes per
         ' frame. Unchecked writes one plane of 4096 bytes. Header offset 16 records which one, so
@@ -1785,33 +1781,33 @@ Public Class Form5
             While fy <= 4095
                 j = 0
                 While j <= 10
-                    i = 0
-                    ' i is 2 ^ j, the bit tested in each curved value. Eleven bits are enough
+                    mask = 0
+                    ' mask is 2 ^ j, the bit tested in each curved value. Eleven bits are enough
                     ' because the curve never exceeds 2047.
-                    If j = 0 Then i = 1
-                    If j = 1 Then i = 2
-                    If j = 2 Then i = 4
-                    If j = 3 Then i = 8
-                    If j = 4 Then i = 16
-                    If j = 5 Then i = 32
-                    If j = 6 Then i = 64
-                    If j = 7 Then i = 128
-                    If j = 8 Then i = 256
-                    If j = 9 Then i = 512
-                    If j = 10 Then i = 1024
+                    If j = 0 Then mask = 1
+                    If j = 1 Then mask = 2
+                    If j = 2 Then mask = 4
+                    If j = 3 Then mask = 8
+                    If j = 4 Then mask = 16
+                    If j = 5 Then mask = 32
+                    If j = 6 Then mask = 64
+                    If j = 7 Then mask = 128
+                    If j = 8 Then mask = 256
+                    If j = 9 Then mask = 512
+                    If j = 10 Then mask = 1024
 
                     ' comp(fy, j) packs bit j of the same entry from all eight bands. Bit 0 comes
                     ' from dir (rows 0-15) and bit 7 from dir7 (rows 112-127). Example: dir(5) =
                     ' 380 is binary 101111100, so bit 0 of comp(5, j) is set for j = 2, 3, 4, 5, 6
                     ' and 8.
-                    If (dir(fy) And i) <> 0 Then comp(fy, j) += &H1
-                    If (dir1(fy) And i) <> 0 Then comp(fy, j) += &H2
-                    If (dir2(fy) And i) <> 0 Then comp(fy, j) += &H4
-                    If (dir3(fy) And i) <> 0 Then comp(fy, j) += &H8
-                    If (dir4(fy) And i) <> 0 Then comp(fy, j) += &H10
-                    If (dir5(fy) And i) <> 0 Then comp(fy, j) += &H20
-                    If (dir6(fy) And i) <> 0 Then comp(fy, j) += &H40
-                    If (dir7(fy) And i) <> 0 Then comp(fy, j) += &H80
+                    If (dir(fy) And mask) <> 0 Then comp(fy, j) += &H1
+                    If (dir1(fy) And mask) <> 0 Then comp(fy, j) += &H2
+                    If (dir2(fy) And mask) <> 0 Then comp(fy, j) += &H4
+                    If (dir3(fy) And mask) <> 0 Then comp(fy, j) += &H8
+                    If (dir4(fy) And mask) <> 0 Then comp(fy, j) += &H10
+                    If (dir5(fy) And mask) <> 0 Then comp(fy, j) += &H20
+                    If (dir6(fy) And mask) <> 0 Then comp(fy, j) += &H40
+                    If (dir7(fy) And mask) <> 0 Then comp(fy, j) += &H80
                     j = j + 1
                 End While
                 fy = fy + 1
@@ -1879,11 +1875,10 @@ Public Class Form5
     ''' <summary>
     ''' Encodes one frame for colort 1, with a capture area of w*16 by h*8. Each pixel gives two
     ''' bytes. The first has bit k set when red is lit in band k, the second the same for green. Lit
-    ''' pixels are painted red in mybmp3, which is shown in PictureBox1 as a preview.
+    ''' pixels are painted red in litPixels, which is shown in PictureBox1 as a preview.
     ''' </summary>
     Private Sub Timer16_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer16.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
+        litPixels = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim i As Int16
         ly = 0
@@ -1914,50 +1909,50 @@ Public Class Form5
                                 ' A channel counts as lit when it is 20 or more. No curve is
                                 ' applied in this mode.
                                 If textcolor.R > 19 Then
-                                    tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
+                                    tak(cc) += &H1 : litPixels.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : litPixels.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : litPixels.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : litPixels.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : litPixels.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : litPixels.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : litPixels.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.R > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : litPixels.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 
@@ -1969,50 +1964,50 @@ Public Class Form5
                                 If textcolor.G > 19 Then
                                     ' Green hits are painted red in the preview as well, so the
                                     ' preview shows any lit pixel in one color.
-                                    tak(cc) += &H1 : mybmp3.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
+                                    tak(cc) += &H1 : litPixels.SetPixel((i * 4) + fx + lx, ly * 4 + fy, Color.Red)
                                 End If
                                 If mybmp.Size.Height > 8 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H2 : mybmp3.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H2 : litPixels.SetPixel((i * 4) + fx + lx, 8 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 16 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H4 : mybmp3.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H4 : litPixels.SetPixel((i * 4) + fx + lx, 16 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 24 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H8 : mybmp3.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H8 : litPixels.SetPixel((i * 4) + fx + lx, 24 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 32 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H10 : mybmp3.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H10 : litPixels.SetPixel((i * 4) + fx + lx, 32 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 40 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy))
 
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H20 : mybmp3.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H20 : litPixels.SetPixel((i * 4) + fx + lx, 40 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 48 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H40 : mybmp3.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H40 : litPixels.SetPixel((i * 4) + fx + lx, 48 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
                                 If mybmp.Size.Height > 56 Then
                                     textcolor = mybmp.GetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy))
                                     If textcolor.G > 19 Then
-                                        tak(cc) += &H80 : mybmp3.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
+                                        tak(cc) += &H80 : litPixels.SetPixel((i * 4) + fx + lx, 56 + (ly * 4 + fy), Color.Red)
                                     End If
                                 End If
 
@@ -2038,7 +2033,7 @@ Public Class Form5
             Next
         Next
 
-        PictureBox1.Image = mybmp3
+        PictureBox1.Image = litPixels
     End Sub
     ''' <summary>
     ''' Encodes one frame for colort 2, with a capture area of w*16 by h*8. Each column gives 32
@@ -2047,8 +2042,6 @@ Public Class Form5
     ''' and curve as in Timer13_Tick, then into 11 planes or one on/off plane.
     ''' </summary>
     Private Sub Timer14_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer14.Tick
-        mybmp = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
-        mybmp3 = New Bitmap(Settings1.Default.w * Settings1.Default.majox, Settings1.Default.h * Settings1.Default.majoy, Imaging.PixelFormat.Format24bppRgb)
         mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
         Dim dir() As Int16
         Dim dir1() As Int16
@@ -2067,16 +2060,16 @@ Public Class Form5
         ReDim dir6(4096)
         ReDim dir7(4096)
         fx = 0 : ly = 0 : cc = 0 : lx = 0
-        Dim cc1 As Byte
-        ' Entry index cc = lx * 32 + cc1 * 16 + fy * 2, plus 0 or 1 for the second value of the
+        Dim pair As Byte
+        ' Entry index cc = lx * 32 + pair * 16 + fy * 2, plus 0 or 1 for the second value of the
         ' pair. Rows are read bottom-up within a band: fy = 0 is row 7. Example: red of column 1,
         ' row 7 is entry 32, and its green is entry 33. 128 columns fill all 4096 entries.
         While lx <= 127
-            cc1 = 0
-            While cc1 <= 1
+            pair = 0
+            While pair <= 1
                 fy = 0
                 While fy <= 7
-                    If cc1 = 0 Then
+                    If pair = 0 Then
                         If lx < mybmp.Size.Width Then
                             textcolor = mybmp.GetPixel(lx + fx, 7 - (ly + fy))
                             dir(cc) = textcolor.R
@@ -2214,7 +2207,7 @@ Public Class Form5
                     End If
                     fy += 1
                 End While
-                cc1 += 1
+                pair += 1
             End While
             lx += 1
         End While
@@ -2565,34 +2558,34 @@ Public Class Form5
                 comp(fy, fx) = 0
             Next
         Next
-        Dim i As Integer
+        Dim mask As Integer
         Dim j As Integer
         If CheckBox1.Checked = True Then
             fy = 0
             While fy <= 4095
                 j = 0
                 While j <= 10
-                    i = 0
-                    If j = 0 Then i = 1
-                    If j = 1 Then i = 2
-                    If j = 2 Then i = 4
-                    If j = 3 Then i = 8
-                    If j = 4 Then i = 16
-                    If j = 5 Then i = 32
-                    If j = 6 Then i = 64
-                    If j = 7 Then i = 128
-                    If j = 8 Then i = 256
-                    If j = 9 Then i = 512
-                    If j = 10 Then i = 1024
+                    mask = 0
+                    If j = 0 Then mask = 1
+                    If j = 1 Then mask = 2
+                    If j = 2 Then mask = 4
+                    If j = 3 Then mask = 8
+                    If j = 4 Then mask = 16
+                    If j = 5 Then mask = 32
+                    If j = 6 Then mask = 64
+                    If j = 7 Then mask = 128
+                    If j = 8 Then mask = 256
+                    If j = 9 Then mask = 512
+                    If j = 10 Then mask = 1024
 
-                    If (dir(fy) And i) <> 0 Then comp(fy, j) += &H1
-                    If (dir1(fy) And i) <> 0 Then comp(fy, j) += &H2
-                    If (dir2(fy) And i) <> 0 Then comp(fy, j) += &H4
-                    If (dir3(fy) And i) <> 0 Then comp(fy, j) += &H8
-                    If (dir4(fy) And i) <> 0 Then comp(fy, j) += &H10
-                    If (dir5(fy) And i) <> 0 Then comp(fy, j) += &H20
-                    If (dir6(fy) And i) <> 0 Then comp(fy, j) += &H40
-                    If (dir7(fy) And i) <> 0 Then comp(fy, j) += &H80
+                    If (dir(fy) And mask) <> 0 Then comp(fy, j) += &H1
+                    If (dir1(fy) And mask) <> 0 Then comp(fy, j) += &H2
+                    If (dir2(fy) And mask) <> 0 Then comp(fy, j) += &H4
+                    If (dir3(fy) And mask) <> 0 Then comp(fy, j) += &H8
+                    If (dir4(fy) And mask) <> 0 Then comp(fy, j) += &H10
+                    If (dir5(fy) And mask) <> 0 Then comp(fy, j) += &H20
+                    If (dir6(fy) And mask) <> 0 Then comp(fy, j) += &H40
+                    If (dir7(fy) And mask) <> 0 Then comp(fy, j) += &H80
                     j = j + 1
                 End While
                 fy = fy + 1
