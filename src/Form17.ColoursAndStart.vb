@@ -365,7 +365,7 @@ Partial Public Class Form17
     Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.Click
 
     End Sub
-    Private Sub Button4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' The dialog result is not checked. If the dialog is cancelled, its Color keeps its
         ' previous value, and r, g and b are rewritten unchanged.
         ColorDialog1.ShowDialog()
@@ -379,7 +379,7 @@ Partial Public Class Form17
         MyBackColor = ColorDialog2.Color
         Timer4.Enabled = True
     End Sub
-    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ColorDialog9.ShowDialog()
         Timer4.Enabled = True
     End Sub
@@ -409,7 +409,7 @@ Partial Public Class Form17
         ' The confirm button the status line asks for: it starts the chosen effect again.
         Timer11.Enabled = True
     End Sub
-    Private Sub ComboBox2_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         speed = ComboBox2.Text
         Timer4.Enabled = True
     End Sub

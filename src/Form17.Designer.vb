@@ -83,7 +83,7 @@ Partial Class Form17
         Me.StatusStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'GroupBox18: the preview; Form1_Load sizes PictureBox1 and centres it on (518, 141).
+        'GroupBox18: the preview; Form17_Load sizes PictureBox1 and centres it on (518, 141).
         '
         Me.GroupBox18.Controls.Add(Me.PictureBox1)
         Me.GroupBox18.Location = New System.Drawing.Point(0, 0)
@@ -132,7 +132,7 @@ Partial Class Form17
         Me.ComboBox1.Location = New System.Drawing.Point(10, 76)
         Me.ComboBox1.Size = New System.Drawing.Size(200, 21)
         Me.ComboBox1.SelectedIndex = 0
-        ' Form1_Load sets the speed from the sign width, 0 included, so the box takes typed text.
+        ' Form17_Load sets the speed from the sign width, 0 included, so the box takes typed text.
         Me.ComboBox2.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10"})
         Me.ComboBox2.Location = New System.Drawing.Point(220, 76)
         Me.ComboBox2.Size = New System.Drawing.Size(50, 21)

@@ -194,7 +194,7 @@ Partial Public Class Form17
     ''' </summary>
     Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
         If ComboBox11.Text = "swf" Then
-            CloseToolStripMenuItem_Click(sender, e)
+            ImportSwfToolStripMenuItem_Click(sender, e)
         ElseIf ComboBox11.Text = "windows" Then
             ImportWindowsToolStripMenuItem_Click(sender, e)
         End If
@@ -202,7 +202,7 @@ Partial Public Class Form17
     End Sub
 
     ''' <summary>
-    ''' One-shot, enabled by Form1_Load: adds the border patterns saved in border/ to ComboBox5 and
+    ''' One-shot, enabled by Form17_Load: adds the border patterns saved in border/ to ComboBox5 and
     ''' the animation folders in animation/ to ComboBox11, both relative to the working folder.
     ''' </summary>
     Private Sub Timer15_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer15.Tick

@@ -11,7 +11,7 @@ Partial Public Class Form17
     ''' while RadioButton6 is checked and none of the three listed effect entries is selected, every
     ''' frame is first merged over the background.
     ''' </summary>
-    Private Sub Timer1_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         If RadioButton6.Checked Then
             If ComboBox11.Text <> "بدونه انیمیشن" Then
@@ -188,7 +188,7 @@ Partial Public Class Form17
         NUME12 = False
     End Sub
 
-    Private Sub NumericUpDown13_MouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NumericUpDown13.MouseUp
+    Private Sub NumericUpDown13_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NumericUpDown13.MouseUp
         NUME13 = False
 
     End Sub
@@ -225,10 +225,10 @@ Partial Public Class Form17
         End If
 
     End Sub
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form17_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
     End Sub
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form17_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Disposing during closing means this instance cannot be shown again, so a new instance is
         ' needed.
         Me.Dispose()
@@ -247,7 +247,7 @@ Partial Public Class Form17
         edit = editt
         edit_sav = editt
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form17_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         Dim a, d As Short
         Dim aa, dd As Integer
@@ -463,7 +463,7 @@ Partial Public Class Form17
         MessageBox.Show("Model:" & Settings1.Default.anih & " *" & Settings1.Default.aniw, "مشخصات", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
     End Sub
-    Private Sub CloseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImportSwfToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         OpenFileDialog1.Filter = "swf files|*.swf"
 
@@ -559,7 +559,7 @@ Partial Public Class Form17
         ym = ycount
         Timer1.Enabled = True
     End Sub
-    Private Sub PictureBox1_MouseMove1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         If don Then
             ' During a drag, playback ticks as fast as the timer allows. Releasing the drag
             ' restores the 20 ms interval below.
