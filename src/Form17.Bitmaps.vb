@@ -122,7 +122,7 @@ Partial Public Class Form17
         Next
     End Function
 
-    Function pic_frm()
+    Function LoadBorderPattern()
         ' The three names checked here are combo entries that are not border files. Every other
         ' entry is loaded as a file from the border folder.
         If ComboBox5.Text <> "ثابت" Then

@@ -9,7 +9,7 @@ Partial Public Class Form17
     ''' pattern it first advances the scroll offset, unless don is set, then tiles the fbw by fbh
     ''' pattern along all four edges.
     ''' </summary>
-    Function frm()
+    Function DrawBorder()
         Dim a, b, x, y As Integer
         ' These two choices draw nothing.
         If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
@@ -35,7 +35,7 @@ Partial Public Class Form17
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
         Else
-            pic_frm()
+            LoadBorderPattern()
             If Not don Then
                 ' Raising frm_marw moves the pattern left along the top, down the left side, right
                 ' along the bottom and up the right side; lowering it reverses the loop.
@@ -159,7 +159,7 @@ Partial Public Class Form17
     ''' mybmp2. Runs only with RadioButton6 checked and a ComboBox11 choice other than the three
     ''' skipped here.
     ''' </summary>
-    Function backg()
+    Function DrawBackground()
         Do
             If RadioButton6.Checked Then
                 If ComboBox11.Text <> "بدونه انیمیشن" Then
@@ -474,14 +474,14 @@ Partial Public Class Form17
                 Next
             End If
         End If
-        ' Borders go on after outlining, so the edge passes never see border pixels. Each frm call
+        ' Borders go on after outlining, so the edge passes never see border pixels. Each DrawBorder call
         ' also advances the moving pattern through its speed counter, so consecutive stored frames
         ' carry successively shifted borders.
         For cr = 1 To x - 1
             mybmp = New Bitmap(CInt(Settings1.Default.aniw), CInt(Settings1.Default.anih), PixelFormat.Format24bppRgb)
-            ' mybmp now refers to the stored frame, so frm draws straight into rr(cr).
+            ' mybmp now refers to the stored frame, so DrawBorder draws straight into rr(cr).
             mybmp = rr(cr)
-            frm()
+            DrawBorder()
             rr(cr) = mybmp
         Next
         Timer1.Enabled = True

@@ -415,7 +415,7 @@ Partial Public Class Form17
     End Sub
     ''' <summary>
     ''' Starts the selected animation. It first writes defaults, then lets the selected entry
-    ''' override them, then calls rava.
+    ''' override them, then calls BuildFrames.
     ''' </summary>
     Private Sub Timer11_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer11.Tick
         ' The interval is reset to 100 and the timer stopped, so each start of the timer gives a
@@ -595,36 +595,36 @@ Partial Public Class Form17
         ' sab is reassigned here, so it ends as NumericUpDown4.Value * 20 on every path, whatever
         ' the entry branches set.
         sab = NumericUpDown4.Value * 20
-        ' ra and cr are set before rava is called, the same order every handler here uses before
+        ' ra and cr are set before BuildFrames is called, the same order every handler here uses before
         ' calling it.
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown2_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown3_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown5_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown6_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub Timer12_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer12.Tick
 
@@ -664,12 +664,12 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub CheckBox8_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
 End Class

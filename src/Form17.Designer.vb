@@ -126,7 +126,7 @@ Partial Class Form17
         Me.CheckBox3.AutoSize = True
         Me.CheckBox3.Location = New System.Drawing.Point(100, 50)
         Me.CheckBox3.Text = "اعداد فارسی"
-        ' The entries are the texts that rava and Timer11 compare, the last one with its space.
+        ' The entries are the texts that BuildFrames and Timer11 compare, the last one with its space.
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.Items.AddRange(New Object() {"ثابت", "چپ به راست", "راست به چپ", "بالا به پایین", "پایین به بالا", "چپ به وسط", "راست به وسط", "بالا به وسط", "پایین به وسط", "وسط به راست", "وسط به چپ", "وسط به پایین", "وسط به بالا", "چشمک زمینه", "چشمک متن", "چرخشی", "لولایی افقی", "لولایی عمودی", "بزرگ شدن", "کوچک شدن", "بزرگ کوچک", "نویزی", "حروف چین از چپ بالا", "حروف چین از چپ پایین", "حروف چین از راست بالا", "حروف چین از راست پایین", "چپ چین", "راست چین", "راست چین از رو", "چپ چین از رو", "شانه ای عمودی", "شانه ای افقی", "ورود چرخشی", "خروج چرخشی", "افتادن", "ورود ازپایین", "ورود از بالا", "خروج از پایین", "خروج از بالا", "ورود از راست", "ورود از چپ", "خروج از راست", "خروج از چپ", "ورود از وسط عمودی", "خروج از وسط عمودی", "ورود از وسط افقی", "خروج از وسط افقی", "ورود از چپ و راست "})
         Me.ComboBox1.Location = New System.Drawing.Point(10, 76)
@@ -163,7 +163,7 @@ Partial Class Form17
         Me.Label11.AutoSize = True
         Me.Label11.Location = New System.Drawing.Point(70, 134)
         Me.Label11.Text = "مکث"
-        ' The rotation steps one past 0..359 at both ends, and rava turns it up to 359 + speed.
+        ' The rotation steps one past 0..359 at both ends, and BuildFrames turns it up to 359 + speed.
         Me.NumericUpDown13.Location = New System.Drawing.Point(170, 132)
         Me.NumericUpDown13.Maximum = New Decimal(New Integer() {370, 0, 0, 0})
         Me.NumericUpDown13.Minimum = New Decimal(New Integer() {1, 0, 0, -2147483648})

@@ -8,7 +8,7 @@ Partial Public Class Form17
     ''' sequence in a single pass and then call stopc. Any exception ends the loop, and the frames
     ''' stored so far remain in rr.
     ''' </summary>
-    Function rava()
+    Function BuildFrames()
         bakpros = True
 
         Try

@@ -17,14 +17,14 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub NumericUpDown7_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub TabPage7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -39,28 +39,28 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub CheckBox10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -90,7 +90,7 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub ImportWindowsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -124,21 +124,21 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub CheckBox8_CheckedChanged_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -190,7 +190,7 @@ Partial Public Class Form17
 
     ''' <summary>
     ''' "swf" and "windows" import a new animation through Form40 and Form50; any other entry is
-    ''' a folder under animation/ that backg draws behind the text.
+    ''' a folder under animation/ that DrawBackground draws behind the text.
     ''' </summary>
     Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
         If ComboBox11.Text = "swf" Then

@@ -28,7 +28,7 @@ Partial Public Class Form17
                             ' display at 1.
                             For cr = 1 To endr - 1
                                 mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
-                                backg()
+                                DrawBackground()
                                 mybmp3 = rr(cr)
                                 ' Both locks and the byte loop assume 3 bytes per pixel. Changing
                                 ' this format, or the format of the bitmaps above, breaks the
@@ -613,12 +613,12 @@ Partial Public Class Form17
             bh = Settings1.Default.aniw
             rotx = us.Width / 2
             roty = us.Height
-            ' Playback restarts at frame 1 before rava runs, so the preview matches the new
+            ' Playback restarts at frame 1 before BuildFrames runs, so the preview matches the new
             ' position.
             ra = True
             cr = 1
 
-            rava()
+            BuildFrames()
             '----------hr,hl,hu,hd -----------
 
 
@@ -676,7 +676,7 @@ Partial Public Class Form17
 
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
 
     End Sub
 
@@ -696,7 +696,7 @@ Partial Public Class Form17
         ra = True
 
         cr = 1
-        rava()
+        BuildFrames()
 
     End Sub
 
@@ -704,7 +704,7 @@ Partial Public Class Form17
 
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
 
     End Sub
 
@@ -712,7 +712,7 @@ Partial Public Class Form17
         ra = True
 
         cr = 1
-        rava()
+        BuildFrames()
 
     End Sub
 
@@ -721,7 +721,7 @@ Partial Public Class Form17
         ra = True
 
         cr = 1
-        rava()
+        BuildFrames()
 
     End Sub
 End Class

@@ -212,7 +212,7 @@ Public Class Form17Tests
         Dim pattern As New Bitmap("border/9.bmp")
         Dim frame = Function()
                         editor.mybmp = New Bitmap(64, 16, Imaging.PixelFormat.Format24bppRgb)
-                        editor.frm()
+                        editor.DrawBorder()
                         Return editor.mybmp
                     End Function
         Dim tile = Function(along As Integer, depth As Integer) pattern.GetPixel((along + editor.frm_marw) Mod 16, depth)
