@@ -425,13 +425,13 @@ Partial Public Class Form17
         efc = True
         enef = False
         rahnema = 1
-        ' CheckBox5 gives Down10 = 0 and CheckBox2 gives -40. If neither is checked, Down10 keeps
+        ' CheckBox5 gives patternStep = 0 and CheckBox2 gives -40. If neither is checked, patternStep keeps
         ' its earlier value.
         If CheckBox5.Checked Then
-            Down10 = 0
+            patternStep = 0
         End If
         If CheckBox2.Checked Then
-            Down10 = -40
+            patternStep = -40
         End If
         ' The speed value is scaled by 20. For example, 3 gives sab = 60.
         sab = NumericUpDown4.Value * 20
@@ -569,13 +569,13 @@ Partial Public Class Form17
             fsy = True
             boz = False
         End If
-        ' These two entries set Down10 after the checkbox step, so their value wins over CheckBox5
+        ' These two entries set patternStep after the checkbox step, so their value wins over CheckBox5
         ' and CheckBox2.
         If ComboBox1.SelectedItem = "لیزری" Then
-            Down10 = -40
+            patternStep = -40
         End If
         If ComboBox1.SelectedItem = "نویزی" Then
-            Down10 = 0
+            patternStep = 0
         End If
         ' The blink entries start from the currently chosen text and background colours, copying
         ' them into textcolor, r, g, b and MyBackColor.

@@ -651,12 +651,12 @@ Partial Public Class Form17
                     e.RotateAt(NumericUpDown13.Value, New PointF(rotx, roty))
 
                     c.Transform = e
-                    ' Counts Down10 from 0 to 52, and at each wrap takes 20 from sab. It stops at
+                    ' Counts patternStep from 0 to 52, and at each wrap takes 20 from sab. It stops at
                     ' a wrap where sab is 0 or less.
                     If ComboBox1.Text = "نویزی" Then
 
-                        If Down10 >= 52 Then
-                            Down10 = 0
+                        If patternStep >= 52 Then
+                            patternStep = 0
                             If sab <= 0 Then
                                 sab = 1
                                 stopc()
@@ -664,7 +664,7 @@ Partial Public Class Form17
                                 sab = sab - 2 * 10
                             End If
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                         End If
                     End If
 
@@ -676,16 +676,16 @@ Partial Public Class Form17
                     End If
                     If CheckBox2.Checked = True Then
 
-                        ' The gradient sweep runs Down10 from -40 up to 90. enef is raised on the
+                        ' The gradient sweep runs patternStep from -40 up to 90. enef is raised on the
                         ' pass where it reaches 90, so the static effect can stop at the end of a
                         ' full sweep.
-                        If Down10 >= 90 Then
-                            Down10 = -40
+                        If patternStep >= 90 Then
+                            patternStep = -40
                             enef = True
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                             enef = False
-                            If Down10 >= 90 Then enef = True
+                            If patternStep >= 90 Then enef = True
                         End If
 
 
@@ -695,7 +695,7 @@ Partial Public Class Form17
                         ' to a single point, which LinearGradientBrush does not accept.
                         x1 = New Point(0, -27)
                         Dim x2 As Point
-                        x2 = New Point(Down10, -18)
+                        x2 = New Point(patternStep, -18)
 
 
                         Dim b As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(x1, x2, ColorDialog1.Color, ColorDialog4.Color)
@@ -715,25 +715,25 @@ Partial Public Class Form17
                     End If
 
 
-                    ' Down10 is one counter shared by the noise effect and both pattern
+                    ' patternStep is one counter shared by the noise effect and both pattern
                     ' checkboxes. With more than one of them active, it steps more than once per
                     ' pass, and each block's wrap rule also resets it for the others.
                     If CheckBox5.Checked = True Then
-                        If Down10 >= 52 Then
-                            Down10 = 0
+                        If patternStep >= 52 Then
+                            patternStep = 0
                             enef = True
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                             enef = False
-                            If Down10 >= 52 Then enef = True
+                            If patternStep >= 52 Then enef = True
                         End If
-                        ' HatchStyle members run from 0 to 52, so Down10 is kept inside that range
+                        ' HatchStyle members run from 0 to 52, so patternStep is kept inside that range
                         ' before it is passed as a style. The wrap at 52 just above follows the
                         ' same limit.
-                        If Down10 >= 52 Then Down10 = 52
-                        If Down10 <= 0 Then Down10 = 0
+                        If patternStep >= 52 Then patternStep = 52
+                        If patternStep <= 0 Then patternStep = 0
                         Dim myhbrs As HatchBrush
-                        myhbrs = New HatchBrush(Down10, ColorDialog1.Color, ColorDialog4.Color)
+                        myhbrs = New HatchBrush(patternStep, ColorDialog1.Color, ColorDialog4.Color)
 
 
                         c.Clear(MyBackColor)
@@ -1228,18 +1228,18 @@ Partial Public Class Form17
                 End If
                 ' Builds the whole entry in this one pass, appending each frame to rr directly.
                 ' The sizes grow from 0 by speed up to NumericUpDown8 and NumericUpDown26, and the
-                ' text turns 30 degrees per frame, since ad grows by 3 and is drawn at ad * 10
+                ' text turns 30 degrees per frame, since angleTens grows by 3 and is drawn at angleTens * 10
                 ' degrees.
                 If ComboBox1.Text = "ورود چرخشی" Then
-                    Dim ad As Short
-                    Dim angleg As Int16
-                    Dim b2 As Boolean
+                    Dim angleTens As Short
+                    Dim pivotX As Int16
+                    Dim halfTurned As Boolean
                     ' Sizes restart from 0 on each run, so the first frame is drawn at speed/10
                     ' scale.
                     sizx = 0
                     sizy = 0
-                    Dim clamp As Boolean = True
-                    While clamp
+                    Dim turning As Boolean = True
+                    While turning
                         If sizx + speed < NumericUpDown8.Value Then
                             sizx = sizx + speed
                         Else
@@ -1252,29 +1252,29 @@ Partial Public Class Form17
                         End If
                         If sizy = NumericUpDown26.Value Then
                             If sizx = NumericUpDown8.Value Then
-                                ' The loop ends only when both sizes are at target and ad * 10 is
+                                ' The loop ends only when both sizes are at target and angleTens * 10 is
                                 ' a whole number of turns, so the text settles upright. With speed
-                                ' 5 and both targets 10, ad reaches 36 after 12 frames, and the
+                                ' 5 and both targets 10, angleTens reaches 36 after 12 frames, and the
                                 ' 13th frame is drawn at 360 degrees.
-                                If ad Mod 36 = 0 Then clamp = False
+                                If angleTens Mod 36 = 0 Then turning = False
                             End If
 
                         End If
 
-                        If clamp = True Then
-                            ad = ad + 3
+                        If turning = True Then
+                            angleTens = angleTens + 3
                         End If
 
-                        ' The pivot x drifts left by one per frame until ad reaches 18 (180
-                        ' degrees), then drifts back. ad only takes multiples of 3, so it does
+                        ' The pivot x drifts left by one per frame until angleTens reaches 18 (180
+                        ' degrees), then drifts back. angleTens only takes multiples of 3, so it does
                         ' reach 18.
-                        If ad = 18 Then
-                            b2 = True
+                        If angleTens = 18 Then
+                            halfTurned = True
                         End If
-                        If b2 = False Then
-                            angleg = angleg - 1
+                        If halfTurned = False Then
+                            pivotX = pivotX - 1
                         Else
-                            angleg = angleg + 1
+                            pivotX = pivotX + 1
                         End If
 
                         mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
@@ -1284,7 +1284,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(ad * 10, New PointF(angleg, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1315,7 +1315,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(ad * 10, New PointF(angleg, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1339,10 +1339,10 @@ Partial Public Class Form17
 
                 If ComboBox1.Text = "خروج چرخشی" Then
 
-                    ' cle is Int16, so Settings1.Default.aniw * 2 must fit in that range or the
+                    ' pivotX is Int16, so Settings1.Default.aniw * 2 must fit in that range or the
                     ' conversion throws.
-                    Dim cle As Int16 = Settings1.Default.aniw * 2
-                    Dim rx As Int16
+                    Dim pivotX As Int16 = Settings1.Default.aniw * 2
+                    Dim angleTens As Int16
                     ' The text is first held unrotated for sab frames. It then shrinks while
                     ' turning 30 degrees per frame about a pivot that starts at twice the width
                     ' and moves right by one pixel a frame.
@@ -1355,7 +1355,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(rx * 10, New PointF(cle, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1374,9 +1374,9 @@ Partial Public Class Form17
                         sab = sab - 1
                     End While
 
-                    Dim clamp As Boolean = True
+                    Dim turning As Boolean = True
 
-                    While clamp
+                    While turning
                         ' The test looks a full speed ahead while the step is half a speed, so the
                         ' size snaps to 1 (one tenth scale) once it is within speed of 1. With
                         ' speed 4 and sizx 7: 7 - 4 = 3 > 1, so sizx becomes 5. Then 5 - 4 = 1 is
@@ -1395,16 +1395,16 @@ Partial Public Class Form17
                             If sizx = 1 Then
                                 ' Ends with both sizes at 1 and a whole number of turns, mirroring
                                 ' the entry.
-                                If rx Mod 36 = 0 Then clamp = False
+                                If angleTens Mod 36 = 0 Then turning = False
                             End If
 
                         End If
 
-                        If clamp = True Then
-                            rx = rx + 3
+                        If turning = True Then
+                            angleTens = angleTens + 3
                         End If
 
-                        cle = cle + 1
+                        pivotX = pivotX + 1
 
                         mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
                         Dim gr As Graphics = Graphics.FromImage(mybmp)
@@ -1413,7 +1413,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(rx * 10, New PointF(cle, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1445,9 +1445,9 @@ Partial Public Class Form17
                     ' ty holds whole pixels, because up - upp is rounded when stored in an
                     ' Integer.
                     Dim ty As Integer = up - upp
-                    Dim ba As Boolean = True
+                    Dim falling As Boolean = True
 
-                    While ba
+                    While falling
                         If up > upp Then
                             ' If up starts at or below upp, no step is computed, so ce = 0 never
                             ' reaches the division and the text goes straight to the hold.
@@ -1467,7 +1467,7 @@ Partial Public Class Form17
                                 ' After the hold, up goes back to hu so the next run falls from
                                 ' the top again.
                                 up = hu
-                                ba = False
+                                falling = False
                             Else
                                 sab = sab - 1
                             End If

@@ -115,7 +115,7 @@ Partial Public Class Form17
     Dim textcolor2b As Byte
     Dim Down8 As Short
     Dim Down9 As Short
-    Dim Down10 As Short
+    Dim patternStep As Short
     Dim Down11 As Short
     Dim xcount As Short
     Dim ycount As Short
