@@ -73,19 +73,19 @@ Partial Public Class Form17
                 ' The tile repeats every fbw pixels across the top; the x + b check clips the last
                 ' copy at the right edge.
                 For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         ' The tile column is b + frm_marw wrapped into 0 to fbw - 1; for fbw 8,
                         ' offset 5 and b 4 it reads column 1.
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < CInt(Settings1.Default.aniw)) Then
                             If (y < CInt(Settings1.Default.anih)) Then
-                                mybmp.SetPixel((x + b), y, colourr1)
+                                mybmp.SetPixel((x + b), y, tileColour)
                             End If
                         End If
                     Next
@@ -96,17 +96,17 @@ Partial Public Class Form17
             ' tile row 0 on the bottom row.
             For y = 0 To fbh - 1
                 For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < CInt(Settings1.Default.aniw)) Then
                             If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                mybmp.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                                mybmp.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, tileColour)
                             End If
                         End If
                     Next
@@ -119,16 +119,16 @@ Partial Public Class Form17
             ' corners.
             For y = 0 To fbh - 1
                 For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                            mybmp.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), tileColour)
                         End If
                     Next
                 Next
@@ -137,16 +137,16 @@ Partial Public Class Form17
             ' Left band: runs upward from the bottom row.
             For y = 0 To fbh - 1
                 For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                            mybmp.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), tileColour)
                         End If
                     Next
                 Next

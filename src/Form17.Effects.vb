@@ -690,21 +690,21 @@ Partial Public Class Form17
 
 
                         mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
-                        Dim x1 As Point
+                        Dim gradientStart As Point
                         ' The two points always differ in y, so the gradient line never collapses
                         ' to a single point, which LinearGradientBrush does not accept.
-                        x1 = New Point(0, -27)
-                        Dim x2 As Point
-                        x2 = New Point(patternStep, -18)
+                        gradientStart = New Point(0, -27)
+                        Dim gradientEnd As Point
+                        gradientEnd = New Point(patternStep, -18)
 
 
-                        Dim b As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(x1, x2, ColorDialog1.Color, ColorDialog4.Color)
+                        Dim gradientBrush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(gradientStart, gradientEnd, ColorDialog1.Color, ColorDialog4.Color)
                         c.Clear(MyBackColor)
                         ' Pixel units fix the glyph height at 16 pixels whatever the screen DPI,
                         ' so size changes come only from the matrix.
                         c.DrawString(y1, _
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _
-                         b, 0, 0)
+                         gradientBrush, 0, 0)
                     Else
                         Dim myb As SolidBrush = New SolidBrush(Color.FromArgb(CInt(r), CInt(g), CInt(b)))
                         c.Clear(MyBackColor)
