@@ -19,19 +19,19 @@ Partial Public Class Form17
             ' edges; the loops count from 1, hence the - 1 on each coordinate.
             textcolor = ColorDialog9.Color
             b = 1
-            For a = 1 To CInt(Settings1.Default.aniw)
+            For a = 1 To Settings1.Default.aniw
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
-            b = CInt(Settings1.Default.anih)
-            For a = 1 To CInt(Settings1.Default.aniw)
+            b = Settings1.Default.anih
+            For a = 1 To Settings1.Default.aniw
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
             a = 1
-            For b = 1 To CInt(Settings1.Default.anih)
+            For b = 1 To Settings1.Default.anih
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
-            a = CInt(Settings1.Default.aniw)
-            For b = 1 To CInt(Settings1.Default.anih)
+            a = Settings1.Default.aniw
+            For b = 1 To Settings1.Default.anih
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
         Else
@@ -72,7 +72,7 @@ Partial Public Class Form17
             For y = 0 To fbh - 1
                 ' The tile repeats every fbw pixels across the top; the x + b check clips the last
                 ' copy at the right edge.
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         ' The tile column is b + frm_marw wrapped into 0 to fbw - 1; for fbw 8,
@@ -83,8 +83,8 @@ Partial Public Class Form17
                             tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If (y < CInt(Settings1.Default.anih)) Then
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If (y < Settings1.Default.anih) Then
                                 mybmp.SetPixel((x + b), y, tileColour)
                             End If
                         End If
@@ -95,7 +95,7 @@ Partial Public Class Form17
             ' Bottom band: same tile turned 180 degrees, drawn from the right end backwards with
             ' tile row 0 on the bottom row.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -104,9 +104,9 @@ Partial Public Class Form17
                             tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                mybmp.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, tileColour)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If ((Settings1.Default.anih - y) > 0) Then
+                                mybmp.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, tileColour)
                             End If
                         End If
                     Next
@@ -118,7 +118,7 @@ Partial Public Class Form17
             ' downward. The side bands are drawn after the top and bottom, so they cover the
             ' corners.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -127,8 +127,8 @@ Partial Public Class Form17
                             tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), tileColour)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            mybmp.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), tileColour)
                         End If
                     Next
                 Next
@@ -136,7 +136,7 @@ Partial Public Class Form17
 
             ' Left band: runs upward from the bottom row.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -145,8 +145,8 @@ Partial Public Class Form17
                             tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), tileColour)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            mybmp.SetPixel(y, Settings1.Default.anih - (1 + x + b), tileColour)
                         End If
                     Next
                 Next
@@ -236,9 +236,8 @@ Partial Public Class Form17
                     mybmp3 = rr(cr)
                     ' In Format24bppRgb the bytes are stored blue, green, red, so offset +2 is the
                     ' red byte, +1 green and +0 blue.
-                    Dim pix As System.Drawing.Imaging.PixelFormat = PixelFormat.Format24bppRgb
                     Dim rec As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, pix)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
                     Dim scan0 As IntPtr = bmData.Scan0
                     Dim p As Integer
                     ' LockBits pads each row to a multiple of four bytes, and for 24-bit pixels
@@ -247,7 +246,6 @@ Partial Public Class Form17
                     p = mybmp3.Width * mybmp3.Height * 3
                     p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
-                    Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)
                     ' Same row length that p uses, so pixelLocation + stride is the pixel directly
                     ' below.
@@ -332,15 +330,13 @@ Partial Public Class Form17
             If NumericUpDown1.Value <> 0 Then
                 For cr = 1 To endr - 1
                     mybmp3 = rr(cr)
-                    Dim pix As System.Drawing.Imaging.PixelFormat = PixelFormat.Format24bppRgb
                     Dim rec As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, pix)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
                     Dim scan0 As IntPtr = bmData.Scan0
                     Dim p As Integer
                     p = mybmp3.Width * mybmp3.Height * 3
                     p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
-                    Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)
                     Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
                     Dim height As Integer = mybmp3.Height - 1
@@ -478,7 +474,6 @@ Partial Public Class Form17
         ' also advances the moving pattern through its speed counter, so consecutive stored frames
         ' carry successively shifted borders.
         For cr = 1 To x - 1
-            mybmp = New Bitmap(CInt(Settings1.Default.aniw), CInt(Settings1.Default.anih), PixelFormat.Format24bppRgb)
             ' mybmp now refers to the stored frame, so DrawBorder draws straight into rr(cr).
             mybmp = rr(cr)
             DrawBorder()

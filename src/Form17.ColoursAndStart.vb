@@ -120,9 +120,9 @@ Partial Public Class Form17
             y1c = Settings1.Default.color2.B
             ' The channels are added as Short, so sums up to 510 fit before being clamped. For
             ' example, 200 + 100 = 300, which becomes 255.
-            c1 = CShort(c) + CShort(xc)
-            f1 = CShort(f) + CShort(yc)
-            d1 = CShort(d) + CShort(y1c)
+            c1 = c + xc
+            f1 = f + yc
+            d1 = d + y1c
             If c1 > 255 Then
                 c1 = 255
             End If
@@ -322,9 +322,7 @@ Partial Public Class Form17
     ''' the bitmap.
     ''' </summary>
     Private Sub PictureBox5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox5.Image
+        Dim bm As Bitmap = PictureBox5.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
         ColorDialog1.Color = c
@@ -335,9 +333,7 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
     Private Sub PictureBox6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox6.Image
+        Dim bm As Bitmap = PictureBox6.Image
 
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
@@ -348,9 +344,7 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
     Private Sub PictureBox7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox7.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox7.Image
+        Dim bm As Bitmap = PictureBox7.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
         ColorDialog9.Color = c

@@ -351,7 +351,7 @@ Partial Public Class Form17
                             If sab = 0 Then
                                 stopc()
                             Else
-                                sab = CInt(sab) - (NumericUpDown4.Value * 10)
+                                sab = sab - (NumericUpDown4.Value * 10)
                             End If
                         Else
                             rotary = rotary + speed
@@ -706,7 +706,7 @@ Partial Public Class Form17
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _
                          gradientBrush, 0, 0)
                     Else
-                        Dim myb As SolidBrush = New SolidBrush(Color.FromArgb(CInt(r), CInt(g), CInt(b)))
+                        Dim myb As SolidBrush = New SolidBrush(Color.FromArgb(r, g, b))
                         c.Clear(MyBackColor)
                         c.DrawString(y1, _
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _

@@ -72,11 +72,8 @@ Partial Public Class Form17
     End Sub
 
     Private Sub PictureBox2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseDown
-        ' The new Bitmap is disposed and replaced next, so PictureBox2.Image must itself be a
-        ' Bitmap or the assignment throws InvalidCastException.
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox2.Image
+        ' PictureBox2.Image must itself be a Bitmap, or the assignment throws InvalidCastException.
+        Dim bm As Bitmap = PictureBox2.Image
         ' The mouse position is used directly as pixel coordinates, so a click outside the image's
         ' width or height makes GetPixel throw ArgumentOutOfRangeException.
         Dim pc As Color = bm.GetPixel(e.X, e.Y)

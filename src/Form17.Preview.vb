@@ -553,10 +553,8 @@ Partial Public Class Form17
         CheckBox5.Checked = False
         ' Drag positions are tracked in 2-pixel units, matching the coordinate halving in the move
         ' handler.
-        xcount = e.X \ 2
-        ycount = e.Y \ 2
-        xm = xcount
-        ym = ycount
+        xm = e.X \ 2
+        ym = e.Y \ 2
         Timer1.Enabled = True
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove

@@ -117,8 +117,6 @@ Partial Public Class Form17
     Dim Down9 As Short
     Dim patternStep As Short
     Dim Down11 As Short
-    Dim xcount As Short
-    Dim ycount As Short
     Dim mo As Boolean
     Dim mot As Short
     Dim mahr As Byte
