@@ -61,7 +61,7 @@ Partial Public Class Form17
     ''' The default 16x4 size matches the initial fbw and fbh. Keep the two in step when changing
     ''' either.
     ''' </summary>
-    Public fbmpw As New Bitmap(16, 4, Imaging.PixelFormat.Format24bppRgb)
+    Public borderPattern As New Bitmap(16, 4, Imaging.PixelFormat.Format24bppRgb)
     Public fbw As Byte = 16
     Public fbh As Byte = 4
     Public frm_marw As Byte = 1
@@ -73,7 +73,7 @@ Partial Public Class Form17
     Public brm_marw As Byte = 1
     Public brm_marh As Byte = 1
 
-    Public anibmpw As New Bitmap(16, 4, Imaging.PixelFormat.Format24bppRgb)
+    Public backgroundFrame As New Bitmap(16, 4, Imaging.PixelFormat.Format24bppRgb)
 
     Public nfil As Integer = 1
     Public ofx As Integer = 410
@@ -129,14 +129,14 @@ Partial Public Class Form17
             If ComboBox5.Text <> "بدونه چهارچوب" Then
                 If ComboBox5.Text <> "دستی" Then
                     ' The path is relative, so it resolves against the current working directory.
-                    ' A missing file throws. The loaded bitmap keeps the file locked while fbmpw
+                    ' A missing file throws. The loaded bitmap keeps the file locked while borderPattern
                     ' holds it.
-                    fbmpw.Dispose()
-                    fbmpw = New Bitmap("border/" + ComboBox5.Text + ".bmp")
+                    borderPattern.Dispose()
+                    borderPattern = New Bitmap("border/" + ComboBox5.Text + ".bmp")
                     ' fbw and fbh are Byte, so a border image wider or taller than 255 pixels
                     ' throws an OverflowException here.
-                    fbw = fbmpw.Width
-                    fbh = fbmpw.Height
+                    fbw = borderPattern.Width
+                    fbh = borderPattern.Height
                 End If
             End If
         End If

@@ -6,7 +6,7 @@ Partial Public Class Form17
 
     ''' <summary>
     ''' Draws the border into mybmp, which must be at least aniw by anih pixels. For the moving
-    ''' pattern it first advances the scroll offset, unless don is set, then tiles the fbw by fbh
+    ''' pattern it first advances the scroll offset, unless dragging is set, then tiles the fbw by fbh
     ''' pattern along all four edges.
     ''' </summary>
     Function DrawBorder()
@@ -36,7 +36,7 @@ Partial Public Class Form17
             Next
         Else
             LoadBorderPattern()
-            If Not don Then
+            If Not dragging Then
                 ' Raising frm_marw moves the pattern left along the top, down the left side, right
                 ' along the bottom and up the right side; lowering it reverses the loop.
                 If ComboBox7.Text = "چپ گرد" Then
@@ -78,9 +78,9 @@ Partial Public Class Form17
                         ' The tile column is b + frm_marw wrapped into 0 to fbw - 1; for fbw 8,
                         ' offset 5 and b 4 it reads column 1.
                         If (b + frm_marw) < fbw Then
-                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < Settings1.Default.aniw) Then
@@ -99,9 +99,9 @@ Partial Public Class Form17
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < Settings1.Default.aniw) Then
@@ -122,9 +122,9 @@ Partial Public Class Form17
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < Settings1.Default.anih) Then
@@ -140,9 +140,9 @@ Partial Public Class Form17
                     Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            tileColour = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            tileColour = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
                         If ((x + b) < Settings1.Default.anih) Then
@@ -181,22 +181,22 @@ Partial Public Class Form17
                             ' Files are animation/<choice>/<n>.bmp relative to the working
                             ' directory, numbered without leading zeros.
                             If File.Exists("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp") Then
-                                anibmpw.Dispose()
-                                Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
+                                backgroundFrame.Dispose()
+                                Me.backgroundFrame = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
                                 ' Frames larger than 512 by 128 are not drawn but still end the
                                 ' call, so the sequence moves on.
-                                If anibmpw.Width <= 512 Then
-                                    If anibmpw.Height <= 128 Then
+                                If backgroundFrame.Width <= 512 Then
+                                    If backgroundFrame.Height <= 128 Then
                                         Dim g As Graphics = Graphics.FromImage(mybmp2)
                                         ' The scale maps the frame onto the whole of mybmp2; a 64
                                         ' by 16 frame on a 128 by 32 mybmp2 gives 2 in both
                                         ' directions.
-                                        Dim scaleX As Single = mybmp2.Width / anibmpw.Width
-                                        Dim scaleY As Single = mybmp2.Height / anibmpw.Height
+                                        Dim scaleX As Single = mybmp2.Width / backgroundFrame.Width
+                                        Dim scaleY As Single = mybmp2.Height / backgroundFrame.Height
                                         g.ResetTransform()
                                         g.ScaleTransform(scaleX, scaleY)
                                         g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
-                                        g.DrawImage(anibmpw, 0, 0, anibmpw.Width, anibmpw.Height)
+                                        g.DrawImage(backgroundFrame, 0, 0, backgroundFrame.Width, backgroundFrame.Height)
                                         g.Dispose()
                                     End If
                                 End If

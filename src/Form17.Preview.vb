@@ -39,21 +39,21 @@ Partial Public Class Form17
                                 ' mybmp2, which is aniw by anih. Every frame in rr must therefore
                                 ' be exactly the sign size.
                                 Dim rect As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                                Dim BmpDat2 As BitmapData = mybmp3.LockBits(rect, ImageLockMode.ReadWrite, PxF)
+                                Dim frameData As BitmapData = mybmp3.LockBits(rect, ImageLockMode.ReadWrite, PxF)
 
-                                Dim BmpDat As BitmapData = mybmp2.LockBits(rect, ImageLockMode.ReadWrite, PxF)
+                                Dim backData As BitmapData = mybmp2.LockBits(rect, ImageLockMode.ReadWrite, PxF)
 
-                                Dim Iptr As IntPtr = BmpDat2.Scan0
-                                Dim Iptr2 As IntPtr = BmpDat.Scan0
+                                Dim framePtr As IntPtr = frameData.Scan0
+                                Dim backPtr As IntPtr = backData.Scan0
                                 ' The byte count equals stride times height. For 24bpp rows, the
                                 ' padding to a 4-byte boundary is exactly Width Mod 4 bytes. For
                                 ' example, width 10 gives 30 data bytes plus 2 padding bytes, a
                                 ' stride of 32, so res = 32 * Height.
                                 Dim res As Integer = mybmp3.Width * mybmp3.Height * 3 + (mybmp3.Width Mod 4) * mybmp3.Height
-                                Dim B1(res - 1) As Byte
-                                Dim B2(res - 1) As Byte
-                                Marshal.Copy(Iptr, B1, 0, res)
-                                Marshal.Copy(Iptr2, B2, 0, res)
+                                Dim frameBytes(res - 1) As Byte
+                                Dim backBytes(res - 1) As Byte
+                                Marshal.Copy(framePtr, frameBytes, 0, res)
+                                Marshal.Copy(backPtr, backBytes, 0, res)
                                 ' s1 is the row stride in bytes, derived the same way as above.
                                 ' Width 10 gives s1 = 2 + 30 = 32, and width 5 gives 16.
                                 Dim s1 As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
@@ -69,13 +69,13 @@ Partial Public Class Form17
                                         ' channels are zero. Any other frame pixel replaces the
                                         ' background byte at the same offset, so pure black in a
                                         ' frame lets the background show through.
-                                        If B1(ifs + 0) > 0 Or B1(ifs + 1) > 0 Or B1(ifs + 2) > 0 Then
+                                        If frameBytes(ifs + 0) > 0 Or frameBytes(ifs + 1) > 0 Or frameBytes(ifs + 2) > 0 Then
 
-                                            B2(ifs + 0) = B1(ifs + 0)
+                                            backBytes(ifs + 0) = frameBytes(ifs + 0)
 
-                                            B2(ifs + 1) = B1(ifs + 1)
+                                            backBytes(ifs + 1) = frameBytes(ifs + 1)
 
-                                            B2(ifs + 2) = B1(ifs + 2)
+                                            backBytes(ifs + 2) = frameBytes(ifs + 2)
 
                                         End If
                                     Next
@@ -83,9 +83,9 @@ Partial Public Class Form17
                                 ' The merged buffer is written back into the frame's own bits, not
                                 ' into mybmp2. After this, rr(cr) holds the frame already drawn
                                 ' over the background.
-                                Marshal.Copy(B2, 0, Iptr, res)
-                                mybmp3.UnlockBits(BmpDat2)
-                                mybmp2.UnlockBits(BmpDat)
+                                Marshal.Copy(backBytes, 0, framePtr, res)
+                                mybmp3.UnlockBits(frameData)
+                                mybmp2.UnlockBits(backData)
                                 rr(cr) = mybmp3
                             Next
                             Timer1.Enabled = True
@@ -434,23 +434,23 @@ Partial Public Class Form17
         If Not edit Then
             Dim br As Short, bh As Short
 
-            Dim us As Size = TextRenderer.MeasureText(TextBox8.Text, FontDialog1.Font)
+            Dim textSize As Size = TextRenderer.MeasureText(TextBox8.Text, FontDialog1.Font)
 
             ' The left bound grows with text width and size. Text 70 px wide at size 6 gives -(70
             ' * 6 / 7 + 6) = -66.
-            hl = -(us.Width * NumericUpDown8.Value / 7 + NumericUpDown8.Value)
+            hl = -(textSize.Width * NumericUpDown8.Value / 7 + NumericUpDown8.Value)
 
             hr = Settings1.Default.aniw
 
-            hd = -(us.Height / 10 * Settings1.Default.anih)
+            hd = -(textSize.Height / 10 * Settings1.Default.anih)
 
             ' The upper bound uses the measured text height. Height 20 at size 6 gives 20 * 6 / 5
             ' + 6 = 30.
-            hu = us.Height * NumericUpDown26.Value / 5 + NumericUpDown26.Value
+            hu = textSize.Height * NumericUpDown26.Value / 5 + NumericUpDown26.Value
             br = Settings1.Default.anih
             bh = Settings1.Default.aniw
-            rotx = us.Width / 2
-            roty = us.Height
+            rotx = textSize.Width / 2
+            roty = textSize.Height
             ' Timer4 is a one-shot recompute request. Handlers only set Enabled = True, so several
             ' changes made before the next tick collapse into a single measurement. In edit mode
             ' the tick does nothing and the timer stays enabled.
@@ -535,14 +535,14 @@ Partial Public Class Form17
     End Sub
 
     Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
-        don = False
+        dragging = False
         uop = False
         sab = NumericUpDown4.Value * 20
         Timer4.Enabled = True
     End Sub
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
 
-        don = True
+        dragging = True
         uop = True
         ' Pressing in the preview resets the effect combo to the entry used when text is edited,
         ' and clears these four options.
@@ -558,7 +558,7 @@ Partial Public Class Form17
         Timer1.Enabled = True
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
-        If don Then
+        If dragging Then
             ' During a drag, playback ticks as fast as the timer allows. Releasing the drag
             ' restores the 20 ms interval below.
             Timer1.Interval = 1
@@ -594,23 +594,23 @@ Partial Public Class Form17
             End If
         End If
 
-        If don Then
+        If dragging Then
             '----------hr,hl,hu,hd -----------
             Dim br As Short, bh As Short
 
-            Dim us As Size = TextRenderer.MeasureText(TextBox8.Text, FontDialog1.Font)
+            Dim textSize As Size = TextRenderer.MeasureText(TextBox8.Text, FontDialog1.Font)
 
-            hl = -(us.Width * NumericUpDown8.Value / 7 + NumericUpDown8.Value)
+            hl = -(textSize.Width * NumericUpDown8.Value / 7 + NumericUpDown8.Value)
 
             hr = Settings1.Default.aniw
 
-            hd = -(us.Height * NumericUpDown26.Value / 10 + Settings1.Default.anih * 8)
+            hd = -(textSize.Height * NumericUpDown26.Value / 10 + Settings1.Default.anih * 8)
 
-            hu = us.Height * NumericUpDown26.Value / 5 + NumericUpDown26.Value
+            hu = textSize.Height * NumericUpDown26.Value / 5 + NumericUpDown26.Value
             br = Settings1.Default.anih
             bh = Settings1.Default.aniw
-            rotx = us.Width / 2
-            roty = us.Height
+            rotx = textSize.Width / 2
+            roty = textSize.Height
             ' Playback restarts at frame 1 before BuildFrames runs, so the preview matches the new
             ' position.
             ra = True

@@ -232,7 +232,7 @@ Partial Public Class Form17
 
     Dim xm As Short
     Dim ym As Short
-    Dim don As Boolean
+    Dim dragging As Boolean
     Dim uop As Boolean
     Dim LIST As Short
     Dim STLIST As Short
