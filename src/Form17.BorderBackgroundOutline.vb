@@ -220,7 +220,7 @@ Partial Public Class Form17
     ''' Clears ra, re-enables GroupBox10, outlines text in each stored frame when colort is 0 or 2,
     ''' draws the border into each frame and restarts playback from frame 1.
     ''' </summary>
-    Function stopc()
+    Function FinishFrames()
         Dim x As Short
         ra = False
         GroupBox10.Enabled = True

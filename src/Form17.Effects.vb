@@ -5,7 +5,7 @@ Partial Public Class Form17
     ''' <summary>
     ''' Fills rr with animation frames, advancing cr for each one. Each loop pass moves the effect
     ''' named by ComboBox1.Text one step and stores one frame, while some effects build their whole
-    ''' sequence in a single pass and then call stopc. Any exception ends the loop, and the frames
+    ''' sequence in a single pass and then call FinishFrames. Any exception ends the loop, and the frames
     ''' stored so far remain in rr.
     ''' </summary>
     Function BuildFrames()
@@ -27,11 +27,11 @@ Partial Public Class Form17
                     If ComboBox1.Text = "ثابت" Then
                         If sab = 0 Then
                             If CheckBox5.Checked = True Then
-                                If enef Then stopc()
+                                If enef Then FinishFrames()
                             ElseIf CheckBox2.Checked = True Then
-                                If enef Then stopc()
+                                If enef Then FinishFrames()
                             Else
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -45,7 +45,7 @@ Partial Public Class Form17
                             frigh = True
                             mrl = CInt(righ)
                         Else
-                            stopc()
+                            FinishFrames()
                             righ = hl
                         End If
                     End If
@@ -57,7 +57,7 @@ Partial Public Class Form17
                             mrl = CInt(righ)
                         Else
                             righ = hr
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -69,7 +69,7 @@ Partial Public Class Form17
                             mud = CInt(up)
                         Else
                             up = hu
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "پایین به بالا" Then
@@ -79,7 +79,7 @@ Partial Public Class Form17
                             mud = CInt(up)
                         Else
                             up = hd
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "چپ به وسط" Then
@@ -99,7 +99,7 @@ Partial Public Class Form17
                         Else
                             ' After the hold, righ goes back to hl so the next run enters from the
                             ' left again.
-                            If sab = 0 Then stopc() : righ = hl Else sab = sab - 1
+                            If sab = 0 Then FinishFrames() : righ = hl Else sab = sab - 1
                         End If
                     End If
                     If ComboBox1.Text = "راست به وسط" Then
@@ -115,7 +115,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 righ = hr
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -134,7 +134,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 up = hu
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -153,7 +153,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 up = hd
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -173,7 +173,7 @@ Partial Public Class Form17
                             End If
                         Else
                             sab = NumericUpDown4.Value * 20
-                            stopc()
+                            FinishFrames()
                             righ = righp
                         End If
                     End If
@@ -189,7 +189,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             righ = righp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -205,7 +205,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             up = upp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "وسط به بالا" Then
@@ -220,7 +220,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             up = upp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -300,7 +300,7 @@ Partial Public Class Form17
                         If sab <= 0 Then
                             If bche = True Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -332,7 +332,7 @@ Partial Public Class Form17
                         If sab <= 0 Then
                             If bche = True Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -343,13 +343,13 @@ Partial Public Class Form17
                     ' Each pass turns by speed degrees through NumericUpDown13, which the matrix
                     ' reads as its angle. That control must accept values up to 359 + speed, or
                     ' the assignment throws and the Catch ends generation. At each full turn,
-                    ' rotary restarts from 0 and sab drops by NumericUpDown4 * 10, and stopc comes
+                    ' rotary restarts from 0 and sab drops by NumericUpDown4 * 10, and FinishFrames comes
                     ' at a turn where sab is exactly 0.
                     If ComboBox1.Text = "چرخشی" Then
                         If rotary >= 360 Then
                             rotary = 0
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - (NumericUpDown4.Value * 10)
                             End If
@@ -399,7 +399,7 @@ Partial Public Class Form17
                                     ' starts from there.
                                     If sizes < 0.1 Then sizes = 0.1
                                 Else
-                                    stopc()
+                                    FinishFrames()
                                     lola = False
                                 End If
                             Else
@@ -441,7 +441,7 @@ Partial Public Class Form17
                                     End If
                                     If sizes < 0.1 Then sizes = 0.1
                                 Else
-                                    stopc()
+                                    FinishFrames()
                                     lola = False
                                 End If
                             Else
@@ -475,7 +475,7 @@ Partial Public Class Form17
                                 ' After the hold, sizes drops to 0.1 and sab is re-armed, so a
                                 ' further run grows from near nothing again.
                                 If sab = 0 Then
-                                    stopc()
+                                    FinishFrames()
                                     If sizes * 10 < NumericUpDown26.Value Then sizy = sizes * 10
                                     If sizes * 10 < NumericUpDown8.Value Then sizx = sizes * 10
                                     sizes = 0.1
@@ -503,7 +503,7 @@ Partial Public Class Form17
                                 End If
                             Else
                                 If sab = 0 Then
-                                    stopc()
+                                    FinishFrames()
                                     If sizes * 10 < NumericUpDown26.Value Then sizy = sizes * 10
                                     If sizes * 10 < NumericUpDown8.Value Then sizx = sizes * 10
                                     sizes = 0.1
@@ -531,7 +531,7 @@ Partial Public Class Form17
                                 End If
                                 If sizes < 0.1 Then sizes = 0.1
                             Else
-                                stopc()
+                                FinishFrames()
                                 sizx = NumericUpDown8.Value
                                 sizy = NumericUpDown26.Value
 
@@ -582,7 +582,7 @@ Partial Public Class Form17
                                         End If
                                         If sizes < 0.1 Then sizes = 0.1
                                     Else
-                                        stopc()
+                                        FinishFrames()
                                         boz = False
                                     End If
                                 Else
@@ -623,7 +623,7 @@ Partial Public Class Form17
                                         End If
                                         If sizes < 0.1 Then sizes = 0.1
                                     Else
-                                        stopc()
+                                        FinishFrames()
                                         boz = False
                                     End If
                                 Else
@@ -659,7 +659,7 @@ Partial Public Class Form17
                             patternStep = 0
                             If sab <= 0 Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 2 * 10
                             End If
@@ -795,9 +795,9 @@ Partial Public Class Form17
                             w1 = w1 + 8
                         Else
                             ' Once the last strip has landed, every further pass is a hold frame
-                            ' that counts sab down, and stopc is called when sab reaches 0.
+                            ' that counts sab down, and FinishFrames is called when sab reaches 0.
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -839,7 +839,7 @@ Partial Public Class Form17
                         Else
                             w2 = 0
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -883,7 +883,7 @@ Partial Public Class Form17
                             w1 = w1 - 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -921,7 +921,7 @@ Partial Public Class Form17
                             w2 = mybmp.Height
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -970,7 +970,7 @@ Partial Public Class Form17
                             ' hold frame.
                             w1 = mybmp.Width
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1011,7 +1011,7 @@ Partial Public Class Form17
                             w1 = w1 - 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1054,7 +1054,7 @@ Partial Public Class Form17
                             w2 = mybmp.Width
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1097,7 +1097,7 @@ Partial Public Class Form17
                             w1 = w1 + 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1152,7 +1152,7 @@ Partial Public Class Form17
                         w2 = 0
                         w1 = 0
                         If sab = 0 Then
-                            stopc()
+                            FinishFrames()
                         Else
                             sab = sab - 1
                         End If
@@ -1209,7 +1209,7 @@ Partial Public Class Form17
                         w2 = 0
                         w1 = 0
                         If sab = 0 Then
-                            stopc()
+                            FinishFrames()
                         Else
                             sab = sab - 1
                         End If
@@ -1333,7 +1333,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
 
@@ -1430,7 +1430,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 If ComboBox1.Text = "افتادن" Then
@@ -1497,12 +1497,12 @@ Partial Public Class Form17
                         cr = cr + 1
                     End While
 
-                    stopc()
+                    FinishFrames()
 
                 End If
 
                 ' Every pass stores its frame here, up to index 9998, and once cr reaches 9999
-                ' stopc is called instead. A pass that has called stopc, as the rotating entry,
+                ' FinishFrames is called instead. A pass that has called FinishFrames, as the rotating entry,
                 ' rotating exit and fall always do, stores nothing, so rr(1) keeps its finished
                 ' frame. Nor is the whole text stored ahead of the entries below that reveal it.
                 If Not ra Or ComboBox1.Text Like "ورود از*" Then
@@ -1510,7 +1510,7 @@ Partial Public Class Form17
                     rr(cr) = mybmp
                     cr = cr + 1
                 Else
-                    stopc()
+                    FinishFrames()
                 End If
 
                 If ComboBox1.Text = "ورود ازپایین" Then
@@ -1569,7 +1569,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
                 If ComboBox1.Text = "ورود از بالا" Then
                     Dim rty As Int16 = 0
@@ -1615,7 +1615,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
                 If ComboBox1.Text = "خروج از پایین" Then
                     Dim rty As Int16 = Settings1.Default.anih - 1
@@ -1667,7 +1667,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Keeps rows counted from the bottom, so the text is cleared from the top down.
@@ -1715,7 +1715,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns are revealed from the right edge, the same scheme as the bottom reveal
@@ -1762,7 +1762,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns are revealed from the left edge over aniw frames.
@@ -1809,7 +1809,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns 0 to rty are kept while rty shrinks, so the text is cleared from the
@@ -1858,7 +1858,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Keeps columns counted from the right edge, so the text is cleared from the left.
@@ -1906,7 +1906,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
 
@@ -1966,7 +1966,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 If ComboBox1.Text = "خروج از وسط عمودی" Then
@@ -2023,7 +2023,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Same opening from the middle, applied to columns.
@@ -2077,7 +2077,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Same middle-outward vanish, applied to columns.
@@ -2134,7 +2134,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
 
@@ -2189,10 +2189,10 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
-                ' The same entry's block above ends with stopc, which clears ra, so this one does
+                ' The same entry's block above ends with FinishFrames, which clears ra, so this one does
                 ' not build its frames a second time.
                 If ComboBox1.Text = "ورود از راست" And ra Then
                     Dim rty As Int16 = 0
@@ -2237,7 +2237,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
 
@@ -2284,7 +2284,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
             End While

@@ -49,7 +49,7 @@ Public Class Form17Tests
         Return From x In Enumerable.Range(0, frame.Width) From y In Enumerable.Range(0, frame.Height) Select frame.GetPixel(x, y)
     End Function
 
-    ''' <summary>The frames of the last run as stopc finished them, rr(1) to rr(endr - 1).</summary>
+    ''' <summary>The frames of the last run as FinishFrames finished them, rr(1) to rr(endr - 1).</summary>
     Private Function Frames() As List(Of Bitmap)
         Dim endr = CInt(GetType(Form17).GetField("endr", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(editor))
         Return editor.rr.Skip(1).Take(endr - 1).ToList()
