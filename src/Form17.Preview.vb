@@ -340,25 +340,26 @@ Partial Public Class Form17
             rotxp = 10
             rotyp = 6
 
-            Dim l, w As Short
-            l = Settings1.Default.aniw
-            w = Settings1.Default.anih
-            ' The starting width-based size is l \ 8 + l \ 9. For l = 64, that is 8 + 7 = 15.
-            If l \ 8 + l \ 9 > 1 Then
-                aa = l \ 8 + l \ 9
+            Dim signWidth, signHeight As Short
+            signWidth = Settings1.Default.aniw
+            signHeight = Settings1.Default.anih
+            ' The starting width-based size is signWidth \ 8 + signWidth \ 9. For signWidth = 64, that
+            ' is 8 + 7 = 15.
+            If signWidth \ 8 + signWidth \ 9 > 1 Then
+                aa = signWidth \ 8 + signWidth \ 9
                 NumericUpDown8.Value = aa
             End If
-            ' The starting height-based size is w \ 8 + w \ 9 + w \ 5. For w = 16, that is 2 + 1 +
-            ' 3 = 6.
-            If w \ 8 + w \ 9 + w \ 5 > 1 Then
-                dd = w \ 8 + w \ 9 + w \ 5
+            ' The starting height-based size is signHeight \ 8 + signHeight \ 9 + signHeight \ 5. For
+            ' signHeight = 16, that is 2 + 1 + 3 = 6.
+            If signHeight \ 8 + signHeight \ 9 + signHeight \ 5 > 1 Then
+                dd = signHeight \ 8 + signHeight \ 9 + signHeight \ 5
                 NumericUpDown26.Value = dd
             End If
-            If l \ 8 + l \ 9 > 1 Then
-                aa = l \ 8 + l \ 9
+            If signWidth \ 8 + signWidth \ 9 > 1 Then
+                aa = signWidth \ 8 + signWidth \ 9
             End If
-            If w \ 8 + w \ 9 + w \ 5 > 1 Then
-                dd = w \ 8 + w \ 9 + w \ 5
+            If signHeight \ 8 + signHeight \ 9 + signHeight \ 5 > 1 Then
+                dd = signHeight \ 8 + signHeight \ 9 + signHeight \ 5
             End If
             ' Both size controls take the smaller of the two values so the text fits both
             ' dimensions, for example 6 from 15 and 6. If either sum is 1 or less, its value stays
