@@ -115,10 +115,8 @@ Partial Public Class Form17
     Dim textcolor2b As Byte
     Dim Down8 As Short
     Dim Down9 As Short
-    Dim Down10 As Short
+    Dim patternStep As Short
     Dim Down11 As Short
-    Dim xcount As Short
-    Dim ycount As Short
     Dim mo As Boolean
     Dim mot As Short
     Dim mahr As Byte
@@ -234,7 +232,7 @@ Partial Public Class Form17
 
     Dim xm As Short
     Dim ym As Short
-    Dim don As Boolean
+    Dim dragging As Boolean
     Dim uop As Boolean
     Dim LIST As Short
     Dim STLIST As Short

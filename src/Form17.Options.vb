@@ -17,14 +17,14 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub NumericUpDown7_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub TabPage7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -39,28 +39,28 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub CheckBox10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -72,11 +72,8 @@ Partial Public Class Form17
     End Sub
 
     Private Sub PictureBox2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseDown
-        ' The new Bitmap is disposed and replaced next, so PictureBox2.Image must itself be a
-        ' Bitmap or the assignment throws InvalidCastException.
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox2.Image
+        ' PictureBox2.Image must itself be a Bitmap, or the assignment throws InvalidCastException.
+        Dim bm As Bitmap = PictureBox2.Image
         ' The mouse position is used directly as pixel coordinates, so a click outside the image's
         ' width or height makes GetPixel throw ArgumentOutOfRangeException.
         Dim pc As Color = bm.GetPixel(e.X, e.Y)
@@ -90,7 +87,7 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub ImportWindowsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -124,21 +121,21 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub RadioButton7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub CheckBox8_CheckedChanged_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -190,11 +187,11 @@ Partial Public Class Form17
 
     ''' <summary>
     ''' "swf" and "windows" import a new animation through Form40 and Form50; any other entry is
-    ''' a folder under animation/ that backg draws behind the text.
+    ''' a folder under animation/ that DrawBackground draws behind the text.
     ''' </summary>
     Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
         If ComboBox11.Text = "swf" Then
-            CloseToolStripMenuItem_Click(sender, e)
+            ImportSwfToolStripMenuItem_Click(sender, e)
         ElseIf ComboBox11.Text = "windows" Then
             ImportWindowsToolStripMenuItem_Click(sender, e)
         End If
@@ -202,7 +199,7 @@ Partial Public Class Form17
     End Sub
 
     ''' <summary>
-    ''' One-shot, enabled by Form1_Load: adds the border patterns saved in border/ to ComboBox5 and
+    ''' One-shot, enabled by Form17_Load: adds the border patterns saved in border/ to ComboBox5 and
     ''' the animation folders in animation/ to ComboBox11, both relative to the working folder.
     ''' </summary>
     Private Sub Timer15_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer15.Tick

@@ -6,10 +6,10 @@ Partial Public Class Form17
 
     ''' <summary>
     ''' Draws the border into mybmp, which must be at least aniw by anih pixels. For the moving
-    ''' pattern it first advances the scroll offset, unless don is set, then tiles the fbw by fbh
+    ''' pattern it first advances the scroll offset, unless dragging is set, then tiles the fbw by fbh
     ''' pattern along all four edges.
     ''' </summary>
-    Function frm()
+    Function DrawBorder()
         Dim a, b, x, y As Integer
         ' These two choices draw nothing.
         If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
@@ -19,24 +19,24 @@ Partial Public Class Form17
             ' edges; the loops count from 1, hence the - 1 on each coordinate.
             textcolor = ColorDialog9.Color
             b = 1
-            For a = 1 To CInt(Settings1.Default.aniw)
+            For a = 1 To Settings1.Default.aniw
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
-            b = CInt(Settings1.Default.anih)
-            For a = 1 To CInt(Settings1.Default.aniw)
+            b = Settings1.Default.anih
+            For a = 1 To Settings1.Default.aniw
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
             a = 1
-            For b = 1 To CInt(Settings1.Default.anih)
+            For b = 1 To Settings1.Default.anih
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
-            a = CInt(Settings1.Default.aniw)
-            For b = 1 To CInt(Settings1.Default.anih)
+            a = Settings1.Default.aniw
+            For b = 1 To Settings1.Default.anih
                 mybmp.SetPixel(a - 1, b - 1, textcolor)
             Next
         Else
-            pic_frm()
-            If Not don Then
+            LoadBorderPattern()
+            If Not dragging Then
                 ' Raising frm_marw moves the pattern left along the top, down the left side, right
                 ' along the bottom and up the right side; lowering it reverses the loop.
                 If ComboBox7.Text = "چپ گرد" Then
@@ -72,20 +72,20 @@ Partial Public Class Form17
             For y = 0 To fbh - 1
                 ' The tile repeats every fbw pixels across the top; the x + b check clips the last
                 ' copy at the right edge.
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                For x = 0 To Settings1.Default.aniw Step fbw
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         ' The tile column is b + frm_marw wrapped into 0 to fbw - 1; for fbw 8,
                         ' offset 5 and b 4 it reads column 1.
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If (y < CInt(Settings1.Default.anih)) Then
-                                mybmp.SetPixel((x + b), y, colourr1)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If (y < Settings1.Default.anih) Then
+                                mybmp.SetPixel((x + b), y, tileColour)
                             End If
                         End If
                     Next
@@ -95,18 +95,18 @@ Partial Public Class Form17
             ' Bottom band: same tile turned 180 degrees, drawn from the right end backwards with
             ' tile row 0 on the bottom row.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                For x = 0 To Settings1.Default.aniw Step fbw
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                mybmp.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If ((Settings1.Default.anih - y) > 0) Then
+                                mybmp.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, tileColour)
                             End If
                         End If
                     Next
@@ -118,17 +118,17 @@ Partial Public Class Form17
             ' downward. The side bands are drawn after the top and bottom, so they cover the
             ' corners.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                For x = 0 To Settings1.Default.aniw Step fbw
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            mybmp.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), tileColour)
                         End If
                     Next
                 Next
@@ -136,17 +136,17 @@ Partial Public Class Form17
 
             ' Left band: runs upward from the bottom row.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
-                    Dim colourr1 As Color
+                For x = 0 To Settings1.Default.aniw Step fbw
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
 
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            mybmp.SetPixel(y, Settings1.Default.anih - (1 + x + b), tileColour)
                         End If
                     Next
                 Next
@@ -159,7 +159,7 @@ Partial Public Class Form17
     ''' mybmp2. Runs only with RadioButton6 checked and a ComboBox11 choice other than the three
     ''' skipped here.
     ''' </summary>
-    Function backg()
+    Function DrawBackground()
         Do
             If RadioButton6.Checked Then
                 If ComboBox11.Text <> "بدونه انیمیشن" Then
@@ -181,22 +181,22 @@ Partial Public Class Form17
                             ' Files are animation/<choice>/<n>.bmp relative to the working
                             ' directory, numbered without leading zeros.
                             If File.Exists("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp") Then
-                                anibmpw.Dispose()
-                                Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
+                                backgroundFrame.Dispose()
+                                Me.backgroundFrame = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
                                 ' Frames larger than 512 by 128 are not drawn but still end the
                                 ' call, so the sequence moves on.
-                                If anibmpw.Width <= 512 Then
-                                    If anibmpw.Height <= 128 Then
+                                If backgroundFrame.Width <= 512 Then
+                                    If backgroundFrame.Height <= 128 Then
                                         Dim g As Graphics = Graphics.FromImage(mybmp2)
                                         ' The scale maps the frame onto the whole of mybmp2; a 64
                                         ' by 16 frame on a 128 by 32 mybmp2 gives 2 in both
                                         ' directions.
-                                        Dim scaleX As Single = mybmp2.Width / anibmpw.Width
-                                        Dim scaleY As Single = mybmp2.Height / anibmpw.Height
+                                        Dim scaleX As Single = mybmp2.Width / backgroundFrame.Width
+                                        Dim scaleY As Single = mybmp2.Height / backgroundFrame.Height
                                         g.ResetTransform()
                                         g.ScaleTransform(scaleX, scaleY)
                                         g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
-                                        g.DrawImage(anibmpw, 0, 0, anibmpw.Width, anibmpw.Height)
+                                        g.DrawImage(backgroundFrame, 0, 0, backgroundFrame.Width, backgroundFrame.Height)
                                         g.Dispose()
                                     End If
                                 End If
@@ -220,7 +220,7 @@ Partial Public Class Form17
     ''' Clears ra, re-enables GroupBox10, outlines text in each stored frame when colort is 0 or 2,
     ''' draws the border into each frame and restarts playback from frame 1.
     ''' </summary>
-    Function stopc()
+    Function FinishFrames()
         Dim x As Short
         ra = False
         GroupBox10.Enabled = True
@@ -236,9 +236,8 @@ Partial Public Class Form17
                     mybmp3 = rr(cr)
                     ' In Format24bppRgb the bytes are stored blue, green, red, so offset +2 is the
                     ' red byte, +1 green and +0 blue.
-                    Dim pix As System.Drawing.Imaging.PixelFormat = PixelFormat.Format24bppRgb
                     Dim rec As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, pix)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
                     Dim scan0 As IntPtr = bmData.Scan0
                     Dim p As Integer
                     ' LockBits pads each row to a multiple of four bytes, and for 24-bit pixels
@@ -247,7 +246,6 @@ Partial Public Class Form17
                     p = mybmp3.Width * mybmp3.Height * 3
                     p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
-                    Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)
                     ' Same row length that p uses, so pixelLocation + stride is the pixel directly
                     ' below.
@@ -332,15 +330,13 @@ Partial Public Class Form17
             If NumericUpDown1.Value <> 0 Then
                 For cr = 1 To endr - 1
                     mybmp3 = rr(cr)
-                    Dim pix As System.Drawing.Imaging.PixelFormat = PixelFormat.Format24bppRgb
                     Dim rec As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, pix)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(rec, System.Drawing.Imaging.ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
                     Dim scan0 As IntPtr = bmData.Scan0
                     Dim p As Integer
                     p = mybmp3.Width * mybmp3.Height * 3
                     p += (mybmp3.Width Mod 4) * mybmp3.Height
                     Dim img(p - 1) As Byte
-                    Dim img2(p - 1) As Byte
                     Runtime.InteropServices.Marshal.Copy(scan0, img, 0, p)
                     Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
                     Dim height As Integer = mybmp3.Height - 1
@@ -474,14 +470,13 @@ Partial Public Class Form17
                 Next
             End If
         End If
-        ' Borders go on after outlining, so the edge passes never see border pixels. Each frm call
+        ' Borders go on after outlining, so the edge passes never see border pixels. Each DrawBorder call
         ' also advances the moving pattern through its speed counter, so consecutive stored frames
         ' carry successively shifted borders.
         For cr = 1 To x - 1
-            mybmp = New Bitmap(CInt(Settings1.Default.aniw), CInt(Settings1.Default.anih), PixelFormat.Format24bppRgb)
-            ' mybmp now refers to the stored frame, so frm draws straight into rr(cr).
+            ' mybmp now refers to the stored frame, so DrawBorder draws straight into rr(cr).
             mybmp = rr(cr)
-            frm()
+            DrawBorder()
             rr(cr) = mybmp
         Next
         Timer1.Enabled = True

@@ -120,9 +120,9 @@ Partial Public Class Form17
             y1c = Settings1.Default.color2.B
             ' The channels are added as Short, so sums up to 510 fit before being clamped. For
             ' example, 200 + 100 = 300, which becomes 255.
-            c1 = CShort(c) + CShort(xc)
-            f1 = CShort(f) + CShort(yc)
-            d1 = CShort(d) + CShort(y1c)
+            c1 = c + xc
+            f1 = f + yc
+            d1 = d + y1c
             If c1 > 255 Then
                 c1 = 255
             End If
@@ -322,9 +322,7 @@ Partial Public Class Form17
     ''' the bitmap.
     ''' </summary>
     Private Sub PictureBox5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox5.Image
+        Dim bm As Bitmap = PictureBox5.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
         ColorDialog1.Color = c
@@ -335,9 +333,7 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
     Private Sub PictureBox6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox6.Image
+        Dim bm As Bitmap = PictureBox6.Image
 
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
@@ -348,9 +344,7 @@ Partial Public Class Form17
         Timer4.Enabled = True
     End Sub
     Private Sub PictureBox7_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox7.MouseDown
-        Dim bm As New Bitmap(192, 24, Imaging.PixelFormat.Format24bppRgb)
-        bm.Dispose()
-        bm = PictureBox7.Image
+        Dim bm As Bitmap = PictureBox7.Image
         Dim c As Color
         c = bm.GetPixel(e.X, e.Y)
         ColorDialog9.Color = c
@@ -365,7 +359,7 @@ Partial Public Class Form17
     Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.Click
 
     End Sub
-    Private Sub Button4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' The dialog result is not checked. If the dialog is cancelled, its Color keeps its
         ' previous value, and r, g and b are rewritten unchanged.
         ColorDialog1.ShowDialog()
@@ -379,7 +373,7 @@ Partial Public Class Form17
         MyBackColor = ColorDialog2.Color
         Timer4.Enabled = True
     End Sub
-    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ColorDialog9.ShowDialog()
         Timer4.Enabled = True
     End Sub
@@ -409,13 +403,13 @@ Partial Public Class Form17
         ' The confirm button the status line asks for: it starts the chosen effect again.
         Timer11.Enabled = True
     End Sub
-    Private Sub ComboBox2_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         speed = ComboBox2.Text
         Timer4.Enabled = True
     End Sub
     ''' <summary>
     ''' Starts the selected animation. It first writes defaults, then lets the selected entry
-    ''' override them, then calls rava.
+    ''' override them, then calls BuildFrames.
     ''' </summary>
     Private Sub Timer11_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer11.Tick
         ' The interval is reset to 100 and the timer stopped, so each start of the timer gives a
@@ -425,13 +419,13 @@ Partial Public Class Form17
         efc = True
         enef = False
         rahnema = 1
-        ' CheckBox5 gives Down10 = 0 and CheckBox2 gives -40. If neither is checked, Down10 keeps
+        ' CheckBox5 gives patternStep = 0 and CheckBox2 gives -40. If neither is checked, patternStep keeps
         ' its earlier value.
         If CheckBox5.Checked Then
-            Down10 = 0
+            patternStep = 0
         End If
         If CheckBox2.Checked Then
-            Down10 = -40
+            patternStep = -40
         End If
         ' The speed value is scaled by 20. For example, 3 gives sab = 60.
         sab = NumericUpDown4.Value * 20
@@ -569,13 +563,13 @@ Partial Public Class Form17
             fsy = True
             boz = False
         End If
-        ' These two entries set Down10 after the checkbox step, so their value wins over CheckBox5
+        ' These two entries set patternStep after the checkbox step, so their value wins over CheckBox5
         ' and CheckBox2.
         If ComboBox1.SelectedItem = "لیزری" Then
-            Down10 = -40
+            patternStep = -40
         End If
         If ComboBox1.SelectedItem = "نویزی" Then
-            Down10 = 0
+            patternStep = 0
         End If
         ' The blink entries start from the currently chosen text and background colours, copying
         ' them into textcolor, r, g, b and MyBackColor.
@@ -595,36 +589,36 @@ Partial Public Class Form17
         ' sab is reassigned here, so it ends as NumericUpDown4.Value * 20 on every path, whatever
         ' the entry branches set.
         sab = NumericUpDown4.Value * 20
-        ' ra and cr are set before rava is called, the same order every handler here uses before
+        ' ra and cr are set before BuildFrames is called, the same order every handler here uses before
         ' calling it.
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown2_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown3_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown5_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub NumericUpDown6_ValueChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub Timer12_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer12.Tick
 
@@ -664,12 +658,12 @@ Partial Public Class Form17
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
     Private Sub CheckBox8_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
     End Sub
 End Class

@@ -5,10 +5,10 @@ Partial Public Class Form17
     ''' <summary>
     ''' Fills rr with animation frames, advancing cr for each one. Each loop pass moves the effect
     ''' named by ComboBox1.Text one step and stores one frame, while some effects build their whole
-    ''' sequence in a single pass and then call stopc. Any exception ends the loop, and the frames
+    ''' sequence in a single pass and then call FinishFrames. Any exception ends the loop, and the frames
     ''' stored so far remain in rr.
     ''' </summary>
-    Function rava()
+    Function BuildFrames()
         bakpros = True
 
         Try
@@ -27,11 +27,11 @@ Partial Public Class Form17
                     If ComboBox1.Text = "ثابت" Then
                         If sab = 0 Then
                             If CheckBox5.Checked = True Then
-                                If enef Then stopc()
+                                If enef Then FinishFrames()
                             ElseIf CheckBox2.Checked = True Then
-                                If enef Then stopc()
+                                If enef Then FinishFrames()
                             Else
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -45,7 +45,7 @@ Partial Public Class Form17
                             frigh = True
                             mrl = CInt(righ)
                         Else
-                            stopc()
+                            FinishFrames()
                             righ = hl
                         End If
                     End If
@@ -57,7 +57,7 @@ Partial Public Class Form17
                             mrl = CInt(righ)
                         Else
                             righ = hr
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -69,7 +69,7 @@ Partial Public Class Form17
                             mud = CInt(up)
                         Else
                             up = hu
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "پایین به بالا" Then
@@ -79,7 +79,7 @@ Partial Public Class Form17
                             mud = CInt(up)
                         Else
                             up = hd
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "چپ به وسط" Then
@@ -99,7 +99,7 @@ Partial Public Class Form17
                         Else
                             ' After the hold, righ goes back to hl so the next run enters from the
                             ' left again.
-                            If sab = 0 Then stopc() : righ = hl Else sab = sab - 1
+                            If sab = 0 Then FinishFrames() : righ = hl Else sab = sab - 1
                         End If
                     End If
                     If ComboBox1.Text = "راست به وسط" Then
@@ -115,7 +115,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 righ = hr
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -134,7 +134,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 up = hu
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -153,7 +153,7 @@ Partial Public Class Form17
                         Else
                             If sab = 0 Then
                                 up = hd
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -173,7 +173,7 @@ Partial Public Class Form17
                             End If
                         Else
                             sab = NumericUpDown4.Value * 20
-                            stopc()
+                            FinishFrames()
                             righ = righp
                         End If
                     End If
@@ -189,7 +189,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             righ = righp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -205,7 +205,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             up = upp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
                     If ComboBox1.Text = "وسط به بالا" Then
@@ -220,7 +220,7 @@ Partial Public Class Form17
                         Else
                             sab = NumericUpDown4.Value * 20
                             up = upp
-                            stopc()
+                            FinishFrames()
                         End If
                     End If
 
@@ -300,7 +300,7 @@ Partial Public Class Form17
                         If sab <= 0 Then
                             If bche = True Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -332,7 +332,7 @@ Partial Public Class Form17
                         If sab <= 0 Then
                             If bche = True Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             End If
                         Else
                             sab = sab - 1
@@ -343,15 +343,15 @@ Partial Public Class Form17
                     ' Each pass turns by speed degrees through NumericUpDown13, which the matrix
                     ' reads as its angle. That control must accept values up to 359 + speed, or
                     ' the assignment throws and the Catch ends generation. At each full turn,
-                    ' rotary restarts from 0 and sab drops by NumericUpDown4 * 10, and stopc comes
+                    ' rotary restarts from 0 and sab drops by NumericUpDown4 * 10, and FinishFrames comes
                     ' at a turn where sab is exactly 0.
                     If ComboBox1.Text = "چرخشی" Then
                         If rotary >= 360 Then
                             rotary = 0
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
-                                sab = CInt(sab) - (NumericUpDown4.Value * 10)
+                                sab = sab - (NumericUpDown4.Value * 10)
                             End If
                         Else
                             rotary = rotary + speed
@@ -399,7 +399,7 @@ Partial Public Class Form17
                                     ' starts from there.
                                     If sizes < 0.1 Then sizes = 0.1
                                 Else
-                                    stopc()
+                                    FinishFrames()
                                     lola = False
                                 End If
                             Else
@@ -441,7 +441,7 @@ Partial Public Class Form17
                                     End If
                                     If sizes < 0.1 Then sizes = 0.1
                                 Else
-                                    stopc()
+                                    FinishFrames()
                                     lola = False
                                 End If
                             Else
@@ -475,7 +475,7 @@ Partial Public Class Form17
                                 ' After the hold, sizes drops to 0.1 and sab is re-armed, so a
                                 ' further run grows from near nothing again.
                                 If sab = 0 Then
-                                    stopc()
+                                    FinishFrames()
                                     If sizes * 10 < NumericUpDown26.Value Then sizy = sizes * 10
                                     If sizes * 10 < NumericUpDown8.Value Then sizx = sizes * 10
                                     sizes = 0.1
@@ -503,7 +503,7 @@ Partial Public Class Form17
                                 End If
                             Else
                                 If sab = 0 Then
-                                    stopc()
+                                    FinishFrames()
                                     If sizes * 10 < NumericUpDown26.Value Then sizy = sizes * 10
                                     If sizes * 10 < NumericUpDown8.Value Then sizx = sizes * 10
                                     sizes = 0.1
@@ -531,7 +531,7 @@ Partial Public Class Form17
                                 End If
                                 If sizes < 0.1 Then sizes = 0.1
                             Else
-                                stopc()
+                                FinishFrames()
                                 sizx = NumericUpDown8.Value
                                 sizy = NumericUpDown26.Value
 
@@ -582,7 +582,7 @@ Partial Public Class Form17
                                         End If
                                         If sizes < 0.1 Then sizes = 0.1
                                     Else
-                                        stopc()
+                                        FinishFrames()
                                         boz = False
                                     End If
                                 Else
@@ -623,7 +623,7 @@ Partial Public Class Form17
                                         End If
                                         If sizes < 0.1 Then sizes = 0.1
                                     Else
-                                        stopc()
+                                        FinishFrames()
                                         boz = False
                                     End If
                                 Else
@@ -651,20 +651,20 @@ Partial Public Class Form17
                     e.RotateAt(NumericUpDown13.Value, New PointF(rotx, roty))
 
                     c.Transform = e
-                    ' Counts Down10 from 0 to 52, and at each wrap takes 20 from sab. It stops at
+                    ' Counts patternStep from 0 to 52, and at each wrap takes 20 from sab. It stops at
                     ' a wrap where sab is 0 or less.
                     If ComboBox1.Text = "نویزی" Then
 
-                        If Down10 >= 52 Then
-                            Down10 = 0
+                        If patternStep >= 52 Then
+                            patternStep = 0
                             If sab <= 0 Then
                                 sab = 1
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 2 * 10
                             End If
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                         End If
                     End If
 
@@ -676,37 +676,37 @@ Partial Public Class Form17
                     End If
                     If CheckBox2.Checked = True Then
 
-                        ' The gradient sweep runs Down10 from -40 up to 90. enef is raised on the
+                        ' The gradient sweep runs patternStep from -40 up to 90. enef is raised on the
                         ' pass where it reaches 90, so the static effect can stop at the end of a
                         ' full sweep.
-                        If Down10 >= 90 Then
-                            Down10 = -40
+                        If patternStep >= 90 Then
+                            patternStep = -40
                             enef = True
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                             enef = False
-                            If Down10 >= 90 Then enef = True
+                            If patternStep >= 90 Then enef = True
                         End If
 
 
                         mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
-                        Dim x1 As Point
+                        Dim gradientStart As Point
                         ' The two points always differ in y, so the gradient line never collapses
                         ' to a single point, which LinearGradientBrush does not accept.
-                        x1 = New Point(0, -27)
-                        Dim x2 As Point
-                        x2 = New Point(Down10, -18)
+                        gradientStart = New Point(0, -27)
+                        Dim gradientEnd As Point
+                        gradientEnd = New Point(patternStep, -18)
 
 
-                        Dim b As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(x1, x2, ColorDialog1.Color, ColorDialog4.Color)
+                        Dim gradientBrush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(gradientStart, gradientEnd, ColorDialog1.Color, ColorDialog4.Color)
                         c.Clear(MyBackColor)
                         ' Pixel units fix the glyph height at 16 pixels whatever the screen DPI,
                         ' so size changes come only from the matrix.
                         c.DrawString(y1, _
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _
-                         b, 0, 0)
+                         gradientBrush, 0, 0)
                     Else
-                        Dim myb As SolidBrush = New SolidBrush(Color.FromArgb(CInt(r), CInt(g), CInt(b)))
+                        Dim myb As SolidBrush = New SolidBrush(Color.FromArgb(r, g, b))
                         c.Clear(MyBackColor)
                         c.DrawString(y1, _
                         New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel), _
@@ -715,25 +715,25 @@ Partial Public Class Form17
                     End If
 
 
-                    ' Down10 is one counter shared by the noise effect and both pattern
+                    ' patternStep is one counter shared by the noise effect and both pattern
                     ' checkboxes. With more than one of them active, it steps more than once per
                     ' pass, and each block's wrap rule also resets it for the others.
                     If CheckBox5.Checked = True Then
-                        If Down10 >= 52 Then
-                            Down10 = 0
+                        If patternStep >= 52 Then
+                            patternStep = 0
                             enef = True
                         Else
-                            Down10 = Down10 + 1
+                            patternStep = patternStep + 1
                             enef = False
-                            If Down10 >= 52 Then enef = True
+                            If patternStep >= 52 Then enef = True
                         End If
-                        ' HatchStyle members run from 0 to 52, so Down10 is kept inside that range
+                        ' HatchStyle members run from 0 to 52, so patternStep is kept inside that range
                         ' before it is passed as a style. The wrap at 52 just above follows the
                         ' same limit.
-                        If Down10 >= 52 Then Down10 = 52
-                        If Down10 <= 0 Then Down10 = 0
+                        If patternStep >= 52 Then patternStep = 52
+                        If patternStep <= 0 Then patternStep = 0
                         Dim myhbrs As HatchBrush
-                        myhbrs = New HatchBrush(Down10, ColorDialog1.Color, ColorDialog4.Color)
+                        myhbrs = New HatchBrush(patternStep, ColorDialog1.Color, ColorDialog4.Color)
 
 
                         c.Clear(MyBackColor)
@@ -795,9 +795,9 @@ Partial Public Class Form17
                             w1 = w1 + 8
                         Else
                             ' Once the last strip has landed, every further pass is a hold frame
-                            ' that counts sab down, and stopc is called when sab reaches 0.
+                            ' that counts sab down, and FinishFrames is called when sab reaches 0.
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -839,7 +839,7 @@ Partial Public Class Form17
                         Else
                             w2 = 0
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -883,7 +883,7 @@ Partial Public Class Form17
                             w1 = w1 - 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -921,7 +921,7 @@ Partial Public Class Form17
                             w2 = mybmp.Height
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -970,7 +970,7 @@ Partial Public Class Form17
                             ' hold frame.
                             w1 = mybmp.Width
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1011,7 +1011,7 @@ Partial Public Class Form17
                             w1 = w1 - 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1054,7 +1054,7 @@ Partial Public Class Form17
                             w2 = mybmp.Width
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1097,7 +1097,7 @@ Partial Public Class Form17
                             w1 = w1 + 8
                         Else
                             If sab = 0 Then
-                                stopc()
+                                FinishFrames()
                             Else
                                 sab = sab - 1
                             End If
@@ -1152,7 +1152,7 @@ Partial Public Class Form17
                         w2 = 0
                         w1 = 0
                         If sab = 0 Then
-                            stopc()
+                            FinishFrames()
                         Else
                             sab = sab - 1
                         End If
@@ -1209,7 +1209,7 @@ Partial Public Class Form17
                         w2 = 0
                         w1 = 0
                         If sab = 0 Then
-                            stopc()
+                            FinishFrames()
                         Else
                             sab = sab - 1
                         End If
@@ -1228,18 +1228,18 @@ Partial Public Class Form17
                 End If
                 ' Builds the whole entry in this one pass, appending each frame to rr directly.
                 ' The sizes grow from 0 by speed up to NumericUpDown8 and NumericUpDown26, and the
-                ' text turns 30 degrees per frame, since ad grows by 3 and is drawn at ad * 10
+                ' text turns 30 degrees per frame, since angleTens grows by 3 and is drawn at angleTens * 10
                 ' degrees.
                 If ComboBox1.Text = "ورود چرخشی" Then
-                    Dim ad As Short
-                    Dim angleg As Int16
-                    Dim b2 As Boolean
+                    Dim angleTens As Short
+                    Dim pivotX As Int16
+                    Dim halfTurned As Boolean
                     ' Sizes restart from 0 on each run, so the first frame is drawn at speed/10
                     ' scale.
                     sizx = 0
                     sizy = 0
-                    Dim clamp As Boolean = True
-                    While clamp
+                    Dim turning As Boolean = True
+                    While turning
                         If sizx + speed < NumericUpDown8.Value Then
                             sizx = sizx + speed
                         Else
@@ -1252,29 +1252,29 @@ Partial Public Class Form17
                         End If
                         If sizy = NumericUpDown26.Value Then
                             If sizx = NumericUpDown8.Value Then
-                                ' The loop ends only when both sizes are at target and ad * 10 is
+                                ' The loop ends only when both sizes are at target and angleTens * 10 is
                                 ' a whole number of turns, so the text settles upright. With speed
-                                ' 5 and both targets 10, ad reaches 36 after 12 frames, and the
+                                ' 5 and both targets 10, angleTens reaches 36 after 12 frames, and the
                                 ' 13th frame is drawn at 360 degrees.
-                                If ad Mod 36 = 0 Then clamp = False
+                                If angleTens Mod 36 = 0 Then turning = False
                             End If
 
                         End If
 
-                        If clamp = True Then
-                            ad = ad + 3
+                        If turning = True Then
+                            angleTens = angleTens + 3
                         End If
 
-                        ' The pivot x drifts left by one per frame until ad reaches 18 (180
-                        ' degrees), then drifts back. ad only takes multiples of 3, so it does
+                        ' The pivot x drifts left by one per frame until angleTens reaches 18 (180
+                        ' degrees), then drifts back. angleTens only takes multiples of 3, so it does
                         ' reach 18.
-                        If ad = 18 Then
-                            b2 = True
+                        If angleTens = 18 Then
+                            halfTurned = True
                         End If
-                        If b2 = False Then
-                            angleg = angleg - 1
+                        If halfTurned = False Then
+                            pivotX = pivotX - 1
                         Else
-                            angleg = angleg + 1
+                            pivotX = pivotX + 1
                         End If
 
                         mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
@@ -1284,7 +1284,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(ad * 10, New PointF(angleg, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1315,7 +1315,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(ad * 10, New PointF(angleg, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1333,16 +1333,16 @@ Partial Public Class Form17
                         rr(cr) = mybmp
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
 
                 If ComboBox1.Text = "خروج چرخشی" Then
 
-                    ' cle is Int16, so Settings1.Default.aniw * 2 must fit in that range or the
+                    ' pivotX is Int16, so Settings1.Default.aniw * 2 must fit in that range or the
                     ' conversion throws.
-                    Dim cle As Int16 = Settings1.Default.aniw * 2
-                    Dim rx As Int16
+                    Dim pivotX As Int16 = Settings1.Default.aniw * 2
+                    Dim angleTens As Int16
                     ' The text is first held unrotated for sab frames. It then shrinks while
                     ' turning 30 degrees per frame about a pivot that starts at twice the width
                     ' and moves right by one pixel a frame.
@@ -1355,7 +1355,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(rx * 10, New PointF(cle, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1374,9 +1374,9 @@ Partial Public Class Form17
                         sab = sab - 1
                     End While
 
-                    Dim clamp As Boolean = True
+                    Dim turning As Boolean = True
 
-                    While clamp
+                    While turning
                         ' The test looks a full speed ahead while the step is half a speed, so the
                         ' size snaps to 1 (one tenth scale) once it is within speed of 1. With
                         ' speed 4 and sizx 7: 7 - 4 = 3 > 1, so sizx becomes 5. Then 5 - 4 = 1 is
@@ -1395,16 +1395,16 @@ Partial Public Class Form17
                             If sizx = 1 Then
                                 ' Ends with both sizes at 1 and a whole number of turns, mirroring
                                 ' the entry.
-                                If rx Mod 36 = 0 Then clamp = False
+                                If angleTens Mod 36 = 0 Then turning = False
                             End If
 
                         End If
 
-                        If clamp = True Then
-                            rx = rx + 3
+                        If turning = True Then
+                            angleTens = angleTens + 3
                         End If
 
-                        cle = cle + 1
+                        pivotX = pivotX + 1
 
                         mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
                         Dim gr As Graphics = Graphics.FromImage(mybmp)
@@ -1413,7 +1413,7 @@ Partial Public Class Form17
                         e.Translate(righ, -up, MatrixOrder.Append)
                         e.Scale(sizx / 10, sizy / 10)
 
-                        e.RotateAt(rx * 10, New PointF(cle, roty))
+                        e.RotateAt(angleTens * 10, New PointF(pivotX, roty))
 
                         gr.Transform = e
                         Dim y1 As String
@@ -1430,7 +1430,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 If ComboBox1.Text = "افتادن" Then
@@ -1445,9 +1445,9 @@ Partial Public Class Form17
                     ' ty holds whole pixels, because up - upp is rounded when stored in an
                     ' Integer.
                     Dim ty As Integer = up - upp
-                    Dim ba As Boolean = True
+                    Dim falling As Boolean = True
 
-                    While ba
+                    While falling
                         If up > upp Then
                             ' If up starts at or below upp, no step is computed, so ce = 0 never
                             ' reaches the division and the text goes straight to the hold.
@@ -1467,7 +1467,7 @@ Partial Public Class Form17
                                 ' After the hold, up goes back to hu so the next run falls from
                                 ' the top again.
                                 up = hu
-                                ba = False
+                                falling = False
                             Else
                                 sab = sab - 1
                             End If
@@ -1497,12 +1497,12 @@ Partial Public Class Form17
                         cr = cr + 1
                     End While
 
-                    stopc()
+                    FinishFrames()
 
                 End If
 
                 ' Every pass stores its frame here, up to index 9998, and once cr reaches 9999
-                ' stopc is called instead. A pass that has called stopc, as the rotating entry,
+                ' FinishFrames is called instead. A pass that has called FinishFrames, as the rotating entry,
                 ' rotating exit and fall always do, stores nothing, so rr(1) keeps its finished
                 ' frame. Nor is the whole text stored ahead of the entries below that reveal it.
                 If Not ra Or ComboBox1.Text Like "ورود از*" Then
@@ -1510,7 +1510,7 @@ Partial Public Class Form17
                     rr(cr) = mybmp
                     cr = cr + 1
                 Else
-                    stopc()
+                    FinishFrames()
                 End If
 
                 If ComboBox1.Text = "ورود ازپایین" Then
@@ -1569,7 +1569,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
                 If ComboBox1.Text = "ورود از بالا" Then
                     Dim rty As Int16 = 0
@@ -1615,7 +1615,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
                 If ComboBox1.Text = "خروج از پایین" Then
                     Dim rty As Int16 = Settings1.Default.anih - 1
@@ -1667,7 +1667,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Keeps rows counted from the bottom, so the text is cleared from the top down.
@@ -1715,7 +1715,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns are revealed from the right edge, the same scheme as the bottom reveal
@@ -1762,7 +1762,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns are revealed from the left edge over aniw frames.
@@ -1809,7 +1809,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Columns 0 to rty are kept while rty shrinks, so the text is cleared from the
@@ -1858,7 +1858,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Keeps columns counted from the right edge, so the text is cleared from the left.
@@ -1906,7 +1906,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
 
@@ -1966,7 +1966,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 If ComboBox1.Text = "خروج از وسط عمودی" Then
@@ -2023,7 +2023,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Same opening from the middle, applied to columns.
@@ -2077,7 +2077,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
 
                 End If
                 ' Same middle-outward vanish, applied to columns.
@@ -2134,7 +2134,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     Next
-                    stopc()
+                    FinishFrames()
 
                 End If
 
@@ -2189,10 +2189,10 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
-                ' The same entry's block above ends with stopc, which clears ra, so this one does
+                ' The same entry's block above ends with FinishFrames, which clears ra, so this one does
                 ' not build its frames a second time.
                 If ComboBox1.Text = "ورود از راست" And ra Then
                     Dim rty As Int16 = 0
@@ -2237,7 +2237,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
 
@@ -2284,7 +2284,7 @@ Partial Public Class Form17
                         rr(cr) = mybmp4
                         cr = cr + 1
                     End While
-                    stopc()
+                    FinishFrames()
                 End If
 
             End While
