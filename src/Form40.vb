@@ -41,7 +41,7 @@ Public Class Form40
         Return ret
     End Function
 
-    Private Sub Form4_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form40_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         AxShockwaveFlash2.StopPlay()
         Timer2.Enabled = False
     End Sub
@@ -50,7 +50,7 @@ Public Class Form40
     ''' Stopping the movie and Timer2 here keeps a pending tick from capturing or saving while the
     ''' form closes.
     ''' </summary>
-    Private Sub Form4_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form40_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AxShockwaveFlash2.StopPlay()
         Timer2.Enabled = False
     End Sub
@@ -59,7 +59,7 @@ Public Class Form40
     ''' TrackBar1 spans 1..aniw and starts at full width. TrackBar2 spans 1..anih-1 and starts at
     ''' 1, so the default capture height is anih-1 and the least is 1.
     ''' </summary>
-    Private Sub Form4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form40_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         TrackBar1.Maximum = Settings1.Default.aniw
         TrackBar1.Value = Settings1.Default.aniw
@@ -342,7 +342,7 @@ Public Class Form40
     ''' Unlike Timer2, this saves the crop at its on-screen size with no scaling or channel
     ''' reduction. An exception is caught and that frame is skipped, with i already advanced.
     ''' </summary>
-    Private Sub Timer4_Tick_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+    Private Sub Timer4_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         Try
 
 

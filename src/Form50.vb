@@ -74,11 +74,11 @@ Public Class Form50
         Panel1.Height = 65
         Timer1.Enabled = False
     End Sub
-    Private Sub Form5_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form50_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
     End Sub
 
-    Private Sub Form5_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form50_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is refused while either recording timer runs. The player is closed only when the
         ' form really closes.
         If Timer13.Enabled = True Or Timer4.Enabled = True Then
@@ -88,7 +88,7 @@ Public Class Form50
         End If
     End Sub
 
-    Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form50_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         ' The width bar starts at the full sign width, and the height trim starts at its minimum
         ' of 1.
