@@ -81,7 +81,7 @@ Partial Public Class Form21
         xpic2 = 52 + (Me.tx)
 
 
-        pic3()
+        layoutFrame()
 
         ' Runs once, after the form has loaded.
         Me.Timer1.Enabled = False
@@ -425,13 +425,13 @@ Partial Public Class Form21
 
     Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
 
-        gc()
+        showPreview()
     End Sub
     ''' <summary>
     ''' Shows a live preview of the frame at its current size, without saving. Timer5 runs it every
     ''' 30 ms.
     ''' </summary>
-    Sub gc()
+    Sub showPreview()
         Try
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
@@ -484,7 +484,7 @@ Partial Public Class Form21
     ''' Lays out the capture frame and its four border panels from tx, ty, t3x and t4y. 52 and 228
     ''' are the player's position on the form, so tx and ty are offsets inside the player.
     ''' </summary>
-    Sub pic3()
+    Sub layoutFrame()
         Dim x3, y4, ypic2, xpic2 As Short
 
         Dim sw As Single
@@ -553,7 +553,7 @@ Partial Public Class Form21
                 If e.Y < yp Then
                     If (Me.ty > 0 + yp - e.Y) Then Me.ty = ty - (yp - e.Y) Else ty = 0
                 End If
-                pic3()
+                layoutFrame()
             End If
             If Panel4.Cursor = Cursors.SizeWE Then
                 ' Narrow boards change t3x by the mouse distance, wider ones by one step per move
@@ -588,7 +588,7 @@ Partial Public Class Form21
                     End If
 
                 End If
-                pic3()
+                layoutFrame()
             End If
         Else
 
@@ -625,7 +625,7 @@ Partial Public Class Form21
             If e.Y < y4p Then
                 If (8 < t4y - (y4p - e.Y)) Then t4y = t4y - (y4p - e.Y) Else t4y = 8
             End If
-            pic3()
+            layoutFrame()
         End If
     End Sub
 
