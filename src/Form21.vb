@@ -20,7 +20,7 @@ Partial Public Class Form21
     Private fx, fy, lx, lmo, ly As Short
 
     Private comp(8192, 12), comp1(8192, 12) As Byte
-    Private aafolder, i, copw, coph As Short
+    Private folderNumber, i, copw, coph As Short
     Private donp As Boolean
     Private xp, yp, x3p, y4p As Short
     Private tx, ty, txm, tym As Short
@@ -148,12 +148,12 @@ Partial Public Class Form21
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If bott = False Then
-            aafolder = 1
-            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-                aafolder = aafolder + 1
+            folderNumber = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+                folderNumber = folderNumber + 1
             End While
             ' Save throws unless the frame folder exists.
-            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
             clos = False
             bott = True
@@ -294,7 +294,7 @@ Partial Public Class Form21
             mybmp3.UnlockBits(bmpData)
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch er As Exception
             ' The lost frame is not counted. At the Short's limit the increment itself failed, and
@@ -352,7 +352,7 @@ Partial Public Class Form21
 
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch es As Exception
             If i < Short.MaxValue Then i = i - 1
@@ -398,7 +398,7 @@ Partial Public Class Form21
                     Dim TW As IO.StreamWriter
                     ' The summary holds width, height and frame count on three lines.
                     ' FileMode.Create replaces any earlier file of that name.
-                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     TW.WriteLine(Settings1.Default.aniw)
                     TW.WriteLine(Settings1.Default.anih)
                     TW.WriteLine(i)
@@ -407,7 +407,7 @@ Partial Public Class Form21
                 ElseIf Settings1.Default.colort = 2 Then
                     Timer4.Enabled = False
                     Dim TW As IO.StreamWriter
-                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     TW.WriteLine(Settings1.Default.aniw)
                     TW.WriteLine(Settings1.Default.anih)
                     TW.WriteLine(i)

@@ -13,7 +13,7 @@ Public Class Form40
     Dim buf As New Bitmap(64, 24, Imaging.PixelFormat.Format24bppRgb)
     Dim fx, fy, lx, lmo, ly As Short
     Dim comp(8192, 12), comp1(8192, 12) As Byte
-    Dim aafolder As Short
+    Dim folderNumber As Short
     Dim i As Long
 
 
@@ -97,12 +97,12 @@ Public Class Form40
     ''' stay off, and Timer3 closes the form after the last frame.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        aafolder = 1
-        While System.IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-            aafolder += 1
+        folderNumber = 1
+        While System.IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+            folderNumber += 1
         End While
         ' Save throws unless the frame folder exists.
-        System.IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+        System.IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
         ToolStripStatusLabel1.Text = "لطفا صبر کنید"
         AxShockwaveFlash2.LoadMovie(0, Settings1.Default.fil)
         ' Frame indexes run 0 to TotalFrames - 1, matching the Value the ticks set before they
@@ -220,7 +220,7 @@ Public Class Form40
                         ' bitmap that is still locked.
                         mybmp3.UnlockBits(bmData)
                         ' The target folder must already exist, or Save throws.
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     Else
                         ' Keeps only the red byte, unweighted, and leaves blue and green zero.
                         Dim stride, rowc, num As Integer
@@ -236,11 +236,11 @@ Public Class Form40
 
                         System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                         mybmp3.UnlockBits(bmData)
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     End If
                 Else
                     ' Other colour types keep the scaled full-colour frame.
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
 
 
@@ -307,7 +307,7 @@ Public Class Form40
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 Else
                     Dim stride, rowc, num As Integer
                     Dim hav As Integer
@@ -322,10 +322,10 @@ Public Class Form40
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
             Else
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             End If
 
 
@@ -355,7 +355,7 @@ Public Class Form40
 
                 mybmp3.Dispose()
                 mybmp3 = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 AxShockwaveFlash2.StopPlay()
                 Timer3.Enabled = True

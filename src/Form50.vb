@@ -20,7 +20,7 @@ Public Class Form50
     Dim ly As Int16
     Dim comp(8192, 12) As Byte
     Dim comp1(8192, 12) As Byte
-    Dim aafolder As Int16
+    Dim folderNumber As Int16
     Dim i As Short
 
     Public Sub New()
@@ -108,12 +108,12 @@ Public Class Form50
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If bott = False Then
-            aafolder = 1
-            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-                aafolder += 1
+            folderNumber = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+                folderNumber += 1
             End While
             ' Save throws unless the frame folder exists.
-            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
             clos = False
             bott = True
@@ -230,7 +230,7 @@ Public Class Form50
                 mybmp3.UnlockBits(mybmp2)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 Dim y As Integer = 0
                 Dim x As Integer = 0
@@ -253,7 +253,7 @@ Public Class Form50
                 mybmp3.UnlockBits(mybmp2)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
             End If
         Catch ex As Exception
             ' At the Short's limit the increment itself failed, and i stays.
@@ -286,7 +286,7 @@ Public Class Form50
             gr.Dispose()
             PictureBox1.Image = mybmp3
             ' Full colour mode saves the scaled frame with all three channels kept.
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
         Catch ex As Exception
             If i < Short.MaxValue Then i = i - 1
         End Try
@@ -325,7 +325,7 @@ Public Class Form50
                     Timer13.Enabled = False
                     ' FileMode.Create overwrites an earlier file of the same name. The lines are
                     ' width, height and then the frame count.
-                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     sw2.WriteLine(Settings1.Default.aniw)
                     sw2.WriteLine(Settings1.Default.anih)
 
@@ -337,7 +337,7 @@ Public Class Form50
                 If Settings1.Default.colort = 2 Then
 
                     Timer4.Enabled = False
-                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     sw2.WriteLine(Settings1.Default.aniw)
                     sw2.WriteLine(Settings1.Default.anih)
 
