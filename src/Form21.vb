@@ -3,7 +3,7 @@ Imports Systeyy = System.Drawing.Imaging
 Partial Public Class Form21
 
 #Region "declaration"
-    Private clos, bott As Boolean
+    Private played, recording As Boolean
     Private nfil As Short = 1
     Private textbox3 As String
     Private filr As System.IO.FileStream
@@ -140,14 +140,14 @@ Partial Public Class Form21
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' The first click (recording False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the capture timer of the
     ''' colort while the clip plays, and writes the summary and closes the form when it ends. The
     ''' next click stops the frame timer and closes the player, which ends the recording the same
     ''' way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bott = False Then
+        If recording = False Then
             folderNumber = 1
             While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
                 folderNumber = folderNumber + 1
@@ -155,8 +155,8 @@ Partial Public Class Form21
             ' Save throws unless the frame folder exists.
             IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
-            clos = False
-            bott = True
+            played = False
+            recording = True
             Me.AxWindowsMediaPlayer1.close()
             Me.AxWindowsMediaPlayer1.URL = Settings1.Default.fil
             Me.AxWindowsMediaPlayer1.Enabled = False
@@ -360,13 +360,13 @@ Partial Public Class Form21
     End Sub
 
     ''' <summary>
-    ''' While the video plays, the capture timer for the current colort is kept on and clos records
-    ''' that capture has begun. Once playback is no longer playing with bott set, the summary is
+    ''' While the video plays, the capture timer for the current colort is kept on and played records
+    ''' that capture has begun. Once playback is no longer playing with recording set, the summary is
     ''' written and the form closes.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         If Me.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            played = True
             Button3.Text = "توقف"
             If Settings1.Default.colort = 0 Then
                 Timer13.Enabled = True
@@ -374,8 +374,8 @@ Partial Public Class Form21
             If Settings1.Default.colort = 2 Then
                 Timer4.Enabled = True
             End If
-        ElseIf bott Then
-            If clos Then
+        ElseIf recording Then
+            If played Then
                 Timer3.Enabled = False
                 Dim rnk As Byte
                 Dim g As Graphics

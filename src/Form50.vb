@@ -1,6 +1,6 @@
 Public Class Form50
-    Dim clos As Boolean
-    Dim bott As Boolean
+    Dim played As Boolean
+    Dim recording As Boolean
     Dim nfil As Int16 = 1
     Dim textbox3 As String
     Dim filr As System.IO.FileStream
@@ -100,14 +100,14 @@ Public Class Form50
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' The first click (recording False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the
     ''' colour type while the clip plays, and writes the summary and closes the form when it ends.
     ''' The next click stops the frame timer and closes the player, which ends the recording the
     ''' same way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bott = False Then
+        If recording = False Then
             folderNumber = 1
             While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
                 folderNumber += 1
@@ -115,8 +115,8 @@ Public Class Form50
             ' Save throws unless the frame folder exists.
             IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
-            clos = False
-            bott = True
+            played = False
+            recording = True
             AxWindowsMediaPlayer1.close()
             AxWindowsMediaPlayer1.URL = Settings1.Default.fil
             AxWindowsMediaPlayer1.Enabled = False
@@ -296,7 +296,7 @@ Public Class Form50
         ' channel-reducing timer, colort 2 uses the full colour one, and other values record
         ' nothing.
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            played = True
             Button3.Text = "توقف"
             If Settings1.Default.colort = 0 Then
                 Timer13.Enabled = True
@@ -304,10 +304,10 @@ Public Class Form50
             If Settings1.Default.colort = 2 Then
                 Timer4.Enabled = True
             End If
-        ElseIf bott Then
-            ' clos is set only after playback has been seen, so the count file is written only for
+        ElseIf recording Then
+            ' played is set only after playback has been seen, so the count file is written only for
             ' a run that actually played.
-            If clos Then
+            If played Then
                 Timer3.Enabled = False
                 Dim b As Byte
                 If Settings1.Default.colort = 3 Then
