@@ -25,13 +25,13 @@ Partial Public Class Form21
     Private xp, yp, x3p, y4p As Short
     Private tx, ty, txm, tym As Short
     ''' <summary>
-    ''' t3x and t4y are the frame's width and height as a percentage of the board size. 100 means
+    ''' widthPercent and heightPercent are the frame's width and height as a percentage of the board size. 100 means
     ''' one screen pixel per board pixel.
     ''' </summary>
-    Private t3x As Short = 100
-    Private t4y As Short = 100
-    Private t3xm As Short = 200
-    Private t4ym As Short = 200
+    Private widthPercent As Short = 100
+    Private heightPercent As Short = 100
+    Private maxWidthPercent As Short = 200
+    Private maxHeightPercent As Short = 200
 
 
 #End Region
@@ -111,12 +111,12 @@ Partial Public Class Form21
         coph = Settings1.Default.anih
         copw = Settings1.Default.aniw
 
-        ' These are upper limits for t3x and t4y so the frame fits inside the player. For aniw
+        ' These are upper limits for widthPercent and heightPercent so the frame fits inside the player. For aniw
         ' 128, 637 / 128 * 100 = 497.66 rounds to 498 in a Short, giving a 637-pixel frame. aniw
         ' and anih must be nonzero, since the quotient would not fit in a Short.
-        t3xm = 637 / Settings1.Default.aniw * 100
+        maxWidthPercent = 637 / Settings1.Default.aniw * 100
 
-        t4ym = 330 / Settings1.Default.anih * 100
+        maxHeightPercent = 330 / Settings1.Default.anih * 100
 
         ' The starting position centres the frame. For aniw 128, tx = 320 - 64 = 256.
         txm = 640 - Settings1.Default.aniw
@@ -190,8 +190,8 @@ Partial Public Class Form21
             Me.Text = CStr(i)
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -316,8 +316,8 @@ Partial Public Class Form21
             Me.Text = CStr(i)
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -435,8 +435,8 @@ Partial Public Class Form21
         Try
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -481,7 +481,7 @@ Partial Public Class Form21
         donp = True
     End Sub
     ''' <summary>
-    ''' Lays out the capture frame and its four border panels from tx, ty, t3x and t4y. 52 and 228
+    ''' Lays out the capture frame and its four border panels from tx, ty, widthPercent and heightPercent. 52 and 228
     ''' are the player's position on the form, so tx and ty are offsets inside the player.
     ''' </summary>
     Sub layoutFrame()
@@ -489,8 +489,8 @@ Partial Public Class Form21
 
         Dim sw As Single
         Dim sy As Single
-        sw = t3x / 100
-        sy = t4y / 100
+        sw = widthPercent / 100
+        sy = heightPercent / 100
         x3 = sw * Settings1.Default.aniw
         y4 = sy * Settings1.Default.anih
         ' tx is pulled back so the frame's right edge stays inside the 640-pixel player width. If
@@ -556,35 +556,35 @@ Partial Public Class Form21
                 layoutFrame()
             End If
             If Panel4.Cursor = Cursors.SizeWE Then
-                ' Narrow boards change t3x by the mouse distance, wider ones by one step per move
-                ' event. Either way t3x stays within 8..t3xm.
+                ' Narrow boards change widthPercent by the mouse distance, wider ones by one step per move
+                ' event. Either way widthPercent stays within 8..maxWidthPercent.
                 If Settings1.Default.aniw < 100 Then
                     If e.X > x3p Then
                         If (e.X - x3p) > 0 Then
-                            t3x = t3x + (e.X - x3p)
+                            widthPercent = widthPercent + (e.X - x3p)
                         Else
-                            t3x = t3x + (0 - (e.X - x3p))
+                            widthPercent = widthPercent + (0 - (e.X - x3p))
                         End If
-                        If t3x > t3xm Then t3x = t3xm
+                        If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
                     If e.X < x3p Then
                         If (x3p - e.X) > 0 Then
-                            t3x = t3x - (x3p - e.X)
+                            widthPercent = widthPercent - (x3p - e.X)
                         Else
-                            t3x = t3x - (0 - (x3p - e.X))
+                            widthPercent = widthPercent - (0 - (x3p - e.X))
                         End If
-                        If t3x < 8 Then t3x = 8
+                        If widthPercent < 8 Then widthPercent = 8
                     End If
                 Else
                     If e.X > x3p Then
 
-                        t3x = t3x + 1
-                        If t3x > t3xm Then t3x = t3xm
+                        widthPercent = widthPercent + 1
+                        If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
                     If e.X < x3p Then
 
-                        t3x = t3x - 1
-                        If t3x < 8 Then t3x = 8
+                        widthPercent = widthPercent - 1
+                        If widthPercent < 8 Then widthPercent = 8
                     End If
 
                 End If
@@ -618,12 +618,12 @@ Partial Public Class Form21
     Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseMove
         If donp Then
             If e.Y > y4p Then
-                ' t4y stays within 8..t4ym. y4p needs no re-anchoring, since Panel2 follows the
+                ' heightPercent stays within 8..maxHeightPercent. y4p needs no re-anchoring, since Panel2 follows the
                 ' bottom edge as the height grows.
-                If (t4y + (e.Y - y4p)) < t4ym Then t4y = t4y + (e.Y - y4p) Else t4y = t4ym
+                If (heightPercent + (e.Y - y4p)) < maxHeightPercent Then heightPercent = heightPercent + (e.Y - y4p) Else heightPercent = maxHeightPercent
             End If
             If e.Y < y4p Then
-                If (8 < t4y - (y4p - e.Y)) Then t4y = t4y - (y4p - e.Y) Else t4y = 8
+                If (8 < heightPercent - (y4p - e.Y)) Then heightPercent = heightPercent - (y4p - e.Y) Else heightPercent = 8
             End If
             layoutFrame()
         End If
