@@ -21,8 +21,8 @@ Partial Public Class Form21
 
     Private comp(8192, 12), comp1(8192, 12) As Byte
     Private folderNumber, i, copw, coph As Short
-    Private donp As Boolean
-    Private xp, yp, x3p, y4p As Short
+    Private dragging As Boolean
+    Private xp, yp, widthDragX, heightDragY As Short
     Private tx, ty, txm, tym As Short
     ''' <summary>
     ''' widthPercent and heightPercent are the frame's width and height as a percentage of the board size. 100 means
@@ -477,8 +477,8 @@ Partial Public Class Form21
     Private Sub Panel4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseDown
         xp = e.X
         yp = e.Y
-        x3p = e.X
-        donp = True
+        widthDragX = e.X
+        dragging = True
     End Sub
     ''' <summary>
     ''' Lays out the capture frame and its four border panels from tx, ty, widthPercent and heightPercent. 52 and 228
@@ -532,9 +532,9 @@ Partial Public Class Form21
 
     End Sub
     Private Sub Panel4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseMove
-        If donp Then
+        If dragging Then
             ' The mode comes from the cursor set while hovering and cannot change mid-drag,
-            ' because the cursor is only switched while donp is False.
+            ' because the cursor is only switched while dragging is False.
             If Panel4.Cursor = Cursors.SizeAll Then
                 If e.X > xp Then
 
@@ -559,29 +559,29 @@ Partial Public Class Form21
                 ' Narrow boards change widthPercent by the mouse distance, wider ones by one step per move
                 ' event. Either way widthPercent stays within 8..maxWidthPercent.
                 If Settings1.Default.aniw < 100 Then
-                    If e.X > x3p Then
-                        If (e.X - x3p) > 0 Then
-                            widthPercent = widthPercent + (e.X - x3p)
+                    If e.X > widthDragX Then
+                        If (e.X - widthDragX) > 0 Then
+                            widthPercent = widthPercent + (e.X - widthDragX)
                         Else
-                            widthPercent = widthPercent + (0 - (e.X - x3p))
+                            widthPercent = widthPercent + (0 - (e.X - widthDragX))
                         End If
                         If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
-                    If e.X < x3p Then
-                        If (x3p - e.X) > 0 Then
-                            widthPercent = widthPercent - (x3p - e.X)
+                    If e.X < widthDragX Then
+                        If (widthDragX - e.X) > 0 Then
+                            widthPercent = widthPercent - (widthDragX - e.X)
                         Else
-                            widthPercent = widthPercent - (0 - (x3p - e.X))
+                            widthPercent = widthPercent - (0 - (widthDragX - e.X))
                         End If
                         If widthPercent < 8 Then widthPercent = 8
                     End If
                 Else
-                    If e.X > x3p Then
+                    If e.X > widthDragX Then
 
                         widthPercent = widthPercent + 1
                         If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
-                    If e.X < x3p Then
+                    If e.X < widthDragX Then
 
                         widthPercent = widthPercent - 1
                         If widthPercent < 8 Then widthPercent = 8
@@ -603,7 +603,7 @@ Partial Public Class Form21
     End Sub
 
     Private Sub Panel4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseUp
-        donp = False
+        dragging = False
     End Sub
 
     Private Sub Panel4_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel4.Paint
@@ -611,26 +611,26 @@ Partial Public Class Form21
     End Sub
 
     Private Sub Panel2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown
-        y4p = e.Y
-        donp = True
+        heightDragY = e.Y
+        dragging = True
     End Sub
 
     Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseMove
-        If donp Then
-            If e.Y > y4p Then
-                ' heightPercent stays within 8..maxHeightPercent. y4p needs no re-anchoring, since Panel2 follows the
+        If dragging Then
+            If e.Y > heightDragY Then
+                ' heightPercent stays within 8..maxHeightPercent. heightDragY needs no re-anchoring, since Panel2 follows the
                 ' bottom edge as the height grows.
-                If (heightPercent + (e.Y - y4p)) < maxHeightPercent Then heightPercent = heightPercent + (e.Y - y4p) Else heightPercent = maxHeightPercent
+                If (heightPercent + (e.Y - heightDragY)) < maxHeightPercent Then heightPercent = heightPercent + (e.Y - heightDragY) Else heightPercent = maxHeightPercent
             End If
-            If e.Y < y4p Then
-                If (8 < heightPercent - (y4p - e.Y)) Then heightPercent = heightPercent - (y4p - e.Y) Else heightPercent = 8
+            If e.Y < heightDragY Then
+                If (8 < heightPercent - (heightDragY - e.Y)) Then heightPercent = heightPercent - (heightDragY - e.Y) Else heightPercent = 8
             End If
             layoutFrame()
         End If
     End Sub
 
     Private Sub Panel2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseUp
-        donp = False
+        dragging = False
     End Sub
 
     Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
