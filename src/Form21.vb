@@ -246,24 +246,24 @@ Partial Public Class Form21
 
             Dim ans1(p - 1), ans2(p - 1) As Byte
 
-            Dim linet, mo, rnk, lff, [mod] As Integer
+            Dim rowStart, lastRow, rnk, stride, pos As Integer
 
 
             Runtime.InteropServices.Marshal.Copy(ptr, ans1, 0, p)
 
             If CheckBox1.Checked Then
-                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                mo = mybmp3.Height - 1
-                For y As Integer = 0 To mo
-                    linet = lff * (y)
+                stride = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                lastRow = mybmp3.Height - 1
+                For y As Integer = 0 To lastRow
+                    rowStart = stride * (y)
                     ' Format24bppRgb stores each pixel as blue, green, red, so offset 2 is the red
                     ' byte. ans2 starts zeroed, so in both branches only red is kept and blue and
                     ' green come out as 0.
-                    For x As Integer = 0 To lff - 3 Step 3
-                        [mod] = x + linet
+                    For x As Integer = 0 To stride - 3 Step 3
+                        pos = x + rowStart
                         ' The weights add up to 1.0, so the result stays within 0..255. Blue 100,
                         ' green 200 and red 50 give 10 + 120 + 15 = 145.
-                        ans2([mod] + 2) = (ans1([mod] + 0) * 0.1 + ans1([mod] + 1) * 0.6 + ans1([mod] + 2) * 0.3)
+                        ans2(pos + 2) = (ans1(pos + 0) * 0.1 + ans1(pos + 1) * 0.6 + ans1(pos + 2) * 0.3)
                     Next
                 Next
 
@@ -272,16 +272,16 @@ Partial Public Class Form21
                 Dim rnk2 As Integer
                 rnk = 0
                 rnk2 = 0
-                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                mo = mybmp3.Height - 1
+                stride = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                lastRow = mybmp3.Height - 1
 
-                For rnk2 = 0 To mo
-                    linet = lff * (rnk2)
+                For rnk2 = 0 To lastRow
+                    rowStart = stride * (rnk2)
 
-                    For rnk = 0 To lff - 3 Step 3
-                        [mod] = rnk + linet
+                    For rnk = 0 To stride - 3 Step 3
+                        pos = rnk + rowStart
 
-                        ans2([mod] + 2) = ans1([mod] + 2)
+                        ans2(pos + 2) = ans1(pos + 2)
 
                     Next
 
