@@ -1,5 +1,4 @@
 Imports System.IO.Stream
-Imports Systeyy = System.Drawing.Imaging
 Partial Public Class Form21
 
 #Region "declaration"
@@ -64,8 +63,6 @@ Partial Public Class Form21
 
     End Function
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim ypic2 As Short
-        Dim xpic2 As Short
 
         Dim xpic, ypic As Short
 
@@ -76,10 +73,6 @@ Partial Public Class Form21
         Me.PictureBox1.Location = New Point(xpic, ypic)
         Me.PictureBox1.Height = Settings1.Default.anih
         Me.PictureBox1.Width = Settings1.Default.aniw
-
-        ypic2 = 228 + (Me.ty)
-        xpic2 = 52 + (Me.tx)
-
 
         layoutFrame()
 
@@ -231,13 +224,11 @@ Partial Public Class Form21
 
             Dim rect As System.Drawing.Rectangle
             Dim bmpData As System.Drawing.Imaging.BitmapData
-            Dim format As Systeyy.PixelFormat
             Dim ptr As System.IntPtr
             Dim p As Integer
 
-            format = System.Drawing.Imaging.PixelFormat.Format24bppRgb
             rect = New System.Drawing.Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            bmpData = mybmp3.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, format)
+            bmpData = mybmp3.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             ptr = bmpData.Scan0
             ' A 24bpp row is width * 3 bytes padded up to a multiple of 4, and width Mod 4 is
             ' exactly that padding, so p is stride times height. For width 127 the stride is 381 +
