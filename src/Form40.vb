@@ -169,21 +169,21 @@ Public Class Form40
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
                 Dim g As Graphics
                 g = System.Drawing.Graphics.FromImage(mybmp3)
-                Dim kofy, fa, kofx As Single
+                Dim ratioy, offsetx, ratiox As Single
                 ' The scale factors stretch the crop to aniw x anih. For example, aniw=128 with a
-                ' 64-pixel-wide crop gives kofx=2.
-                kofx = mybmp3.Width / TrackBar1.Value
-                kofy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
+                ' 64-pixel-wide crop gives ratiox=2.
+                ratiox = mybmp3.Width / TrackBar1.Value
+                ratioy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
                 g.ResetTransform()
-                g.ScaleTransform(kofx, kofy)
-                fa = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
-                Dim nesf As Single
-                nesf = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
-                ' fa and nesf are kofx squared and kofy squared, applied after the scale in device
-                ' pixels. That puts the image drawn at (kofx, kofy) at the origin: with kofx=2,
+                g.ScaleTransform(ratiox, ratioy)
+                offsetx = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
+                Dim offsety As Single
+                offsety = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
+                ' offsetx and offsety are ratiox squared and ratioy squared, applied after the scale in device
+                ' pixels. That puts the image drawn at (ratiox, ratioy) at the origin: with ratiox=2,
                 ' x=2 scales to 4 and the -4 shift brings it to 0.
-                g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
-                g.DrawImage(mybmp, kofx, kofy)
+                g.TranslateTransform(-offsetx, -offsety, Drawing2D.MatrixOrder.Append)
+                g.DrawImage(mybmp, ratiox, ratioy)
                 g.Dispose()
                 If (Settings1.Default.colort = 0) Then
 
@@ -270,16 +270,16 @@ Public Class Form40
             Dim g As Graphics
 
             g = System.Drawing.Graphics.FromImage(mybmp3)
-            Dim kofy, fa, kofx As Single
-            kofx = mybmp3.Width / TrackBar1.Value
-            kofy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
+            Dim ratioy, offsetx, ratiox As Single
+            ratiox = mybmp3.Width / TrackBar1.Value
+            ratioy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
             g.ResetTransform()
-            g.ScaleTransform(kofx, kofy)
-            fa = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
-            Dim nesf As Single
-            nesf = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
-            g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
-            g.DrawImage(mybmp, kofx, kofy)
+            g.ScaleTransform(ratiox, ratioy)
+            offsetx = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
+            Dim offsety As Single
+            offsety = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
+            g.TranslateTransform(-offsetx, -offsety, Drawing2D.MatrixOrder.Append)
+            g.DrawImage(mybmp, ratiox, ratioy)
             g.Dispose()
             If (Settings1.Default.colort = 0) Then
 

@@ -182,9 +182,9 @@ Public Class Form50
             ' The draw point (ratiox, ratioy) is scaled again by the transform and lands at ratiox
             ' squared, so this shift brings it back to 0. Example: 64 captured columns stretched
             ' to 128 give ratio 2, so the draw point 2 scales to 4 and then shifts by -4 to 0.
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
 
@@ -279,9 +279,9 @@ Public Class Form50
 
             gr.ResetTransform() 'remove any previous tfxs.
             gr.ScaleTransform(ratiox, ratioy)
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
             PictureBox1.Image = mybmp3
@@ -366,9 +366,9 @@ Public Class Form50
 
             gr.ResetTransform() 'remove any previous tfxs.
             gr.ScaleTransform(ratiox, ratioy)
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
             PictureBox1.Image = mybmp3
