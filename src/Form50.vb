@@ -189,11 +189,9 @@ Public Class Form50
             gr.Dispose()
 
             Dim myrect As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            Dim mybmp2 As Imaging.BitmapData
-            Dim px As Imaging.PixelFormat
-            px = Imaging.PixelFormat.Format24bppRgb
-            mybmp2 = mybmp3.LockBits(myrect, Imaging.ImageLockMode.ReadWrite, px)
-            Dim scan0 As IntPtr = mybmp2.Scan0
+            Dim bmpData As Imaging.BitmapData
+            bmpData = mybmp3.LockBits(myrect, Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
+            Dim scan0 As IntPtr = bmpData.Scan0
             Dim nump As Integer
             ' Rows of a 24bpp bitmap are padded to a multiple of 4 bytes, and Width Mod 4 is
             ' exactly that padding. Example: width 30 gives 90 bytes plus 2, so each row takes 92
@@ -227,7 +225,7 @@ Public Class Form50
                 Next
 
                 System.Runtime.InteropServices.Marshal.Copy(rgbValues1, 0, scan0, nump)
-                mybmp3.UnlockBits(mybmp2)
+                mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
                 mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
@@ -250,7 +248,7 @@ Public Class Form50
                     Next
                 Next
                 System.Runtime.InteropServices.Marshal.Copy(rgbValues1, 0, scan0, nump)
-                mybmp3.UnlockBits(mybmp2)
+                mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
                 mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
