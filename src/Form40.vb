@@ -82,7 +82,7 @@ Public Class Form40
         Dim c As Color
         Dim r, g, b As Byte
         ColorDialog1.ShowDialog()
-        c = CType(ColorDialog1.Color, Color)
+        c = ColorDialog1.Color
         r = c.R
         g = c.G
         b = c.B

@@ -161,7 +161,7 @@ Public Class Form50
             ' this tick is also swallowed after i has been raised, and the Catch lowers i again,
             ' so the lost frame leaves no gap in the numbering and is not counted.
             i = i + 1
-            Me.Text = CType(i, Integer)
+            Me.Text = i
             mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
 
@@ -228,7 +228,7 @@ Public Class Form50
                 mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 Dim y As Integer = 0
                 Dim x As Integer = 0
@@ -251,7 +251,7 @@ Public Class Form50
                 mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             End If
         Catch ex As Exception
             ' At the Short's limit the increment itself failed, and i stays.
@@ -264,7 +264,7 @@ Public Class Form50
             ' PictureBox1 instead.
             Timer5.Enabled = False
             i = i + 1
-            Me.Text = CType(i, Integer)
+            Me.Text = i
             mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
@@ -284,7 +284,7 @@ Public Class Form50
             gr.Dispose()
             PictureBox1.Image = mybmp3
             ' Full colour mode saves the scaled frame with all three channels kept.
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
         Catch ex As Exception
             If i < Short.MaxValue Then i = i - 1
         End Try
