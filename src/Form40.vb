@@ -187,10 +187,9 @@ Public Class Form40
                 g.Dispose()
                 If (Settings1.Default.colort = 0) Then
 
-                    Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
                     Dim bb As Rectangle
                     bb = New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, a)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
                     Dim ptr As IntPtr = bmData.Scan0
 
                     ' For 24-bit rows, Width Mod 4 equals the padding to a 4-byte boundary, so
@@ -205,13 +204,13 @@ Public Class Form40
                     ' fresh zeroed array, so the saved image holds 0.1B + 0.6G + 0.3R in red and
                     ' zero in blue and green. The weights sum to 1, so the result fits in a byte.
                     If (CheckBox1.Checked) Then
-                        Dim stride, rowc, num As Integer 'stride for geting the width of bmp row bye row
+                        Dim stride, rowc, rowStart As Integer 'stride for geting the width of bmp row bye row
                         stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                         For rowc = 0 To mybmp3.Height - 1 Step 1 'the loop that for gettin the value of each row 
-                            num = stride * rowc
-                            For hav1 = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
-                                Dim hav = hav1 + num
-                                rgbValues2(hav + 2) = rgbValues(hav + 0) * 0.1 + rgbValues(hav + 1) * 0.6 + rgbValues(hav + 2) * 0.3
+                            rowStart = stride * rowc
+                            For x = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
+                                Dim pos = x + rowStart
+                                rgbValues2(pos + 2) = rgbValues(pos + 0) * 0.1 + rgbValues(pos + 1) * 0.6 + rgbValues(pos + 2) * 0.3
                             Next
                         Next
 
@@ -223,14 +222,14 @@ Public Class Form40
                         mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     Else
                         ' Keeps only the red byte, unweighted, and leaves blue and green zero.
-                        Dim stride, rowc, num As Integer
-                        Dim hav As Integer
+                        Dim stride, rowc, rowStart As Integer
+                        Dim pos As Integer
                         stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                         For rowc = 0 To mybmp3.Height - 1 Step 1
-                            num = stride * rowc
-                            For hav1 = 0 To stride - 3 Step 3
-                                hav = hav1 + num
-                                rgbValues2(hav + 2) = rgbValues(hav + 2)
+                            rowStart = stride * rowc
+                            For x = 0 To stride - 3 Step 3
+                                pos = x + rowStart
+                                rgbValues2(pos + 2) = rgbValues(pos + 2)
                             Next
                         Next
 
@@ -283,10 +282,9 @@ Public Class Form40
             g.Dispose()
             If (Settings1.Default.colort = 0) Then
 
-                Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
                 Dim bb As Rectangle
                 bb = New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, a)
+                Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
                 Dim ptr As IntPtr = bmData.Scan0
 
                 Dim bytes As Integer = mybmp3.Width * mybmp3.Height * 3 + (mybmp3.Width Mod 4) * mybmp3.Height
@@ -295,13 +293,13 @@ Public Class Form40
 
                 System.Runtime.InteropServices.Marshal.Copy(ptr, rgbValues, 0, bytes)
                 If (CheckBox1.Checked) Then
-                    Dim stride, rowc, num As Integer 'stride for geting the width of bmp row bye row
+                    Dim stride, rowc, rowStart As Integer 'stride for geting the width of bmp row bye row
                     stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                     For rowc = 0 To mybmp3.Height - 1 Step 1 'the loop that for gettin the value of each row 
-                        num = stride * rowc
-                        For hav1 = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
-                            Dim hav = hav1 + num
-                            rgbValues2(hav + 2) = rgbValues(hav + 0) * 0.1 + rgbValues(hav + 1) * 0.6 + rgbValues(hav + 2) * 0.3
+                        rowStart = stride * rowc
+                        For x = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
+                            Dim pos = x + rowStart
+                            rgbValues2(pos + 2) = rgbValues(pos + 0) * 0.1 + rgbValues(pos + 1) * 0.6 + rgbValues(pos + 2) * 0.3
                         Next
                     Next
 
@@ -309,14 +307,14 @@ Public Class Form40
                     mybmp3.UnlockBits(bmData)
                     mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 Else
-                    Dim stride, rowc, num As Integer
-                    Dim hav As Integer
+                    Dim stride, rowc, rowStart As Integer
+                    Dim pos As Integer
                     stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                     For rowc = 0 To mybmp3.Height - 1 Step 1
-                        num = stride * rowc
-                        For hav1 = 0 To stride - 3 Step 3
-                            hav = hav1 + num
-                            rgbValues2(hav + 2) = rgbValues(hav + 2)
+                        rowStart = stride * rowc
+                        For x = 0 To stride - 3 Step 3
+                            pos = x + rowStart
+                            rgbValues2(pos + 2) = rgbValues(pos + 2)
                         Next
                     Next
 
