@@ -208,10 +208,10 @@ Public Class Form50
                 Dim newpos As Integer
                 Dim pos As Integer
                 Dim length As Integer
-                Dim height As Integer
+                Dim lastRow As Integer
                 length = mybmp3.Width Mod 4 + (mybmp3.Width * 3)
-                height = mybmp3.Height - 1
-                For y = 0 To height
+                lastRow = mybmp3.Height - 1
+                For y = 0 To lastRow
                     newpos = length * y
                     ' Memory order is blue, green, red, so pos + 2 is the red byte. rgbValues1
                     ' starts all zero, so blue and green are written back as 0 and only red
@@ -235,10 +235,10 @@ Public Class Form50
                 Dim newpos As Integer
                 Dim pos As Integer
                 Dim length As Integer
-                Dim height As Integer
+                Dim lastRow As Integer
                 length = mybmp3.Width Mod 4 + (mybmp3.Width * 3)
-                height = mybmp3.Height - 1
-                For y = 0 To height
+                lastRow = mybmp3.Height - 1
+                For y = 0 To lastRow
                     newpos = length * y
                     For x = 0 To length - 3 Step 3
                         pos = x + newpos
