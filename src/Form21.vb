@@ -1,9 +1,8 @@
 Imports System.IO.Stream
-Imports Systeyy = System.Drawing.Imaging
 Partial Public Class Form21
 
 #Region "declaration"
-    Private clos, bott As Boolean
+    Private played, recording As Boolean
     Private nfil As Short = 1
     Private textbox3 As String
     Private filr As System.IO.FileStream
@@ -20,18 +19,18 @@ Partial Public Class Form21
     Private fx, fy, lx, lmo, ly As Short
 
     Private comp(8192, 12), comp1(8192, 12) As Byte
-    Private aafolder, i, copw, coph As Short
-    Private donp As Boolean
-    Private xp, yp, x3p, y4p As Short
+    Private folderNumber, i, copw, coph As Short
+    Private dragging As Boolean
+    Private xp, yp, widthDragX, heightDragY As Short
     Private tx, ty, txm, tym As Short
     ''' <summary>
-    ''' t3x and t4y are the frame's width and height as a percentage of the board size. 100 means
+    ''' widthPercent and heightPercent are the frame's width and height as a percentage of the board size. 100 means
     ''' one screen pixel per board pixel.
     ''' </summary>
-    Private t3x As Short = 100
-    Private t4y As Short = 100
-    Private t3xm As Short = 200
-    Private t4ym As Short = 200
+    Private widthPercent As Short = 100
+    Private heightPercent As Short = 100
+    Private maxWidthPercent As Short = 200
+    Private maxHeightPercent As Short = 200
 
 
 #End Region
@@ -64,8 +63,6 @@ Partial Public Class Form21
 
     End Function
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim ypic2 As Short
-        Dim xpic2 As Short
 
         Dim xpic, ypic As Short
 
@@ -77,11 +74,7 @@ Partial Public Class Form21
         Me.PictureBox1.Height = Settings1.Default.anih
         Me.PictureBox1.Width = Settings1.Default.aniw
 
-        ypic2 = 228 + (Me.ty)
-        xpic2 = 52 + (Me.tx)
-
-
-        pic3()
+        layoutFrame()
 
         ' Runs once, after the form has loaded.
         Me.Timer1.Enabled = False
@@ -111,12 +104,12 @@ Partial Public Class Form21
         coph = Settings1.Default.anih
         copw = Settings1.Default.aniw
 
-        ' These are upper limits for t3x and t4y so the frame fits inside the player. For aniw
+        ' These are upper limits for widthPercent and heightPercent so the frame fits inside the player. For aniw
         ' 128, 637 / 128 * 100 = 497.66 rounds to 498 in a Short, giving a 637-pixel frame. aniw
         ' and anih must be nonzero, since the quotient would not fit in a Short.
-        t3xm = 637 / Settings1.Default.aniw * 100
+        maxWidthPercent = 637 / Settings1.Default.aniw * 100
 
-        t4ym = 330 / Settings1.Default.anih * 100
+        maxHeightPercent = 330 / Settings1.Default.anih * 100
 
         ' The starting position centres the frame. For aniw 128, tx = 320 - 64 = 256.
         txm = 640 - Settings1.Default.aniw
@@ -140,23 +133,23 @@ Partial Public Class Form21
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' The first click (recording False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the capture timer of the
     ''' colort while the clip plays, and writes the summary and closes the form when it ends. The
     ''' next click stops the frame timer and closes the player, which ends the recording the same
     ''' way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bott = False Then
-            aafolder = 1
-            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-                aafolder = aafolder + 1
+        If recording = False Then
+            folderNumber = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+                folderNumber = folderNumber + 1
             End While
             ' Save throws unless the frame folder exists.
-            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
-            clos = False
-            bott = True
+            played = False
+            recording = True
             Me.AxWindowsMediaPlayer1.close()
             Me.AxWindowsMediaPlayer1.URL = Settings1.Default.fil
             Me.AxWindowsMediaPlayer1.Enabled = False
@@ -190,8 +183,8 @@ Partial Public Class Form21
             Me.Text = CStr(i)
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -231,13 +224,11 @@ Partial Public Class Form21
 
             Dim rect As System.Drawing.Rectangle
             Dim bmpData As System.Drawing.Imaging.BitmapData
-            Dim format As Systeyy.PixelFormat
             Dim ptr As System.IntPtr
             Dim p As Integer
 
-            format = System.Drawing.Imaging.PixelFormat.Format24bppRgb
             rect = New System.Drawing.Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            bmpData = mybmp3.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, format)
+            bmpData = mybmp3.LockBits(rect, System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             ptr = bmpData.Scan0
             ' A 24bpp row is width * 3 bytes padded up to a multiple of 4, and width Mod 4 is
             ' exactly that padding, so p is stride times height. For width 127 the stride is 381 +
@@ -246,24 +237,24 @@ Partial Public Class Form21
 
             Dim ans1(p - 1), ans2(p - 1) As Byte
 
-            Dim linet, mo, rnk, lff, [mod] As Integer
+            Dim rowStart, lastRow, rnk, stride, pos As Integer
 
 
             Runtime.InteropServices.Marshal.Copy(ptr, ans1, 0, p)
 
             If CheckBox1.Checked Then
-                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                mo = mybmp3.Height - 1
-                For y As Integer = 0 To mo
-                    linet = lff * (y)
+                stride = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                lastRow = mybmp3.Height - 1
+                For y As Integer = 0 To lastRow
+                    rowStart = stride * (y)
                     ' Format24bppRgb stores each pixel as blue, green, red, so offset 2 is the red
                     ' byte. ans2 starts zeroed, so in both branches only red is kept and blue and
                     ' green come out as 0.
-                    For x As Integer = 0 To lff - 3 Step 3
-                        [mod] = x + linet
+                    For x As Integer = 0 To stride - 3 Step 3
+                        pos = x + rowStart
                         ' The weights add up to 1.0, so the result stays within 0..255. Blue 100,
                         ' green 200 and red 50 give 10 + 120 + 15 = 145.
-                        ans2([mod] + 2) = (ans1([mod] + 0) * 0.1 + ans1([mod] + 1) * 0.6 + ans1([mod] + 2) * 0.3)
+                        ans2(pos + 2) = (ans1(pos + 0) * 0.1 + ans1(pos + 1) * 0.6 + ans1(pos + 2) * 0.3)
                     Next
                 Next
 
@@ -272,16 +263,16 @@ Partial Public Class Form21
                 Dim rnk2 As Integer
                 rnk = 0
                 rnk2 = 0
-                lff = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                mo = mybmp3.Height - 1
+                stride = mybmp3.Width Mod 4 + mybmp3.Width * 3
+                lastRow = mybmp3.Height - 1
 
-                For rnk2 = 0 To mo
-                    linet = lff * (rnk2)
+                For rnk2 = 0 To lastRow
+                    rowStart = stride * (rnk2)
 
-                    For rnk = 0 To lff - 3 Step 3
-                        [mod] = rnk + linet
+                    For rnk = 0 To stride - 3 Step 3
+                        pos = rnk + rowStart
 
-                        ans2([mod] + 2) = ans1([mod] + 2)
+                        ans2(pos + 2) = ans1(pos + 2)
 
                     Next
 
@@ -294,7 +285,7 @@ Partial Public Class Form21
             mybmp3.UnlockBits(bmpData)
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch er As Exception
             ' The lost frame is not counted. At the Short's limit the increment itself failed, and
@@ -316,8 +307,8 @@ Partial Public Class Form21
             Me.Text = CStr(i)
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -352,7 +343,7 @@ Partial Public Class Form21
 
             PictureBox1.Image = mybmp3
 
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
 
         Catch es As Exception
             If i < Short.MaxValue Then i = i - 1
@@ -360,13 +351,13 @@ Partial Public Class Form21
     End Sub
 
     ''' <summary>
-    ''' While the video plays, the capture timer for the current colort is kept on and clos records
-    ''' that capture has begun. Once playback is no longer playing with bott set, the summary is
+    ''' While the video plays, the capture timer for the current colort is kept on and played records
+    ''' that capture has begun. Once playback is no longer playing with recording set, the summary is
     ''' written and the form closes.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         If Me.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            played = True
             Button3.Text = "توقف"
             If Settings1.Default.colort = 0 Then
                 Timer13.Enabled = True
@@ -374,8 +365,8 @@ Partial Public Class Form21
             If Settings1.Default.colort = 2 Then
                 Timer4.Enabled = True
             End If
-        ElseIf bott Then
-            If clos Then
+        ElseIf recording Then
+            If played Then
                 Timer3.Enabled = False
                 Dim rnk As Byte
                 Dim g As Graphics
@@ -398,7 +389,7 @@ Partial Public Class Form21
                     Dim TW As IO.StreamWriter
                     ' The summary holds width, height and frame count on three lines.
                     ' FileMode.Create replaces any earlier file of that name.
-                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     TW.WriteLine(Settings1.Default.aniw)
                     TW.WriteLine(Settings1.Default.anih)
                     TW.WriteLine(i)
@@ -407,7 +398,7 @@ Partial Public Class Form21
                 ElseIf Settings1.Default.colort = 2 Then
                     Timer4.Enabled = False
                     Dim TW As IO.StreamWriter
-                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    TW = New IO.StreamWriter(System.IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     TW.WriteLine(Settings1.Default.aniw)
                     TW.WriteLine(Settings1.Default.anih)
                     TW.WriteLine(i)
@@ -425,18 +416,18 @@ Partial Public Class Form21
 
     Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
 
-        gc()
+        showPreview()
     End Sub
     ''' <summary>
     ''' Shows a live preview of the frame at its current size, without saving. Timer5 runs it every
     ''' 30 ms.
     ''' </summary>
-    Sub gc()
+    Sub showPreview()
         Try
             Dim widthr, heightr As Short
             Dim temp2, tempy2 As Single
-            temp2 = t3x / 100
-            tempy2 = t4y / 100
+            temp2 = widthPercent / 100
+            tempy2 = heightPercent / 100
             widthr = temp2 * Settings1.Default.aniw
             heightr = tempy2 * Settings1.Default.anih
 
@@ -477,20 +468,20 @@ Partial Public Class Form21
     Private Sub Panel4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseDown
         xp = e.X
         yp = e.Y
-        x3p = e.X
-        donp = True
+        widthDragX = e.X
+        dragging = True
     End Sub
     ''' <summary>
-    ''' Lays out the capture frame and its four border panels from tx, ty, t3x and t4y. 52 and 228
+    ''' Lays out the capture frame and its four border panels from tx, ty, widthPercent and heightPercent. 52 and 228
     ''' are the player's position on the form, so tx and ty are offsets inside the player.
     ''' </summary>
-    Sub pic3()
+    Sub layoutFrame()
         Dim x3, y4, ypic2, xpic2 As Short
 
         Dim sw As Single
         Dim sy As Single
-        sw = t3x / 100
-        sy = t4y / 100
+        sw = widthPercent / 100
+        sy = heightPercent / 100
         x3 = sw * Settings1.Default.aniw
         y4 = sy * Settings1.Default.anih
         ' tx is pulled back so the frame's right edge stays inside the 640-pixel player width. If
@@ -532,9 +523,9 @@ Partial Public Class Form21
 
     End Sub
     Private Sub Panel4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseMove
-        If donp Then
+        If dragging Then
             ' The mode comes from the cursor set while hovering and cannot change mid-drag,
-            ' because the cursor is only switched while donp is False.
+            ' because the cursor is only switched while dragging is False.
             If Panel4.Cursor = Cursors.SizeAll Then
                 If e.X > xp Then
 
@@ -553,42 +544,42 @@ Partial Public Class Form21
                 If e.Y < yp Then
                     If (Me.ty > 0 + yp - e.Y) Then Me.ty = ty - (yp - e.Y) Else ty = 0
                 End If
-                pic3()
+                layoutFrame()
             End If
             If Panel4.Cursor = Cursors.SizeWE Then
-                ' Narrow boards change t3x by the mouse distance, wider ones by one step per move
-                ' event. Either way t3x stays within 8..t3xm.
+                ' Narrow boards change widthPercent by the mouse distance, wider ones by one step per move
+                ' event. Either way widthPercent stays within 8..maxWidthPercent.
                 If Settings1.Default.aniw < 100 Then
-                    If e.X > x3p Then
-                        If (e.X - x3p) > 0 Then
-                            t3x = t3x + (e.X - x3p)
+                    If e.X > widthDragX Then
+                        If (e.X - widthDragX) > 0 Then
+                            widthPercent = widthPercent + (e.X - widthDragX)
                         Else
-                            t3x = t3x + (0 - (e.X - x3p))
+                            widthPercent = widthPercent + (0 - (e.X - widthDragX))
                         End If
-                        If t3x > t3xm Then t3x = t3xm
+                        If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
-                    If e.X < x3p Then
-                        If (x3p - e.X) > 0 Then
-                            t3x = t3x - (x3p - e.X)
+                    If e.X < widthDragX Then
+                        If (widthDragX - e.X) > 0 Then
+                            widthPercent = widthPercent - (widthDragX - e.X)
                         Else
-                            t3x = t3x - (0 - (x3p - e.X))
+                            widthPercent = widthPercent - (0 - (widthDragX - e.X))
                         End If
-                        If t3x < 8 Then t3x = 8
+                        If widthPercent < 8 Then widthPercent = 8
                     End If
                 Else
-                    If e.X > x3p Then
+                    If e.X > widthDragX Then
 
-                        t3x = t3x + 1
-                        If t3x > t3xm Then t3x = t3xm
+                        widthPercent = widthPercent + 1
+                        If widthPercent > maxWidthPercent Then widthPercent = maxWidthPercent
                     End If
-                    If e.X < x3p Then
+                    If e.X < widthDragX Then
 
-                        t3x = t3x - 1
-                        If t3x < 8 Then t3x = 8
+                        widthPercent = widthPercent - 1
+                        If widthPercent < 8 Then widthPercent = 8
                     End If
 
                 End If
-                pic3()
+                layoutFrame()
             End If
         Else
 
@@ -603,7 +594,7 @@ Partial Public Class Form21
     End Sub
 
     Private Sub Panel4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel4.MouseUp
-        donp = False
+        dragging = False
     End Sub
 
     Private Sub Panel4_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel4.Paint
@@ -611,26 +602,26 @@ Partial Public Class Form21
     End Sub
 
     Private Sub Panel2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseDown
-        y4p = e.Y
-        donp = True
+        heightDragY = e.Y
+        dragging = True
     End Sub
 
     Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseMove
-        If donp Then
-            If e.Y > y4p Then
-                ' t4y stays within 8..t4ym. y4p needs no re-anchoring, since Panel2 follows the
+        If dragging Then
+            If e.Y > heightDragY Then
+                ' heightPercent stays within 8..maxHeightPercent. heightDragY needs no re-anchoring, since Panel2 follows the
                 ' bottom edge as the height grows.
-                If (t4y + (e.Y - y4p)) < t4ym Then t4y = t4y + (e.Y - y4p) Else t4y = t4ym
+                If (heightPercent + (e.Y - heightDragY)) < maxHeightPercent Then heightPercent = heightPercent + (e.Y - heightDragY) Else heightPercent = maxHeightPercent
             End If
-            If e.Y < y4p Then
-                If (8 < t4y - (y4p - e.Y)) Then t4y = t4y - (y4p - e.Y) Else t4y = 8
+            If e.Y < heightDragY Then
+                If (8 < heightPercent - (heightDragY - e.Y)) Then heightPercent = heightPercent - (heightDragY - e.Y) Else heightPercent = 8
             End If
-            pic3()
+            layoutFrame()
         End If
     End Sub
 
     Private Sub Panel2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel2.MouseUp
-        donp = False
+        dragging = False
     End Sub
 
     Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint

@@ -13,7 +13,7 @@ Public Class Form40
     Dim buf As New Bitmap(64, 24, Imaging.PixelFormat.Format24bppRgb)
     Dim fx, fy, lx, lmo, ly As Short
     Dim comp(8192, 12), comp1(8192, 12) As Byte
-    Dim aafolder As Short
+    Dim folderNumber As Short
     Dim i As Long
 
 
@@ -41,7 +41,7 @@ Public Class Form40
         Return ret
     End Function
 
-    Private Sub Form4_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form40_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         AxShockwaveFlash2.StopPlay()
         Timer2.Enabled = False
     End Sub
@@ -50,7 +50,7 @@ Public Class Form40
     ''' Stopping the movie and Timer2 here keeps a pending tick from capturing or saving while the
     ''' form closes.
     ''' </summary>
-    Private Sub Form4_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form40_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AxShockwaveFlash2.StopPlay()
         Timer2.Enabled = False
     End Sub
@@ -59,7 +59,7 @@ Public Class Form40
     ''' TrackBar1 spans 1..aniw and starts at full width. TrackBar2 spans 1..anih-1 and starts at
     ''' 1, so the default capture height is anih-1 and the least is 1.
     ''' </summary>
-    Private Sub Form4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form40_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         TrackBar1.Maximum = Settings1.Default.aniw
         TrackBar1.Value = Settings1.Default.aniw
@@ -82,7 +82,7 @@ Public Class Form40
         Dim c As Color
         Dim r, g, b As Byte
         ColorDialog1.ShowDialog()
-        c = CType(ColorDialog1.Color, Color)
+        c = ColorDialog1.Color
         r = c.R
         g = c.G
         b = c.B
@@ -97,12 +97,12 @@ Public Class Form40
     ''' stay off, and Timer3 closes the form after the last frame.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        aafolder = 1
-        While System.IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-            aafolder += 1
+        folderNumber = 1
+        While System.IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+            folderNumber += 1
         End While
         ' Save throws unless the frame folder exists.
-        System.IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+        System.IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
         ToolStripStatusLabel1.Text = "لطفا صبر کنید"
         AxShockwaveFlash2.LoadMovie(0, Settings1.Default.fil)
         ' Frame indexes run 0 to TotalFrames - 1, matching the Value the ticks set before they
@@ -169,28 +169,27 @@ Public Class Form40
                 mybmp = copyFrame(PictureBox3, New RectangleF(0, 0, TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value))
                 Dim g As Graphics
                 g = System.Drawing.Graphics.FromImage(mybmp3)
-                Dim kofy, fa, kofx As Single
+                Dim ratioy, offsetx, ratiox As Single
                 ' The scale factors stretch the crop to aniw x anih. For example, aniw=128 with a
-                ' 64-pixel-wide crop gives kofx=2.
-                kofx = mybmp3.Width / TrackBar1.Value
-                kofy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
+                ' 64-pixel-wide crop gives ratiox=2.
+                ratiox = mybmp3.Width / TrackBar1.Value
+                ratioy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
                 g.ResetTransform()
-                g.ScaleTransform(kofx, kofy)
-                fa = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
-                Dim nesf As Single
-                nesf = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
-                ' fa and nesf are kofx squared and kofy squared, applied after the scale in device
-                ' pixels. That puts the image drawn at (kofx, kofy) at the origin: with kofx=2,
+                g.ScaleTransform(ratiox, ratioy)
+                offsetx = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
+                Dim offsety As Single
+                offsety = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
+                ' offsetx and offsety are ratiox squared and ratioy squared, applied after the scale in device
+                ' pixels. That puts the image drawn at (ratiox, ratioy) at the origin: with ratiox=2,
                 ' x=2 scales to 4 and the -4 shift brings it to 0.
-                g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
-                g.DrawImage(mybmp, kofx, kofy)
+                g.TranslateTransform(-offsetx, -offsety, Drawing2D.MatrixOrder.Append)
+                g.DrawImage(mybmp, ratiox, ratioy)
                 g.Dispose()
                 If (Settings1.Default.colort = 0) Then
 
-                    Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
                     Dim bb As Rectangle
                     bb = New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, a)
+                    Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
                     Dim ptr As IntPtr = bmData.Scan0
 
                     ' For 24-bit rows, Width Mod 4 equals the padding to a 4-byte boundary, so
@@ -205,13 +204,13 @@ Public Class Form40
                     ' fresh zeroed array, so the saved image holds 0.1B + 0.6G + 0.3R in red and
                     ' zero in blue and green. The weights sum to 1, so the result fits in a byte.
                     If (CheckBox1.Checked) Then
-                        Dim stride, rowc, num As Integer 'stride for geting the width of bmp row bye row
+                        Dim stride, rowc, rowStart As Integer 'stride for geting the width of bmp row bye row
                         stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                         For rowc = 0 To mybmp3.Height - 1 Step 1 'the loop that for gettin the value of each row 
-                            num = stride * rowc
-                            For hav1 = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
-                                Dim hav = hav1 + num
-                                rgbValues2(hav + 2) = rgbValues(hav + 0) * 0.1 + rgbValues(hav + 1) * 0.6 + rgbValues(hav + 2) * 0.3
+                            rowStart = stride * rowc
+                            For x = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
+                                Dim pos = x + rowStart
+                                rgbValues2(pos + 2) = rgbValues(pos + 0) * 0.1 + rgbValues(pos + 1) * 0.6 + rgbValues(pos + 2) * 0.3
                             Next
                         Next
 
@@ -220,27 +219,27 @@ Public Class Form40
                         ' bitmap that is still locked.
                         mybmp3.UnlockBits(bmData)
                         ' The target folder must already exist, or Save throws.
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     Else
                         ' Keeps only the red byte, unweighted, and leaves blue and green zero.
-                        Dim stride, rowc, num As Integer
-                        Dim hav As Integer
+                        Dim stride, rowc, rowStart As Integer
+                        Dim pos As Integer
                         stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                         For rowc = 0 To mybmp3.Height - 1 Step 1
-                            num = stride * rowc
-                            For hav1 = 0 To stride - 3 Step 3
-                                hav = hav1 + num
-                                rgbValues2(hav + 2) = rgbValues(hav + 2)
+                            rowStart = stride * rowc
+                            For x = 0 To stride - 3 Step 3
+                                pos = x + rowStart
+                                rgbValues2(pos + 2) = rgbValues(pos + 2)
                             Next
                         Next
 
                         System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                         mybmp3.UnlockBits(bmData)
-                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                        mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                     End If
                 Else
                     ' Other colour types keep the scaled full-colour frame.
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
 
 
@@ -270,23 +269,22 @@ Public Class Form40
             Dim g As Graphics
 
             g = System.Drawing.Graphics.FromImage(mybmp3)
-            Dim kofy, fa, kofx As Single
-            kofx = mybmp3.Width / TrackBar1.Value
-            kofy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
+            Dim ratioy, offsetx, ratiox As Single
+            ratiox = mybmp3.Width / TrackBar1.Value
+            ratioy = mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)
             g.ResetTransform()
-            g.ScaleTransform(kofx, kofy)
-            fa = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
-            Dim nesf As Single
-            nesf = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
-            g.TranslateTransform(-fa, -nesf, Drawing2D.MatrixOrder.Append)
-            g.DrawImage(mybmp, kofx, kofy)
+            g.ScaleTransform(ratiox, ratioy)
+            offsetx = ((mybmp3.Width / TrackBar1.Value) * (mybmp3.Width / TrackBar1.Value))
+            Dim offsety As Single
+            offsety = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value)))
+            g.TranslateTransform(-offsetx, -offsety, Drawing2D.MatrixOrder.Append)
+            g.DrawImage(mybmp, ratiox, ratioy)
             g.Dispose()
             If (Settings1.Default.colort = 0) Then
 
-                Dim a As System.Drawing.Imaging.PixelFormat = Imaging.PixelFormat.Format24bppRgb
                 Dim bb As Rectangle
                 bb = New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, a)
+                Dim bmData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(bb, System.Drawing.Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
                 Dim ptr As IntPtr = bmData.Scan0
 
                 Dim bytes As Integer = mybmp3.Width * mybmp3.Height * 3 + (mybmp3.Width Mod 4) * mybmp3.Height
@@ -295,37 +293,37 @@ Public Class Form40
 
                 System.Runtime.InteropServices.Marshal.Copy(ptr, rgbValues, 0, bytes)
                 If (CheckBox1.Checked) Then
-                    Dim stride, rowc, num As Integer 'stride for geting the width of bmp row bye row
+                    Dim stride, rowc, rowStart As Integer 'stride for geting the width of bmp row bye row
                     stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                     For rowc = 0 To mybmp3.Height - 1 Step 1 'the loop that for gettin the value of each row 
-                        num = stride * rowc
-                        For hav1 = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
-                            Dim hav = hav1 + num
-                            rgbValues2(hav + 2) = rgbValues(hav + 0) * 0.1 + rgbValues(hav + 1) * 0.6 + rgbValues(hav + 2) * 0.3
+                        rowStart = stride * rowc
+                        For x = 0 To stride - 3 Step 3 'the loop thet make grayscale colors from rgb
+                            Dim pos = x + rowStart
+                            rgbValues2(pos + 2) = rgbValues(pos + 0) * 0.1 + rgbValues(pos + 1) * 0.6 + rgbValues(pos + 2) * 0.3
                         Next
                     Next
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 Else
-                    Dim stride, rowc, num As Integer
-                    Dim hav As Integer
+                    Dim stride, rowc, rowStart As Integer
+                    Dim pos As Integer
                     stride = (mybmp3.Width Mod 4 + mybmp3.Width * 3)
                     For rowc = 0 To mybmp3.Height - 1 Step 1
-                        num = stride * rowc
-                        For hav1 = 0 To stride - 3 Step 3
-                            hav = hav1 + num
-                            rgbValues2(hav + 2) = rgbValues(hav + 2)
+                        rowStart = stride * rowc
+                        For x = 0 To stride - 3 Step 3
+                            pos = x + rowStart
+                            rgbValues2(pos + 2) = rgbValues(pos + 2)
                         Next
                     Next
 
                     System.Runtime.InteropServices.Marshal.Copy(rgbValues2, 0, ptr, bytes)
                     mybmp3.UnlockBits(bmData)
-                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                    mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
                 End If
             Else
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             End If
 
 
@@ -342,7 +340,7 @@ Public Class Form40
     ''' Unlike Timer2, this saves the crop at its on-screen size with no scaling or channel
     ''' reduction. An exception is caught and that frame is skipped, with i already advanced.
     ''' </summary>
-    Private Sub Timer4_Tick_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+    Private Sub Timer4_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         Try
 
 
@@ -355,7 +353,7 @@ Public Class Form40
 
                 mybmp3.Dispose()
                 mybmp3 = copyFrame(PictureBox3, New RectangleF(0, 0, PictureBox3.Width, PictureBox3.Height))
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 AxShockwaveFlash2.StopPlay()
                 Timer3.Enabled = True

@@ -1,6 +1,6 @@
 Public Class Form50
-    Dim clos As Boolean
-    Dim bott As Boolean
+    Dim played As Boolean
+    Dim recording As Boolean
     Dim nfil As Int16 = 1
     Dim textbox3 As String
     Dim filr As System.IO.FileStream
@@ -20,7 +20,7 @@ Public Class Form50
     Dim ly As Int16
     Dim comp(8192, 12) As Byte
     Dim comp1(8192, 12) As Byte
-    Dim aafolder As Int16
+    Dim folderNumber As Int16
     Dim i As Short
 
     Public Sub New()
@@ -74,11 +74,11 @@ Public Class Form50
         Panel1.Height = 65
         Timer1.Enabled = False
     End Sub
-    Private Sub Form5_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form50_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
     End Sub
 
-    Private Sub Form5_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form50_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is refused while either recording timer runs. The player is closed only when the
         ' form really closes.
         If Timer13.Enabled = True Or Timer4.Enabled = True Then
@@ -88,7 +88,7 @@ Public Class Form50
         End If
     End Sub
 
-    Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form50_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         ' The width bar starts at the full sign width, and the height trim starts at its minimum
         ' of 1.
@@ -100,23 +100,23 @@ Public Class Form50
     End Sub
 
     ''' <summary>
-    ''' The first click (bott False) makes a new numbered folder, one whose folder does not exist
+    ''' The first click (recording False) makes a new numbered folder, one whose folder does not exist
     ''' yet, and plays the clip again from its start. Timer3 then starts the frame timer of the
     ''' colour type while the clip plays, and writes the summary and closes the form when it ends.
     ''' The next click stops the frame timer and closes the player, which ends the recording the
     ''' same way.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If bott = False Then
-            aafolder = 1
-            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
-                aafolder += 1
+        If recording = False Then
+            folderNumber = 1
+            While IO.Directory.Exists(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
+                folderNumber += 1
             End While
             ' Save throws unless the frame folder exists.
-            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder)
+            IO.Directory.CreateDirectory(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber)
             i = 0
-            clos = False
-            bott = True
+            played = False
+            recording = True
             AxWindowsMediaPlayer1.close()
             AxWindowsMediaPlayer1.URL = Settings1.Default.fil
             AxWindowsMediaPlayer1.Enabled = False
@@ -161,7 +161,7 @@ Public Class Form50
             ' this tick is also swallowed after i has been raised, and the Catch lowers i again,
             ' so the lost frame leaves no gap in the numbering and is not counted.
             i = i + 1
-            Me.Text = CType(i, Integer)
+            Me.Text = i
             mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
 
@@ -182,18 +182,16 @@ Public Class Form50
             ' The draw point (ratiox, ratioy) is scaled again by the transform and lands at ratiox
             ' squared, so this shift brings it back to 0. Example: 64 captured columns stretched
             ' to 128 give ratio 2, so the draw point 2 scales to 4 and then shifts by -4 to 0.
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
 
             Dim myrect As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            Dim mybmp2 As Imaging.BitmapData
-            Dim px As Imaging.PixelFormat
-            px = Imaging.PixelFormat.Format24bppRgb
-            mybmp2 = mybmp3.LockBits(myrect, Imaging.ImageLockMode.ReadWrite, px)
-            Dim scan0 As IntPtr = mybmp2.Scan0
+            Dim bmpData As Imaging.BitmapData
+            bmpData = mybmp3.LockBits(myrect, Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
+            Dim scan0 As IntPtr = bmpData.Scan0
             Dim nump As Integer
             ' Rows of a 24bpp bitmap are padded to a multiple of 4 bytes, and Width Mod 4 is
             ' exactly that padding. Example: width 30 gives 90 bytes plus 2, so each row takes 92
@@ -210,10 +208,10 @@ Public Class Form50
                 Dim newpos As Integer
                 Dim pos As Integer
                 Dim length As Integer
-                Dim height As Integer
+                Dim lastRow As Integer
                 length = mybmp3.Width Mod 4 + (mybmp3.Width * 3)
-                height = mybmp3.Height - 1
-                For y = 0 To height
+                lastRow = mybmp3.Height - 1
+                For y = 0 To lastRow
                     newpos = length * y
                     ' Memory order is blue, green, red, so pos + 2 is the red byte. rgbValues1
                     ' starts all zero, so blue and green are written back as 0 and only red
@@ -227,20 +225,20 @@ Public Class Form50
                 Next
 
                 System.Runtime.InteropServices.Marshal.Copy(rgbValues1, 0, scan0, nump)
-                mybmp3.UnlockBits(mybmp2)
+                mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             Else
                 Dim y As Integer = 0
                 Dim x As Integer = 0
                 Dim newpos As Integer
                 Dim pos As Integer
                 Dim length As Integer
-                Dim height As Integer
+                Dim lastRow As Integer
                 length = mybmp3.Width Mod 4 + (mybmp3.Width * 3)
-                height = mybmp3.Height - 1
-                For y = 0 To height
+                lastRow = mybmp3.Height - 1
+                For y = 0 To lastRow
                     newpos = length * y
                     For x = 0 To length - 3 Step 3
                         pos = x + newpos
@@ -250,10 +248,10 @@ Public Class Form50
                     Next
                 Next
                 System.Runtime.InteropServices.Marshal.Copy(rgbValues1, 0, scan0, nump)
-                mybmp3.UnlockBits(mybmp2)
+                mybmp3.UnlockBits(bmpData)
                 PictureBox1.Image = mybmp3
 
-                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+                mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
             End If
         Catch ex As Exception
             ' At the Short's limit the increment itself failed, and i stays.
@@ -266,7 +264,7 @@ Public Class Form50
             ' PictureBox1 instead.
             Timer5.Enabled = False
             i = i + 1
-            Me.Text = CType(i, Integer)
+            Me.Text = i
             mybmp.Dispose()
             mybmp = New Bitmap(TrackBar1.Value, Settings1.Default.anih - TrackBar2.Value, Imaging.PixelFormat.Format24bppRgb)
             mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
@@ -279,14 +277,14 @@ Public Class Form50
 
             gr.ResetTransform() 'remove any previous tfxs.
             gr.ScaleTransform(ratiox, ratioy)
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
             PictureBox1.Image = mybmp3
             ' Full colour mode saves the scaled frame with all three channels kept.
-            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & "\" & (CType(i, Integer)) & ".bmp", Imaging.ImageFormat.Bmp)
+            mybmp3.Save(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & "\" & i & ".bmp", Imaging.ImageFormat.Bmp)
         Catch ex As Exception
             If i < Short.MaxValue Then i = i - 1
         End Try
@@ -296,7 +294,7 @@ Public Class Form50
         ' channel-reducing timer, colort 2 uses the full colour one, and other values record
         ' nothing.
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then
-            clos = True
+            played = True
             Button3.Text = "توقف"
             If Settings1.Default.colort = 0 Then
                 Timer13.Enabled = True
@@ -304,10 +302,10 @@ Public Class Form50
             If Settings1.Default.colort = 2 Then
                 Timer4.Enabled = True
             End If
-        ElseIf bott Then
-            ' clos is set only after playback has been seen, so the count file is written only for
+        ElseIf recording Then
+            ' played is set only after playback has been seen, so the count file is written only for
             ' a run that actually played.
-            If clos Then
+            If played Then
                 Timer3.Enabled = False
                 Dim b As Byte
                 If Settings1.Default.colort = 3 Then
@@ -325,7 +323,7 @@ Public Class Form50
                     Timer13.Enabled = False
                     ' FileMode.Create overwrites an earlier file of the same name. The lines are
                     ' width, height and then the frame count.
-                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     sw2.WriteLine(Settings1.Default.aniw)
                     sw2.WriteLine(Settings1.Default.anih)
 
@@ -337,7 +335,7 @@ Public Class Form50
                 If Settings1.Default.colort = 2 Then
 
                     Timer4.Enabled = False
-                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & aafolder & ".txt", IO.FileMode.Create))
+                    Dim sw2 As New IO.StreamWriter(IO.File.Open(Settings1.Default.work & "animation\" & Settings1.Default.prog & "\" & Settings1.Default.naheye & "\" & folderNumber & ".txt", IO.FileMode.Create))
                     sw2.WriteLine(Settings1.Default.aniw)
                     sw2.WriteLine(Settings1.Default.anih)
 
@@ -366,9 +364,9 @@ Public Class Form50
 
             gr.ResetTransform() 'remove any previous tfxs.
             gr.ScaleTransform(ratiox, ratioy)
-            Dim halfOffsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
-            Dim halfOffsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
-            gr.TranslateTransform(-halfOffsetx, -halfOffsety, System.Drawing.Drawing2D.MatrixOrder.Append)
+            Dim offsetx As Single = ((mybmp3.Width / TrackBar1.Value * (mybmp3.Width / TrackBar1.Value)))
+            Dim offsety As Single = ((mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value) * (mybmp3.Height / (Settings1.Default.anih - TrackBar2.Value))))
+            gr.TranslateTransform(-offsetx, -offsety, System.Drawing.Drawing2D.MatrixOrder.Append)
             gr.DrawImage(mybmp, ratiox, ratioy)
             gr.Dispose()
             PictureBox1.Image = mybmp3
