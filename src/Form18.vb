@@ -15,7 +15,7 @@ Partial Public Class Form18
     Dim righ, rotx, roty As Single
     Dim up, sizx, sizy As Single
     Dim mybmp As Bitmap
-    Dim xcount, ycount, sab As Short
+    Dim sab As Short
     Dim frigh, fup As Boolean
     Dim upp As Single
     Dim righp As Single
@@ -220,11 +220,8 @@ Partial Public Class Form18
 
         ' Drag coordinates are halved, so the position changes only when the pointer crosses a
         ' 2-pixel step.
-        xcount = e.X \ 2
-        ycount = e.Y \ 2
-
-        xm = xcount
-        ym = ycount
+        xm = e.X \ 2
+        ym = e.Y \ 2
 
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
@@ -265,26 +262,26 @@ Partial Public Class Form18
 
         If don = True Then
 
-            Dim ebsa As String
-            ebsa = Me.TextBox8.Text
+            Dim measuredText As String
+            measuredText = Me.TextBox8.Text
             Dim myFont As Font
             myFont = Me.FontDialog1.Font
-            Dim sizf As Size
-            sizf = System.Windows.Forms.TextRenderer.MeasureText(ebsa, myFont)
+            Dim textSize As Size
+            textSize = System.Windows.Forms.TextRenderer.MeasureText(measuredText, myFont)
 
 
             ' The left bound lets the text move fully off screen. For example, text 70 wide with
             ' scale 6 gives -(60 + 6) = -66.
-            hl = -((sizf.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
+            hl = -((textSize.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
             ' The right bound is the bitmap width, so the text starts just beyond the right edge.
             hr = mybmp.Width
-            hd = -((sizf.Height * NumericUpDown26.Value / 10) + Settings1.Default.anih * 8)
-            hu = ((sizf.Height * NumericUpDown26.Value / 5) + NumericUpDown26.Value)
+            hd = -((textSize.Height * NumericUpDown26.Value / 10) + Settings1.Default.anih * 8)
+            hu = ((textSize.Height * NumericUpDown26.Value / 5) + NumericUpDown26.Value)
             Dim anih, aniw As Short
             anih = Settings1.Default.anih
             aniw = Settings1.Default.aniw
-            rotx = sizf.Width / 2
-            roty = sizf.Height
+            rotx = textSize.Width / 2
+            roty = textSize.Height
             ra = True
             cr = 1
             rava()
@@ -309,23 +306,23 @@ Partial Public Class Form18
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         If edit = False Then
             Timer1.Enabled = False
-            Dim ebsa As String
-            ebsa = Me.TextBox8.Text
+            Dim measuredText As String
+            measuredText = Me.TextBox8.Text
             Dim myFont As Font
             myFont = Me.FontDialog1.Font
-            Dim sizf As Size
-            sizf = System.Windows.Forms.TextRenderer.MeasureText(ebsa, myFont)
+            Dim textSize As Size
+            textSize = System.Windows.Forms.TextRenderer.MeasureText(measuredText, myFont)
 
 
-            hl = -((sizf.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
+            hl = -((textSize.Width * NumericUpDown8.Value / 7) + NumericUpDown8.Value)
             hr = mybmp.Width
-            hd = -((sizf.Height / 10) * Settings1.Default.anih)
-            hu = ((sizf.Height * (NumericUpDown26.Value / 5)) + NumericUpDown26.Value)
+            hd = -((textSize.Height / 10) * Settings1.Default.anih)
+            hu = ((textSize.Height * (NumericUpDown26.Value / 5)) + NumericUpDown26.Value)
             Dim anih, aniw As Short
             anih = Settings1.Default.anih
             aniw = Settings1.Default.aniw
-            rotx = sizf.Width / 2
-            roty = sizf.Height
+            rotx = textSize.Width / 2
+            roty = textSize.Height
             ra = True
             cr = 1
             rava()
@@ -420,19 +417,19 @@ Partial Public Class Form18
             ' angle changes.
             m.RotateAt(0, New PointF(rotx, roty))
             g.Transform = m
-            Dim myre As String
+            Dim drawnText As String
             Dim brush As SolidBrush
             If Me.CheckBox3.Checked = True Then
                 ' When CheckBox3 is checked, Persia converts the digits before drawing.
-                myre = Persia.Number.ConvertToPersian(TextBox8.Text)
+                drawnText = Persia.Number.ConvertToPersian(TextBox8.Text)
             Else
-                myre = TextBox8.Text
+                drawnText = TextBox8.Text
             End If
             brush = New SolidBrush(ColorDialog1.Color)
             g.Clear(Me.MyBackColor)
             ' Only the font name and style come from FontDialog1. The size is fixed at 16 pixels.
             Dim myFont As New Font(FontDialog1.Font.Name, 16, FontDialog1.Font.Style, GraphicsUnit.Pixel)
-            g.DrawString(myre, myFont, brush, 0, 0)
+            g.DrawString(drawnText, myFont, brush, 0, 0)
             myFont.Dispose()
             brush.Dispose()
             m.Dispose()
@@ -462,8 +459,8 @@ Partial Public Class Form18
 
                     Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
                     Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bddd As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
-                    Dim map As IntPtr = bddd.Scan0
+                    Dim bmpData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim map As IntPtr = bmpData.Scan0
                     Dim tsize As Integer
                     ' 24bpp rows are padded to a multiple of 4 bytes, and that padding equals
                     ' Width Mod 4. For example, width 10 gives 30 + 2 = 32 bytes per row, so tsize
@@ -471,9 +468,8 @@ Partial Public Class Form18
                     tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
 
                     Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
-                    Dim outn1(0 To tsize) As Byte
                     Marshal.Copy(map, outn, 0, tsize + 1)
-                    Dim sa, po, pso As Integer
+                    Dim po, pso As Integer
                     ' lx is the row stride in bytes, so po + lx is the same pixel one row down and
                     ' po + 3 is the next pixel to the right.
                     Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
@@ -558,7 +554,7 @@ Partial Public Class Form18
                         Next
                     Next
                     Marshal.Copy(outn, 0, map, tsize + 1)
-                    mybmp3.UnlockBits(bddd)
+                    mybmp3.UnlockBits(bmpData)
                     rr(cr) = mybmp3
 
                     cr += 1
@@ -574,15 +570,14 @@ Partial Public Class Form18
 
                     Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
                     Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bddd As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
-                    Dim map As IntPtr = bddd.Scan0
+                    Dim bmpData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim map As IntPtr = bmpData.Scan0
                     Dim tsize As Integer
                     tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
 
                     Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
-                    Dim outn1(0 To tsize) As Byte
                     Marshal.Copy(map, outn, 0, tsize + 1)
-                    Dim sa, po, pso As Integer
+                    Dim po, pso As Integer
                     Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
 
 
@@ -724,7 +719,7 @@ Partial Public Class Form18
 
                     Next
                     Marshal.Copy(outn, 0, map, tsize + 1)
-                    mybmp3.UnlockBits(bddd)
+                    mybmp3.UnlockBits(bmpData)
                     rr(cr) = mybmp3
 
                     cr += 1
