@@ -78,7 +78,7 @@ Partial Public Class Form18
     ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
     ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
     ''' </summary>
-    Function frm()
+    Sub frm()
         Dim a, b, x, y As Integer
         If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
 
@@ -196,14 +196,14 @@ Partial Public Class Form18
                 Next
             Next
         End If
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Draws the next numbered frame of the chosen background animation,
     ''' animation/<ComboBox11>/<n>.bmp, scaled onto mybmp2, as Form17's backg does. Form18 has no
     ''' animation speed list, so every call takes the next frame; a missing number restarts at 1.
     ''' </summary>
-    Function backg()
+    Sub backg()
         Do
             If ComboBox11.Text <> "بدونه انیمیشن" Then
                 If anico < 255 Then
@@ -231,7 +231,7 @@ Partial Public Class Form18
             End If
             Exit Do
         Loop
-    End Function
+    End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ComboBox11.Text <> "بدونه انیمیشن" Then

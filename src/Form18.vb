@@ -335,7 +335,7 @@ Partial Public Class Form18
     ''' This fills rr from index 1 with one bitmap per step until stopc clears ra. It also stops
     ''' early if ComboBox1 has not been created.
     ''' </summary>
-    Function rava()
+    Sub rava()
         Timer1.Enabled = False
         Do While ra = True
 
@@ -439,9 +439,9 @@ Partial Public Class Form18
 
             cr += 1
         Loop
-    End Function
+    End Sub
 
-    Function stopc()
+    Sub stopc()
         ra = False
         Me.GroupBox10.Enabled = True
 
@@ -734,7 +734,7 @@ Partial Public Class Form18
         ' Timer1 is switched off at the start of rava and switched back on only here, after every
         ' frame has been processed.
         Timer1.Enabled = True
-    End Function
+    End Sub
 
     ''' <summary>
     ''' One-shot palette at load, as Form17's Timer8 gives its strips: the text and border colours
