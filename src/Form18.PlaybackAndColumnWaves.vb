@@ -46,26 +46,26 @@ Partial Public Class Form18
             ' padding, a 32-byte row. rect2 comes from mybmp3 but also locks mybmp2, so both must
             ' be aniw by anih.
             Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
-            Dim Ptrs(nNumBytes - 1) As Byte
-            Dim Ptrs2(nNumBytes - 1) As Byte
-            Marshal.Copy(scan, Ptrs, 0, nNumBytes)
-            Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
+            Dim frameBytes(nNumBytes - 1) As Byte
+            Dim backBytes(nNumBytes - 1) As Byte
+            Marshal.Copy(scan, frameBytes, 0, nNumBytes)
+            Marshal.Copy(scan2, backBytes, 0, nNumBytes)
             Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
             For i As Integer = 0 To mybmp3.Height - 1
-                Dim ysrite As Integer = stride * i
+                Dim rowStart As Integer = stride * i
                 For j As Integer = 0 To stride - 3 Step 3
-                    Dim xwrite As Integer = j + ysrite
+                    Dim pixel As Integer = j + rowStart
                     ' Pure black (0,0,0) in the frame counts as transparent. Only non-black frame
                     ' pixels overwrite the background bytes, and the merged buffer is then written
                     ' back into the frame bitmap.
-                    If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
-                        Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
-                        Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
-                        Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                    If frameBytes(pixel + 0) > 0 Or frameBytes(pixel + 1) > 0 Or frameBytes(pixel + 2) > 0 Then
+                        backBytes(pixel + 0) = frameBytes(pixel + 0)
+                        backBytes(pixel + 1) = frameBytes(pixel + 1)
+                        backBytes(pixel + 2) = frameBytes(pixel + 2)
                     End If
                 Next
             Next
-            Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
+            Marshal.Copy(backBytes, 0, scan, nNumBytes)
             mybmp3.UnlockBits(bmpData)
             mybmp2.UnlockBits(bmpData2)
             mybmp2.Dispose()
@@ -255,23 +255,23 @@ Partial Public Class Form18
                     Dim scan2 As IntPtr = bmpData2.Scan0
                     ' Same row layout and black-as-transparent merge as in frmn.
                     Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
-                    Dim Ptrs(nNumBytes - 1) As Byte
-                    Dim Ptrs2(nNumBytes - 1) As Byte
-                    Marshal.Copy(scan, Ptrs, 0, nNumBytes)
-                    Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
+                    Dim frameBytes(nNumBytes - 1) As Byte
+                    Dim backBytes(nNumBytes - 1) As Byte
+                    Marshal.Copy(scan, frameBytes, 0, nNumBytes)
+                    Marshal.Copy(scan2, backBytes, 0, nNumBytes)
                     Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
                     For i As Integer = 0 To mybmp3.Height - 1
-                        Dim ysrite As Integer = stride * i
+                        Dim rowStart As Integer = stride * i
                         For j As Integer = 0 To stride - 3 Step 3
-                            Dim xwrite As Integer = j + ysrite
-                            If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
-                                Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
-                                Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
-                                Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                            Dim pixel As Integer = j + rowStart
+                            If frameBytes(pixel + 0) > 0 Or frameBytes(pixel + 1) > 0 Or frameBytes(pixel + 2) > 0 Then
+                                backBytes(pixel + 0) = frameBytes(pixel + 0)
+                                backBytes(pixel + 1) = frameBytes(pixel + 1)
+                                backBytes(pixel + 2) = frameBytes(pixel + 2)
                             End If
                         Next
                     Next
-                    Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
+                    Marshal.Copy(backBytes, 0, scan, nNumBytes)
                     mybmp3.UnlockBits(bmpData)
                     mybmp2.UnlockBits(bmpData2)
                     mybmp2.Dispose()
