@@ -157,7 +157,6 @@ Partial Public Class Form18
             bm2.Dispose()
             rro(cr) = bmout
         Else
-            endr = endr
             Timer15.Enabled = False
             ProgressBar1.Visible = False
             cr = 1
@@ -523,7 +522,7 @@ Partial Public Class Form18
                 loos = 0
                 ' Once the next step would reach endr, the pass ends here, even if cr has not yet
                 ' reached endr - 1.
-                GoTo Xxx
+                GoTo Finish
             End If
 
             g = Graphics.FromImage(bmout)
@@ -548,7 +547,7 @@ Partial Public Class Form18
             bm2.Dispose()
             rro(cr) = bmout
         Else
-Xxx:
+Finish:
 
             ' Each tick moved loos on by the ComboBox2 step, so only about endr / step frames were
             ' written, and endr shrinks to that count for playback. Example: endr 100 and step 4
