@@ -183,21 +183,21 @@ Partial Public Class Form18
         nm1 = 0
         Dim newpic As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
         Dim len As Single = newpic.Width / (4.5)
-        ' he is width/2 converted to Int16, which rounds half to even. Width 127 gives 64 and
+        ' midd is width/2 converted to Int16, which rounds half to even. Width 127 gives 64 and
         ' width 125 gives 62.
-        Dim he As Int16 = newpic.Width / 2
+        Dim midd As Int16 = newpic.Width / 2
         froqanc = NumericUpDown1.Value
-        For inx = 0 To he
-            ' This fills from he down to 0. Column he gets -anih/4 and column 0 gets -anih/4 +
-            ' he·nm10. For 128×32, nm10 is 0.135, so column 0 gets 0.64.
-            basxd(he - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
+        For inx = 0 To midd
+            ' This fills from midd down to 0. Column midd gets -anih/4 and column 0 gets -anih/4 +
+            ' midd·nm10. For 128×32, nm10 is 0.135, so column 0 gets 0.64.
+            basxd(midd - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
             Dim c As Single = inx * nm10
             basxu(inx) = (1)
         Next
-        ' This loop runs after the first one and rewrites column he. It also writes index width+1,
+        ' This loop runs after the first one and rewrites column midd. It also writes index width+1,
         ' so the arrays need width+2 entries.
-        For inx = he To newpic.Width + 1
-            basxd(inx) = (-Settings1.Default.anih / 4) + (he * nm10)
+        For inx = midd To newpic.Width + 1
+            basxd(inx) = (-Settings1.Default.anih / 4) + (midd * nm10)
             basxu(inx) = (1)
         Next
         newpic.Dispose()
@@ -219,23 +219,23 @@ Partial Public Class Form18
         Timer1.Enabled = False
         noef = False
         nm11 = 0
-        ' For a 128×32 board nm10 is about 0.345, so the peak at column he is about 14.1 and the
+        ' For a 128×32 board nm10 is about 0.345, so the peak at column midd is about 14.1 and the
         ' ends start near -8.
         nm10 = 20 / Settings1.Default.aniw * (Settings1.Default.anih / (100 + Settings1.Default.anih / 2)) * 8
         nm19 = 0
         nm1 = 0
         Dim newpic As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
         Dim len As Single = newpic.Width / (4.5)
-        Dim he As Int16 = newpic.Width / 2
+        Dim midd As Int16 = newpic.Width / 2
         froqanc = NumericUpDown1.Value
-        For inx = 1 To he
+        For inx = 1 To midd
             basxd(inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
             Dim c As Single = inx * nm10
             basxu(inx) = (1)
         Next
-        For inx = he To newpic.Width + 1
+        For inx = midd To newpic.Width + 1
             ' At inx = width+1 the factor (width - inx) is -1, which gives -anih/4 - nm10. For an
-            ' even width both loops give column he the same value. Column 0 is never written by
+            ' even width both loops give column midd the same value. Column 0 is never written by
             ' this button.
             basxd(inx) = ((-Settings1.Default.anih / 4) + ((newpic.Width - inx) * nm10))
             Dim c As Single = 1 + (newpic.Width - inx) * nm10
@@ -268,16 +268,16 @@ Partial Public Class Form18
         Dim newpic As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
         Dim len As Single = newpic.Width / (4.5)
         froqanc = NumericUpDown1.Value
-        Dim he As Int16 = newpic.Width / 2
-        For inx = 0 To he
-            basxd(he - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
+        Dim midd As Int16 = newpic.Width / 2
+        For inx = 0 To midd
+            basxd(midd - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
             Dim c As Single = inx * nm10
             basxu(inx) = (1)
         Next
-        For inx = he To newpic.Width + 1
+        For inx = midd To newpic.Width + 1
             ' Unlike the other split buttons, the right half rises again from the middle instead
             ' of falling back toward the edge.
-            basxd(inx) = (-Settings1.Default.anih / 4) + ((inx - he) * nm10)
+            basxd(inx) = (-Settings1.Default.anih / 4) + ((inx - midd) * nm10)
             Dim c As Single = 1 + (newpic.Width - inx) * nm10
             basxu(inx) = (1)
         Next
@@ -307,14 +307,14 @@ Partial Public Class Form18
         nm1 = 0
         Dim newpic As New Bitmap(Settings1.Default.aniw, Settings1.Default.anih)
         Dim len As Single = newpic.Width / (4.5)
-        Dim he As Int16 = newpic.Width / 2
+        Dim midd As Int16 = newpic.Width / 2
         froqanc = 1
-        For inx = 0 To he
-            basxd(he - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
+        For inx = 0 To midd
+            basxd(midd - inx) = (-Settings1.Default.anih / 4) + (inx * nm10)
             Dim c As Single = inx * nm10
             basxu(inx) = (1)
         Next
-        For inx = he To newpic.Width + 1
+        For inx = midd To newpic.Width + 1
             basxd(inx) = ((-Settings1.Default.anih / 4) + ((newpic.Width - inx) * nm10))
             Dim c As Single = 1 + (newpic.Width - inx) * nm10
             basxu(inx) = (1)
