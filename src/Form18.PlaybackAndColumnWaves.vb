@@ -4,7 +4,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class Form18
     Inherits System.Windows.Forms.Form
 
-    Private mybmp2 As Bitmap
+    Private backLayer As Bitmap
     ''' <summary>
     ''' rr holds the frames as generated, and rro holds copies bent by an effect. The effect timers
     ''' read rr and write only rro, so an effect can be redone from rr. noef picks which set is
@@ -31,27 +31,27 @@ Partial Public Class Form18
     ''' </summary>
     Public Sub frmn()
         For cr = 1 To endr - 1
-            mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+            backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
             frm()
-            If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+            If noef = True Then frame = rr(cr) Else frame = rro(cr)
             Dim px2 As New PixelFormat
             px2 = PixelFormat.Format24bppRgb
-            Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
-            Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim rect2 As New Rectangle(0, 0, frame.Width, frame.Height)
+            Dim bmpData As BitmapData = frame.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim bmpData2 As BitmapData = backLayer.LockBits(rect2, ImageLockMode.ReadWrite, px2)
             Dim scan As IntPtr = bmpData.Scan0
             Dim scan2 As IntPtr = bmpData2.Scan0
             ' 24bpp rows are padded to a multiple of 4 bytes, and with 3 bytes per pixel that
             ' padding equals Width Mod 4. For example, width 10 gives 30 pixel bytes plus 2 of
-            ' padding, a 32-byte row. rect2 comes from mybmp3 but also locks mybmp2, so both must
+            ' padding, a 32-byte row. rect2 comes from frame but also locks backLayer, so both must
             ' be aniw by anih.
-            Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
+            Dim nNumBytes As Integer = frame.Width * frame.Height * 3 + ((frame.Width Mod 4) * frame.Height)
             Dim frameBytes(nNumBytes - 1) As Byte
             Dim backBytes(nNumBytes - 1) As Byte
             Marshal.Copy(scan, frameBytes, 0, nNumBytes)
             Marshal.Copy(scan2, backBytes, 0, nNumBytes)
-            Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
-            For i As Integer = 0 To mybmp3.Height - 1
+            Dim stride As Integer = frame.Width Mod 4 + frame.Width * 3
+            For i As Integer = 0 To frame.Height - 1
                 Dim rowStart As Integer = stride * i
                 For j As Integer = 0 To stride - 3 Step 3
                     Dim pixel As Integer = j + rowStart
@@ -66,14 +66,14 @@ Partial Public Class Form18
                 Next
             Next
             Marshal.Copy(backBytes, 0, scan, nNumBytes)
-            mybmp3.UnlockBits(bmpData)
-            mybmp2.UnlockBits(bmpData2)
-            mybmp2.Dispose()
-            If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+            frame.UnlockBits(bmpData)
+            backLayer.UnlockBits(bmpData2)
+            backLayer.Dispose()
+            If noef = True Then rr(cr) = frame Else rro(cr) = frame
         Next
     End Sub
     ''' <summary>
-    ''' Draws the border into mybmp2, under the frame that the merge lays over it, as Form17's frm
+    ''' Draws the border into backLayer, under the frame that the merge lays over it, as Form17's frm
     ''' does into its mybmp. "ثابت" is a one-pixel line in the ColorDialog9 colour; any other entry but
     ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
     ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
@@ -85,19 +85,19 @@ Partial Public Class Form18
         ElseIf ComboBox5.Text = "ثابت" Then
             b = 1
             For a = 1 To CInt(Settings1.Default.aniw)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
             b = CInt(Settings1.Default.anih)
             For a = 1 To CInt(Settings1.Default.aniw)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
             a = 1
             For b = 1 To CInt(Settings1.Default.anih)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
             a = CInt(Settings1.Default.aniw)
             For b = 1 To CInt(Settings1.Default.anih)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
         Else
             ' The path is relative, so it resolves against the working folder.
@@ -142,7 +142,7 @@ Partial Public Class Form18
                         End If
                         If ((x + b) < CInt(Settings1.Default.aniw)) Then
                             If (y < CInt(Settings1.Default.anih)) Then
-                                mybmp2.SetPixel((x + b), y, colourr1)
+                                backLayer.SetPixel((x + b), y, colourr1)
                             End If
                         End If
                     Next
@@ -159,7 +159,7 @@ Partial Public Class Form18
                         End If
                         If ((x + b) < CInt(Settings1.Default.aniw)) Then
                             If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                mybmp2.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                                backLayer.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
                             End If
                         End If
                     Next
@@ -175,7 +175,7 @@ Partial Public Class Form18
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp2.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                            backLayer.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
                         End If
                     Next
                 Next
@@ -190,7 +190,7 @@ Partial Public Class Form18
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp2.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                            backLayer.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
                         End If
                     Next
                 Next
@@ -200,7 +200,7 @@ Partial Public Class Form18
 
     ''' <summary>
     ''' Draws the next numbered frame of the chosen background animation,
-    ''' animation/<ComboBox11>/<n>.bmp, scaled onto mybmp2, as Form17's backg does. Form18 has no
+    ''' animation/<ComboBox11>/<n>.bmp, scaled onto backLayer, as Form17's backg does. Form18 has no
     ''' animation speed list, so every call takes the next frame; a missing number restarts at 1.
     ''' </summary>
     Sub backg()
@@ -215,9 +215,9 @@ Partial Public Class Form18
                     Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
                     If anibmpw.Width <= 512 Then
                         If anibmpw.Height <= 128 Then
-                            Dim g As Graphics = Graphics.FromImage(mybmp2)
-                            Dim scaleX As Single = mybmp2.Width / anibmpw.Width
-                            Dim scaleY As Single = mybmp2.Height / anibmpw.Height
+                            Dim g As Graphics = Graphics.FromImage(backLayer)
+                            Dim scaleX As Single = backLayer.Width / anibmpw.Width
+                            Dim scaleY As Single = backLayer.Height / anibmpw.Height
                             g.ResetTransform()
                             g.ScaleTransform(scaleX, scaleY)
                             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
@@ -240,27 +240,27 @@ Partial Public Class Form18
             If bakpros = True Then
                 bakpros = False
                 mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                frame = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
                 For cr = 1 To endr - 1
-                    mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                    backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
                     backg()
                     frm()
-                    If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+                    If noef = True Then frame = rr(cr) Else frame = rro(cr)
                     Dim px2 As New PixelFormat
                     px2 = PixelFormat.Format24bppRgb
-                    Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
-                    Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim rect2 As New Rectangle(0, 0, frame.Width, frame.Height)
+                    Dim bmpData As BitmapData = frame.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim bmpData2 As BitmapData = backLayer.LockBits(rect2, ImageLockMode.ReadWrite, px2)
                     Dim scan As IntPtr = bmpData.Scan0
                     Dim scan2 As IntPtr = bmpData2.Scan0
                     ' Same row layout and black-as-transparent merge as in frmn.
-                    Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
+                    Dim nNumBytes As Integer = frame.Width * frame.Height * 3 + ((frame.Width Mod 4) * frame.Height)
                     Dim frameBytes(nNumBytes - 1) As Byte
                     Dim backBytes(nNumBytes - 1) As Byte
                     Marshal.Copy(scan, frameBytes, 0, nNumBytes)
                     Marshal.Copy(scan2, backBytes, 0, nNumBytes)
-                    Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                    For i As Integer = 0 To mybmp3.Height - 1
+                    Dim stride As Integer = frame.Width Mod 4 + frame.Width * 3
+                    For i As Integer = 0 To frame.Height - 1
                         Dim rowStart As Integer = stride * i
                         For j As Integer = 0 To stride - 3 Step 3
                             Dim pixel As Integer = j + rowStart
@@ -272,10 +272,10 @@ Partial Public Class Form18
                         Next
                     Next
                     Marshal.Copy(backBytes, 0, scan, nNumBytes)
-                    mybmp3.UnlockBits(bmpData)
-                    mybmp2.UnlockBits(bmpData2)
-                    mybmp2.Dispose()
-                    If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+                    frame.UnlockBits(bmpData)
+                    backLayer.UnlockBits(bmpData2)
+                    backLayer.Dispose()
+                    If noef = True Then rr(cr) = frame Else rro(cr) = frame
                 Next
                 Timer1.Enabled = True
             End If

@@ -20,7 +20,7 @@ Partial Public Class Form18
     Dim upp As Single
     Dim righp As Single
     Dim mrl, mud As Integer
-    Dim mybmp3 As Bitmap
+    Dim frame As Bitmap
     Dim ra As Boolean
     Dim rr() As Bitmap
     Dim endr, cr As Short
@@ -455,27 +455,27 @@ Partial Public Class Form18
                 cr = 1
                 ' Frames 1 to endr - 1 are the ones rava stored before this call.
                 Do While cr <= endr - 1
-                    mybmp3 = rr(cr)
+                    frame = rr(cr)
 
                     Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
-                    Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmpData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim size As New Rectangle(0, 0, frame.Width, frame.Height)
+                    Dim bmpData As System.Drawing.Imaging.BitmapData = frame.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
                     Dim map As IntPtr = bmpData.Scan0
                     Dim tsize As Integer
                     ' 24bpp rows are padded to a multiple of 4 bytes, and that padding equals
                     ' Width Mod 4. For example, width 10 gives 30 + 2 = 32 bytes per row, so tsize
                     ' + 1 is stride times height.
-                    tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
+                    tsize = ((frame.Width * frame.Height * 3) + ((frame.Width Mod 4) * frame.Height)) - 1
 
                     Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
                     Marshal.Copy(map, outn, 0, tsize + 1)
                     Dim po, pso As Integer
                     ' lx is the row stride in bytes, so po + lx is the same pixel one row down and
                     ' po + 3 is the next pixel to the right.
-                    Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
+                    Dim lx As Integer = (frame.Width Mod 4) + (frame.Width * 3)
 
 
-                    Dim hmax As Integer = mybmp3.Height - 1
+                    Dim hmax As Integer = frame.Height - 1
                     Dim h, w As Integer
 
 
@@ -554,8 +554,8 @@ Partial Public Class Form18
                         Next
                     Next
                     Marshal.Copy(outn, 0, map, tsize + 1)
-                    mybmp3.UnlockBits(bmpData)
-                    rr(cr) = mybmp3
+                    frame.UnlockBits(bmpData)
+                    rr(cr) = frame
 
                     cr += 1
                 Loop
@@ -566,22 +566,22 @@ Partial Public Class Form18
 
                 cr = 1
                 Do While cr <= endr - 1
-                    mybmp3 = rr(cr)
+                    frame = rr(cr)
 
                     Dim PC As System.Drawing.Imaging.PixelFormat = Drawing.Imaging.PixelFormat.Format24bppRgb
-                    Dim size As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmpData As System.Drawing.Imaging.BitmapData = mybmp3.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
+                    Dim size As New Rectangle(0, 0, frame.Width, frame.Height)
+                    Dim bmpData As System.Drawing.Imaging.BitmapData = frame.LockBits(size, Drawing.Imaging.ImageLockMode.ReadWrite, PC)
                     Dim map As IntPtr = bmpData.Scan0
                     Dim tsize As Integer
-                    tsize = ((mybmp3.Width * mybmp3.Height * 3) + ((mybmp3.Width Mod 4) * mybmp3.Height)) - 1
+                    tsize = ((frame.Width * frame.Height * 3) + ((frame.Width Mod 4) * frame.Height)) - 1
 
                     Dim outn(0 To tsize) As Byte ' مقادیر تمام بیت‌ها در این آرایه قرار میگیرند
                     Marshal.Copy(map, outn, 0, tsize + 1)
                     Dim po, pso As Integer
-                    Dim lx As Integer = (mybmp3.Width Mod 4) + (mybmp3.Width * 3)
+                    Dim lx As Integer = (frame.Width Mod 4) + (frame.Width * 3)
 
 
-                    Dim hmax As Integer = mybmp3.Height - 1
+                    Dim hmax As Integer = frame.Height - 1
                     Dim h, w As Integer
 
 
@@ -719,8 +719,8 @@ Partial Public Class Form18
 
                     Next
                     Marshal.Copy(outn, 0, map, tsize + 1)
-                    mybmp3.UnlockBits(bmpData)
-                    rr(cr) = mybmp3
+                    frame.UnlockBits(bmpData)
+                    rr(cr) = frame
 
                     cr += 1
                 Loop
