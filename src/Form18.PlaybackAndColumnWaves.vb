@@ -387,13 +387,13 @@ End Sub
         Timer4.Enabled = True
     End Sub
     Private inx, iny, loos As Short
-    Private froqanc, nm1, nm11, nm10, nm19 As Single
+    Private froqanc, nm1, stretch, nm10, nm19 As Single
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Playback and the frame builder share cr, so Timer1 stays off until the builder restarts
         ' it at the end.
         Timer1.Enabled = False
         noef = False
-        nm11 = NumericUpDown11.Value
+        stretch = NumericUpDown11.Value
         nm10 = NumericUpDown10.Value
         nm19 = NumericUpDown19.Value
         nm1 = NumericUpDown1.Value
@@ -404,11 +404,11 @@ End Sub
         For inx = 1 To bmt.Width + nm19
             ' The cosine period is lamda / froqanc pixels. For example, width 256 and frequency 1
             ' give lamda about 56.9, about 4.5 waves across. nm10 of 0.2 gives a ±6 px offset, and
-            ' nm11 of 0.015 gives a scale from 0.55 to 1.45.
+            ' stretch of 0.015 gives a scale from 0.55 to 1.45.
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         ' cr starts at 0 because Timer2 increments it before building, so frame 1 is built first.
         ' Each tick builds one frame, which lets the progress bar repaint.
@@ -469,7 +469,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -482,7 +482,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
 
         Next
         cr = 0
@@ -502,7 +502,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.005
+        stretch = 0.005
         ' The anih factors cancel: 0.1 * 32 / 20 = 0.16 at any height, a ±4.8 px offset. basxu
         ' stays 1, so columns shift but are not stretched.
         nm10 = 0.1 * (Settings1.Default.anih / 20) / (Settings1.Default.anih / 32)
@@ -536,7 +536,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         nm19 = 0
         ' A frequency of 0.1 makes the period ten times lamda. At width 256 that is about 569 px,
@@ -550,7 +550,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
 
         Next
         cr = 0
@@ -570,7 +570,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         ' This equals 1.3125 * aniw, for example 336 at width 256. The curve is sampled from that
         ' offset on.
@@ -584,7 +584,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -604,7 +604,7 @@ End Sub
         Timer1.Enabled = False
         noef = False
         ' Example at width 256, height 32: 25/256 * 32/96 / 6 ≈ 0.0054.
-        nm11 = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
+        stretch = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
         nm10 = 0.2
         nm19 = 0
         nm1 = 0
@@ -620,7 +620,7 @@ End Sub
             basxd(inx) = inx * nm10
             Dim y1 As Single
             y1 = inx * nm10
-            basxu(inx) = nm11 * inx
+            basxu(inx) = stretch * inx
         Next
         ' This loop starts at the middle again, so it overwrites that entry. It writes up to Width
         ' + 1, so the tables need Width + 2 entries.
@@ -628,7 +628,7 @@ End Sub
             basxd(inx) = 1 + (bmt.Width - inx) * nm10
             Dim y1 As Single
             y1 = (1 + (bmt.Width - inx))
-            basxu(inx) = nm11 * (y1)
+            basxu(inx) = stretch * (y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -646,7 +646,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -660,7 +660,7 @@ End Sub
             basxd(inx) = lamda / bmt.Width * inx / 2
             Dim y1 As Single
             y1 = lamda / bmt.Width * inx / 2
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -678,7 +678,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -692,7 +692,7 @@ End Sub
             basxd(bmt.Width - inx) = lamda / bmt.Width * inx / 2
             Dim y1 As Single
             y1 = lamda / bmt.Width * inx / 2
-            basxu(bmt.Width - inx) = 1 - (nm11 * y1)
+            basxu(bmt.Width - inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -711,7 +711,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1
@@ -780,7 +780,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1

@@ -13,7 +13,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -28,7 +28,7 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width + nm19
             basxd(inx) = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         newpic.Dispose()
         cr = 0
@@ -49,7 +49,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.005
+        stretch = 0.005
         ' The anih terms cancel, so nm10 is 0.16 for any non-zero height, giving an offset
         ' amplitude of 30 × 0.16 = 4.8.
         nm10 = 0.1 * (Settings1.Default.anih / 20) / (Settings1.Default.anih / 32)
@@ -81,7 +81,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         nm19 = 0
         nm1 = 0.1
@@ -93,7 +93,7 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width + nm19
             basxd(inx) = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -111,7 +111,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         ' nm19 works out to 1.3125 × aniw, so this loop runs past the board width. For aniw 128,
         ' nm19 is 168 and both tables are filled up to index 296, so the arrays must reach that
@@ -124,7 +124,7 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width + nm19
             basxd(inx) = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -142,7 +142,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -154,7 +154,7 @@ Partial Public Class Form18
             ' is 0.125 per column, the offset ends at 16 and basxu ends at 0.76.
             basxd(inx) = len / newpic.Width * inx / 2
             Dim c As Single = len / newpic.Width * inx / 2
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -172,11 +172,11 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        ' Boards of 32 rows or fewer get nm11 = 0.1, and taller boards get 0.08.
+        ' Boards of 32 rows or fewer get stretch = 0.1, and taller boards get 0.08.
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
         nm10 = Settings1.Default.anih / 256 + 0.01
         nm19 = 0
@@ -218,7 +218,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0
+        stretch = 0
         ' For a 128×32 board nm10 is about 0.345, so the peak at column midd is about 14.1 and the
         ' ends start near -8.
         nm10 = 20 / Settings1.Default.aniw * (Settings1.Default.anih / (100 + Settings1.Default.anih / 2)) * 8
@@ -258,9 +258,9 @@ Partial Public Class Form18
         Timer1.Enabled = False
         noef = False
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
         nm10 = Settings1.Default.anih / 256
         nm19 = NumericUpDown19.Value
@@ -298,9 +298,9 @@ Partial Public Class Form18
         Timer1.Enabled = False
         noef = False
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
         nm10 = Settings1.Default.anih / 256
         nm19 = 0
@@ -336,9 +336,9 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        ' For 128×32, nm11 is about 0.0109. basxu grows from about 0.011 at column 1 to about 0.69
+        ' For 128×32, stretch is about 0.0109. basxu grows from about 0.011 at column 1 to about 0.69
         ' at the centre, then shrinks back to 0 at index width+1.
-        nm11 = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
+        stretch = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
         nm10 = 0.2
         nm19 = 0
         nm1 = 0
@@ -348,12 +348,12 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width / 2
             basxd(inx) = inx * nm10
             Dim c As Single = inx * nm10
-            basxu(inx) = nm11 * inx
+            basxu(inx) = stretch * inx
         Next
         For inx = newpic.Width / 2 To newpic.Width + 1
             basxd(inx) = (1) + ((newpic.Width - inx) * nm10)
             Dim c As Single = 1 + (newpic.Width - inx)
-            basxu(inx) = nm11 * c
+            basxu(inx) = stretch * c
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -372,7 +372,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -384,7 +384,7 @@ Partial Public Class Form18
             ' column 0 gets height/2, and index 0 is written here.
             basxd(newpic.Width - inx) = len / newpic.Width * inx / 2
             Dim c As Single = len / newpic.Width * inx / 2
-            basxu(newpic.Width - inx) = (1) - ((nm11) * c)
+            basxu(newpic.Width - inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -401,7 +401,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -433,7 +433,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -468,7 +468,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -501,7 +501,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -530,7 +530,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -541,7 +541,7 @@ Partial Public Class Form18
             basxd(inx) = (Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 50) * nm10
             Dim c As Single = (Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30) * nm10
             ' Here c is cos × 6, so basxu stays within 0.91 to 1.09.
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -559,7 +559,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         ' nm10 scales with height. 32 rows give 0.16 (amplitude 4.8) and 64 rows give 0.32
         ' (amplitude 9.6).
         nm10 = 0.1 * (Settings1.Default.anih / 20)
@@ -571,7 +571,7 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width + nm19
             basxd(inx) = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -590,7 +590,7 @@ Partial Public Class Form18
         Call rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.1 * (Settings1.Default.anih / 20)
         nm19 = 0
         nm1 = 1
@@ -600,7 +600,7 @@ Partial Public Class Form18
         For inx = 1 To newpic.Width + nm19
             basxd(inx) = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30 * nm10
             Dim c As Single = Math.Cos((Math.PI) * (inx / (len / froqanc / 2))) * 30
-            basxu(inx) = (1) - ((nm11) * c)
+            basxu(inx) = (1) - ((stretch) * c)
         Next
         cr = 0
         ProgressBar1.Value = 1

@@ -60,7 +60,7 @@ Partial Public Class Form18
         ' is done.
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1
@@ -153,7 +153,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1
@@ -221,7 +221,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -234,7 +234,7 @@ Partial Public Class Form18
         For inx = 1 To bm.Height + nm19
             basxd(inx) = Math.Cos(Math.PI * (inx / (Yos / froqanc / 2))) * 50 * nm10
             Dim rt As Single = Math.Cos(Math.PI * (inx / (Yos / froqanc / 2))) * 30 * nm10
-            basxu(inx) = 1 - (nm11 * rt)
+            basxu(inx) = 1 - (stretch * rt)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -304,7 +304,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -317,7 +317,7 @@ Partial Public Class Form18
             ' height. The scale becomes 1 ± 0.003 * Height, which is 1 ± 0.72 at 240 rows.
             basxd(inx) = Math.Cos(Math.PI * (inx / (Xos / froqanc / 2))) * (bm.Height) * nm10
             Dim rt As Single = Math.Cos(Math.PI * (inx / (Xos / froqanc / 2))) * (bm.Height) * nm10
-            basxu(inx) = 1 - (nm11 * rt)
+            basxu(inx) = 1 - (stretch * rt)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -336,7 +336,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.05 + (Settings1.Default.aniw / 1700)
         nm19 = 20
         nm1 = 1
@@ -347,7 +347,7 @@ Partial Public Class Form18
             For inx = 1 To bm.Height
                 basxd(inx + (iny * (bm.Height))) = Math.Cos(Math.PI * (inx / (Yos / froqanc / 2))) * 15 * nm10 * iny
                 Dim rt As Single = Math.Cos(Math.PI * (inx / (Yos / froqanc / 2))) * (2560 / Settings1.Default.aniw * nm10) * iny
-                basxu(inx + (iny * (bm.Height))) = 1 - (nm11 * rt)
+                basxu(inx + (iny * (bm.Height))) = 1 - (stretch * rt)
             Next
         Next
         ' This loop rewrites blocks 10 and 11 from the first loop. As a result the amplitude rises
@@ -360,7 +360,7 @@ Partial Public Class Form18
                 ' block. At width 320, nm10 is about 0.238, so block 10 shifts rows by up to 35.7
                 ' px and scales them between about 0.71 and 1.29.
                 Dim rt As Single = Math.Cos(Math.PI * (inx / (Yos / froqanc / 2))) * (2560 / Settings1.Default.aniw * nm10) * (nm19 - iny)
-                basxu(inx + (iny * (bm.Height))) = 1 - (nm11 * rt)
+                basxu(inx + (iny * (bm.Height))) = 1 - (stretch * rt)
             Next
         Next
         cr = 0
@@ -420,7 +420,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -487,7 +487,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -561,7 +561,7 @@ Partial Public Class Form18
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1

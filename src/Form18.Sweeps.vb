@@ -64,7 +64,7 @@ Partial Public Class Form18
         noef = False
 
 
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.02 + Settings1.Default.anih / 2100
         nm19 = 40
         nm1 = 64 / Settings1.Default.aniw
@@ -87,14 +87,14 @@ Partial Public Class Form18
                 scalex = Math.Cos(Math.PI * ((inx) / ((w / froqanc) / 2))) * (5120 / Settings1.Default.aniw * nm10) * iny
                 ' The scale swings around 1. With aniw 128 and anih 32, row 20 reaches about 1 ±
                 ' 0.015 * 40 * 0.0352 * 20, or 1 ± 0.42.
-                basxu(inx + iny * bm2.Width) = 1 - (nm11 * scalex)
+                basxu(inx + iny * bm2.Width) = 1 - (stretch * scalex)
             Next
         Next
         For iny = nm19 / 2 To nm19 + 1
             For inx = 1 To bm2.Width
                 basxd(inx + iny * bm2.Width) = (Math.Cos(Math.PI * ((inx) / ((w / froqanc) / 2)))) * 15 * nm10 * (nm19 - iny)
                 scale = (Math.Cos(Math.PI * ((inx) / ((w / froqanc) / 2)))) * (5120 / Settings1.Default.aniw * nm10) * (nm19 - iny)
-                basxu(inx + iny * bm2.Width) = 1 - (nm11 * scale)
+                basxu(inx + iny * bm2.Width) = 1 - (stretch * scale)
             Next
         Next
         loos = 0
@@ -176,7 +176,7 @@ Partial Public Class Form18
         noef = False
 
 
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -233,7 +233,7 @@ Partial Public Class Form18
         nm19 = endr
 
         froqanc = nm1
-        nm11 = 2.56 / (bm2.Height)
+        stretch = 2.56 / (bm2.Height)
         ' basxd and basxu must hold at least (endr + 2) * width + 1 entries for this table.
         For iny = 0 To nm19 + 1
             For inx = 1 To bm2.Width
@@ -284,7 +284,7 @@ Partial Public Class Form18
         nm19 = endr
 
         froqanc = nm1
-        nm11 = 2.56 / (bm2.Height)
+        stretch = 2.56 / (bm2.Height)
         For iny = 0 To nm19 + 1
             For inx = 1 To bm2.Width
 
@@ -296,7 +296,7 @@ Partial Public Class Form18
 
                 ' Raised columns are stretched. At the centre basxd is -10, so the scale is 1 +
                 ' 25.6 / height, which is 1.8 for a height of 32.
-                basxu(inx + (iny * bm2.Width)) = 1 - (basxd(inx + (iny * bm2.Width)) * nm11)
+                basxu(inx + (iny * bm2.Width)) = 1 - (basxd(inx + (iny * bm2.Width)) * stretch)
 
             Next
 
@@ -321,7 +321,7 @@ Partial Public Class Form18
         noef = False
 
 
-        nm11 = 0
+        stretch = 0
         ' Example: aniw 128 and anih 32 give nm10 = 20 / 128 * 32 / 116 * 8, about 0.345, so the
         ' offset climbs from -8 to about 14 at column 64.
         nm10 = 20 / (Settings1.Default.aniw) * (Settings1.Default.anih / (100 + (Settings1.Default.anih / 2))) * 8
@@ -363,9 +363,9 @@ Partial Public Class Form18
         noef = False
 
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
 
         nm10 = Settings1.Default.anih / 256
@@ -415,9 +415,9 @@ Partial Public Class Form18
         noef = False
 
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
 
         nm10 = Settings1.Default.anih / 256
@@ -463,9 +463,9 @@ Partial Public Class Form18
         noef = False
 
         If Settings1.Default.anih <= 32 Then
-            nm11 = 0.1
+            stretch = 0.1
         Else
-            nm11 = 0.08
+            stretch = 0.08
         End If
 
         nm10 = Settings1.Default.anih / 256 + 0.01
@@ -589,7 +589,7 @@ Finish:
         nm19 = endr
 
         froqanc = nm1
-        nm11 = 2.56 / (bm2.Height)
+        stretch = 2.56 / (bm2.Height)
         For iny = 0 To nm19 + 1
             For inx = 1 To bm2.Width
 
@@ -637,7 +637,7 @@ Finish:
         nm19 = endr
 
         froqanc = nm1
-        nm11 = 2.56 / (bm2.Height)
+        stretch = 2.56 / (bm2.Height)
         For iny = 0 To nm19 + 1
             For inx = 1 To bm2.Width
 
@@ -649,7 +649,7 @@ Finish:
                     basxd(bm2.Width - inx + (iny * bm2.Width)) = 0
                 End If
 
-                basxu(bm2.Width - inx + (iny * bm2.Width)) = 1 - (basxd(bm2.Width - inx + (iny * bm2.Width)) * nm11)
+                basxu(bm2.Width - inx + (iny * bm2.Width)) = 1 - (basxd(bm2.Width - inx + (iny * bm2.Width)) * stretch)
 
             Next
 
@@ -675,7 +675,7 @@ Finish:
         noef = False
 
 
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -692,7 +692,7 @@ Finish:
             basxd(inx) = System.Math.Cos(Math.PI * (inx / ((w / froqanc) / 2))) * bm2.Height * nm10
             scalex = System.Math.Cos(Math.PI * (inx / ((w / froqanc) / 2))) * bm2.Height * nm10
             ' The scale stays within 1 ± 0.015 * height * 0.2, about 0.90 to 1.10 for height 32.
-            basxu(inx) = 1 - (nm11 * scalex)
+            basxu(inx) = 1 - (stretch * scalex)
         Next
 
         cr = 0
