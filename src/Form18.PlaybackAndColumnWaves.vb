@@ -84,19 +84,19 @@ Partial Public Class Form18
 
         ElseIf ComboBox5.Text = "ثابت" Then
             b = 1
-            For a = 1 To CInt(Settings1.Default.aniw)
+            For a = 1 To Settings1.Default.aniw
                 backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
-            b = CInt(Settings1.Default.anih)
-            For a = 1 To CInt(Settings1.Default.aniw)
+            b = Settings1.Default.anih
+            For a = 1 To Settings1.Default.aniw
                 backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
             a = 1
-            For b = 1 To CInt(Settings1.Default.anih)
+            For b = 1 To Settings1.Default.anih
                 backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
-            a = CInt(Settings1.Default.aniw)
-            For b = 1 To CInt(Settings1.Default.anih)
+            a = Settings1.Default.aniw
+            For b = 1 To Settings1.Default.anih
                 backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
         Else
@@ -132,7 +132,7 @@ Partial Public Class Form18
             ' Top band, then the bottom band turned 180 degrees, then the right and left bands,
             ' which cover the corners.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -140,8 +140,8 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If (y < CInt(Settings1.Default.anih)) Then
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If (y < Settings1.Default.anih) Then
                                 backLayer.SetPixel((x + b), y, colourr1)
                             End If
                         End If
@@ -149,7 +149,7 @@ Partial Public Class Form18
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -157,16 +157,16 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                backLayer.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If ((Settings1.Default.anih - y > 0)) Then
+                                backLayer.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, colourr1)
                             End If
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -174,14 +174,14 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            backLayer.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            backLayer.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), colourr1)
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -189,8 +189,8 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            backLayer.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            backLayer.SetPixel(y, Settings1.Default.anih - (1 + x + b), colourr1)
                         End If
                     Next
                 Next
