@@ -4,7 +4,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class Form18
     Inherits System.Windows.Forms.Form
 
-    Private mybmp2 As Bitmap
+    Private backLayer As Bitmap
     ''' <summary>
     ''' rr holds the frames as generated, and rro holds copies bent by an effect. The effect timers
     ''' read rr and write only rro, so an effect can be redone from rr. noef picks which set is
@@ -31,73 +31,73 @@ Partial Public Class Form18
     ''' </summary>
     Public Sub frmn()
         For cr = 1 To endr - 1
-            mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+            backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
             frm()
-            If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+            If noef = True Then frame = rr(cr) Else frame = rro(cr)
             Dim px2 As New PixelFormat
             px2 = PixelFormat.Format24bppRgb
-            Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-            Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
-            Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim rect2 As New Rectangle(0, 0, frame.Width, frame.Height)
+            Dim bmpData As BitmapData = frame.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+            Dim bmpData2 As BitmapData = backLayer.LockBits(rect2, ImageLockMode.ReadWrite, px2)
             Dim scan As IntPtr = bmpData.Scan0
             Dim scan2 As IntPtr = bmpData2.Scan0
             ' 24bpp rows are padded to a multiple of 4 bytes, and with 3 bytes per pixel that
             ' padding equals Width Mod 4. For example, width 10 gives 30 pixel bytes plus 2 of
-            ' padding, a 32-byte row. rect2 comes from mybmp3 but also locks mybmp2, so both must
+            ' padding, a 32-byte row. rect2 comes from frame but also locks backLayer, so both must
             ' be aniw by anih.
-            Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
-            Dim Ptrs(nNumBytes - 1) As Byte
-            Dim Ptrs2(nNumBytes - 1) As Byte
-            Marshal.Copy(scan, Ptrs, 0, nNumBytes)
-            Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
-            Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
-            For i As Integer = 0 To mybmp3.Height - 1
-                Dim ysrite As Integer = stride * i
+            Dim nNumBytes As Integer = frame.Width * frame.Height * 3 + ((frame.Width Mod 4) * frame.Height)
+            Dim frameBytes(nNumBytes - 1) As Byte
+            Dim backBytes(nNumBytes - 1) As Byte
+            Marshal.Copy(scan, frameBytes, 0, nNumBytes)
+            Marshal.Copy(scan2, backBytes, 0, nNumBytes)
+            Dim stride As Integer = frame.Width Mod 4 + frame.Width * 3
+            For i As Integer = 0 To frame.Height - 1
+                Dim rowStart As Integer = stride * i
                 For j As Integer = 0 To stride - 3 Step 3
-                    Dim xwrite As Integer = j + ysrite
+                    Dim pixel As Integer = j + rowStart
                     ' Pure black (0,0,0) in the frame counts as transparent. Only non-black frame
                     ' pixels overwrite the background bytes, and the merged buffer is then written
                     ' back into the frame bitmap.
-                    If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
-                        Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
-                        Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
-                        Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                    If frameBytes(pixel + 0) > 0 Or frameBytes(pixel + 1) > 0 Or frameBytes(pixel + 2) > 0 Then
+                        backBytes(pixel + 0) = frameBytes(pixel + 0)
+                        backBytes(pixel + 1) = frameBytes(pixel + 1)
+                        backBytes(pixel + 2) = frameBytes(pixel + 2)
                     End If
                 Next
             Next
-            Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
-            mybmp3.UnlockBits(bmpData)
-            mybmp2.UnlockBits(bmpData2)
-            mybmp2.Dispose()
-            If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+            Marshal.Copy(backBytes, 0, scan, nNumBytes)
+            frame.UnlockBits(bmpData)
+            backLayer.UnlockBits(bmpData2)
+            backLayer.Dispose()
+            If noef = True Then rr(cr) = frame Else rro(cr) = frame
         Next
     End Sub
     ''' <summary>
-    ''' Draws the border into mybmp2, under the frame that the merge lays over it, as Form17's frm
+    ''' Draws the border into backLayer, under the frame that the merge lays over it, as Form17's frm
     ''' does into its mybmp. "ثابت" is a one-pixel line in the ColorDialog9 colour; any other entry but
     ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
     ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
     ''' </summary>
-    Function frm()
+    Sub frm()
         Dim a, b, x, y As Integer
         If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
 
         ElseIf ComboBox5.Text = "ثابت" Then
             b = 1
-            For a = 1 To CInt(Settings1.Default.aniw)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            For a = 1 To Settings1.Default.aniw
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
-            b = CInt(Settings1.Default.anih)
-            For a = 1 To CInt(Settings1.Default.aniw)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            b = Settings1.Default.anih
+            For a = 1 To Settings1.Default.aniw
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
             a = 1
-            For b = 1 To CInt(Settings1.Default.anih)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            For b = 1 To Settings1.Default.anih
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
-            a = CInt(Settings1.Default.aniw)
-            For b = 1 To CInt(Settings1.Default.anih)
-                mybmp2.SetPixel(a - 1, b - 1, ColorDialog9.Color)
+            a = Settings1.Default.aniw
+            For b = 1 To Settings1.Default.anih
+                backLayer.SetPixel(a - 1, b - 1, ColorDialog9.Color)
             Next
         Else
             ' The path is relative, so it resolves against the working folder.
@@ -132,7 +132,7 @@ Partial Public Class Form18
             ' Top band, then the bottom band turned 180 degrees, then the right and left bands,
             ' which cover the corners.
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -140,16 +140,16 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If (y < CInt(Settings1.Default.anih)) Then
-                                mybmp2.SetPixel((x + b), y, colourr1)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If (y < Settings1.Default.anih) Then
+                                backLayer.SetPixel((x + b), y, colourr1)
                             End If
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -157,16 +157,16 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.aniw)) Then
-                            If ((CInt(Settings1.Default.anih - y) > 0)) Then
-                                mybmp2.SetPixel(CInt(Settings1.Default.aniw) - (1 + x + b), CInt(Settings1.Default.anih) - 1 - y, colourr1)
+                        If ((x + b) < Settings1.Default.aniw) Then
+                            If ((Settings1.Default.anih - y > 0)) Then
+                                backLayer.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, colourr1)
                             End If
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -174,14 +174,14 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp2.SetPixel(CInt(Settings1.Default.aniw) - 1 - y, (x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            backLayer.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), colourr1)
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
-                For x = 0 To CInt(Settings1.Default.aniw) Step fbw
+                For x = 0 To Settings1.Default.aniw Step fbw
                     Dim colourr1 As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
@@ -189,21 +189,21 @@ Partial Public Class Form18
                         Else
                             colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
                         End If
-                        If ((x + b) < CInt(Settings1.Default.anih)) Then
-                            mybmp2.SetPixel(y, CInt(Settings1.Default.anih) - (1 + x + b), colourr1)
+                        If ((x + b) < Settings1.Default.anih) Then
+                            backLayer.SetPixel(y, Settings1.Default.anih - (1 + x + b), colourr1)
                         End If
                     Next
                 Next
             Next
         End If
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Draws the next numbered frame of the chosen background animation,
-    ''' animation/<ComboBox11>/<n>.bmp, scaled onto mybmp2, as Form17's backg does. Form18 has no
+    ''' animation/<ComboBox11>/<n>.bmp, scaled onto backLayer, as Form17's backg does. Form18 has no
     ''' animation speed list, so every call takes the next frame; a missing number restarts at 1.
     ''' </summary>
-    Function backg()
+    Sub backg()
         Do
             If ComboBox11.Text <> "بدونه انیمیشن" Then
                 If anico < 255 Then
@@ -215,9 +215,9 @@ Partial Public Class Form18
                     Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
                     If anibmpw.Width <= 512 Then
                         If anibmpw.Height <= 128 Then
-                            Dim g As Graphics = Graphics.FromImage(mybmp2)
-                            Dim scaleX As Single = mybmp2.Width / anibmpw.Width
-                            Dim scaleY As Single = mybmp2.Height / anibmpw.Height
+                            Dim g As Graphics = Graphics.FromImage(backLayer)
+                            Dim scaleX As Single = backLayer.Width / anibmpw.Width
+                            Dim scaleY As Single = backLayer.Height / anibmpw.Height
                             g.ResetTransform()
                             g.ScaleTransform(scaleX, scaleY)
                             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
@@ -231,7 +231,7 @@ Partial Public Class Form18
             End If
             Exit Do
         Loop
-    End Function
+    End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ComboBox11.Text <> "بدونه انیمیشن" Then
@@ -240,42 +240,42 @@ Partial Public Class Form18
             If bakpros = True Then
                 bakpros = False
                 mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
-                mybmp3 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                frame = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
                 For cr = 1 To endr - 1
-                    mybmp2 = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
+                    backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
                     backg()
                     frm()
-                    If noef = True Then mybmp3 = rr(cr) Else mybmp3 = rro(cr)
+                    If noef = True Then frame = rr(cr) Else frame = rro(cr)
                     Dim px2 As New PixelFormat
                     px2 = PixelFormat.Format24bppRgb
-                    Dim rect2 As New Rectangle(0, 0, mybmp3.Width, mybmp3.Height)
-                    Dim bmpData As BitmapData = mybmp3.LockBits(rect2, ImageLockMode.ReadWrite, px2)
-                    Dim bmpData2 As BitmapData = mybmp2.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim rect2 As New Rectangle(0, 0, frame.Width, frame.Height)
+                    Dim bmpData As BitmapData = frame.LockBits(rect2, ImageLockMode.ReadWrite, px2)
+                    Dim bmpData2 As BitmapData = backLayer.LockBits(rect2, ImageLockMode.ReadWrite, px2)
                     Dim scan As IntPtr = bmpData.Scan0
                     Dim scan2 As IntPtr = bmpData2.Scan0
                     ' Same row layout and black-as-transparent merge as in frmn.
-                    Dim nNumBytes As Integer = mybmp3.Width * mybmp3.Height * 3 + ((mybmp3.Width Mod 4) * mybmp3.Height)
-                    Dim Ptrs(nNumBytes - 1) As Byte
-                    Dim Ptrs2(nNumBytes - 1) As Byte
-                    Marshal.Copy(scan, Ptrs, 0, nNumBytes)
-                    Marshal.Copy(scan2, Ptrs2, 0, nNumBytes)
-                    Dim stride As Integer = mybmp3.Width Mod 4 + mybmp3.Width * 3
-                    For i As Integer = 0 To mybmp3.Height - 1
-                        Dim ysrite As Integer = stride * i
+                    Dim nNumBytes As Integer = frame.Width * frame.Height * 3 + ((frame.Width Mod 4) * frame.Height)
+                    Dim frameBytes(nNumBytes - 1) As Byte
+                    Dim backBytes(nNumBytes - 1) As Byte
+                    Marshal.Copy(scan, frameBytes, 0, nNumBytes)
+                    Marshal.Copy(scan2, backBytes, 0, nNumBytes)
+                    Dim stride As Integer = frame.Width Mod 4 + frame.Width * 3
+                    For i As Integer = 0 To frame.Height - 1
+                        Dim rowStart As Integer = stride * i
                         For j As Integer = 0 To stride - 3 Step 3
-                            Dim xwrite As Integer = j + ysrite
-                            If Ptrs(xwrite + 0) > 0 Or Ptrs(xwrite + 1) > 0 Or Ptrs(xwrite + 2) > 0 Then
-                                Ptrs2(xwrite + 0) = Ptrs(xwrite + 0)
-                                Ptrs2(xwrite + 1) = Ptrs(xwrite + 1)
-                                Ptrs2(xwrite + 2) = Ptrs(xwrite + 2)
+                            Dim pixel As Integer = j + rowStart
+                            If frameBytes(pixel + 0) > 0 Or frameBytes(pixel + 1) > 0 Or frameBytes(pixel + 2) > 0 Then
+                                backBytes(pixel + 0) = frameBytes(pixel + 0)
+                                backBytes(pixel + 1) = frameBytes(pixel + 1)
+                                backBytes(pixel + 2) = frameBytes(pixel + 2)
                             End If
                         Next
                     Next
-                    Marshal.Copy(Ptrs2, 0, scan, nNumBytes)
-                    mybmp3.UnlockBits(bmpData)
-                    mybmp2.UnlockBits(bmpData2)
-                    mybmp2.Dispose()
-                    If noef = True Then rr(cr) = mybmp3 Else rro(cr) = mybmp3
+                    Marshal.Copy(backBytes, 0, scan, nNumBytes)
+                    frame.UnlockBits(bmpData)
+                    backLayer.UnlockBits(bmpData2)
+                    backLayer.Dispose()
+                    If noef = True Then rr(cr) = frame Else rro(cr) = frame
                 Next
                 Timer1.Enabled = True
             End If
@@ -387,13 +387,13 @@ End Sub
         Timer4.Enabled = True
     End Sub
     Private inx, iny, loos As Short
-    Private froqanc, nm1, nm11, nm10, nm19 As Single
+    Private froqanc, nm1, stretch, nm10, nm19 As Single
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Playback and the frame builder share cr, so Timer1 stays off until the builder restarts
         ' it at the end.
         Timer1.Enabled = False
         noef = False
-        nm11 = NumericUpDown11.Value
+        stretch = NumericUpDown11.Value
         nm10 = NumericUpDown10.Value
         nm19 = NumericUpDown19.Value
         nm1 = NumericUpDown1.Value
@@ -404,11 +404,11 @@ End Sub
         For inx = 1 To bmt.Width + nm19
             ' The cosine period is lamda / froqanc pixels. For example, width 256 and frequency 1
             ' give lamda about 56.9, about 4.5 waves across. nm10 of 0.2 gives a ±6 px offset, and
-            ' nm11 of 0.015 gives a scale from 0.55 to 1.45.
+            ' stretch of 0.015 gives a scale from 0.55 to 1.45.
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         ' cr starts at 0 because Timer2 increments it before building, so frame 1 is built first.
         ' Each tick builds one frame, which lets the progress bar repaint.
@@ -469,7 +469,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -482,7 +482,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
 
         Next
         cr = 0
@@ -502,7 +502,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.005
+        stretch = 0.005
         ' The anih factors cancel: 0.1 * 32 / 20 = 0.16 at any height, a ±4.8 px offset. basxu
         ' stays 1, so columns shift but are not stretched.
         nm10 = 0.1 * (Settings1.Default.anih / 20) / (Settings1.Default.anih / 32)
@@ -536,7 +536,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         nm19 = 0
         ' A frequency of 0.1 makes the period ten times lamda. At width 256 that is about 569 px,
@@ -550,7 +550,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
 
         Next
         cr = 0
@@ -570,7 +570,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.022
+        stretch = 0.022
         nm10 = 0.2
         ' This equals 1.3125 * aniw, for example 336 at width 256. The curve is sampled from that
         ' offset on.
@@ -584,7 +584,7 @@ End Sub
             basxd(inx) = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30 * nm10
             Dim y1 As Single
             y1 = Cos(Math.PI * (inx / (lamda / froqanc / 2))) * 30
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -604,7 +604,7 @@ End Sub
         Timer1.Enabled = False
         noef = False
         ' Example at width 256, height 32: 25/256 * 32/96 / 6 ≈ 0.0054.
-        nm11 = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
+        stretch = 25 / Settings1.Default.aniw * (Settings1.Default.anih / (80 + Settings1.Default.anih / 2)) / 6
         nm10 = 0.2
         nm19 = 0
         nm1 = 0
@@ -620,7 +620,7 @@ End Sub
             basxd(inx) = inx * nm10
             Dim y1 As Single
             y1 = inx * nm10
-            basxu(inx) = nm11 * inx
+            basxu(inx) = stretch * inx
         Next
         ' This loop starts at the middle again, so it overwrites that entry. It writes up to Width
         ' + 1, so the tables need Width + 2 entries.
@@ -628,7 +628,7 @@ End Sub
             basxd(inx) = 1 + (bmt.Width - inx) * nm10
             Dim y1 As Single
             y1 = (1 + (bmt.Width - inx))
-            basxu(inx) = nm11 * (y1)
+            basxu(inx) = stretch * (y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -646,7 +646,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -660,7 +660,7 @@ End Sub
             basxd(inx) = lamda / bmt.Width * inx / 2
             Dim y1 As Single
             y1 = lamda / bmt.Width * inx / 2
-            basxu(inx) = 1 - (nm11 * y1)
+            basxu(inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -678,7 +678,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 0
         nm1 = 1
@@ -692,7 +692,7 @@ End Sub
             basxd(bmt.Width - inx) = lamda / bmt.Width * inx / 2
             Dim y1 As Single
             y1 = lamda / bmt.Width * inx / 2
-            basxu(bmt.Width - inx) = 1 - (nm11 * y1)
+            basxu(bmt.Width - inx) = 1 - (stretch * y1)
         Next
         cr = 0
         ProgressBar1.Value = 1
@@ -711,7 +711,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1
@@ -780,7 +780,7 @@ End Sub
         rava()
         Timer1.Enabled = False
         noef = False
-        nm11 = 0.015
+        stretch = 0.015
         nm10 = 0.2
         nm19 = 10
         nm1 = 1
