@@ -27,12 +27,12 @@ Partial Public Class Form18
 
     ''' <summary>
     ''' Composites the background under frames 1 through endr - 1. Unlike the loop in Timer1_Tick,
-    ''' this one does not call backg() first.
+    ''' this one does not call DrawBackground() first.
     ''' </summary>
     Public Sub frmn()
         For cr = 1 To endr - 1
             backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
-            frm()
+            DrawBorder()
             If noef = True Then frame = rr(cr) Else frame = rro(cr)
             Dim px2 As New PixelFormat
             px2 = PixelFormat.Format24bppRgb
@@ -73,12 +73,12 @@ Partial Public Class Form18
         Next
     End Sub
     ''' <summary>
-    ''' Draws the border into backLayer, under the frame that the merge lays over it, as Form17's frm
+    ''' Draws the border into backLayer, under the frame that the merge lays over it, as Form17's DrawBorder
     ''' does into its mybmp. "ثابت" is a one-pixel line in the ColorDialog9 colour; any other entry but
     ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
     ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
     ''' </summary>
-    Sub frm()
+    Sub DrawBorder()
         Dim a, b, x, y As Integer
         If ComboBox5.Text = "بدونه چهارچوب" Or ComboBox5.Text = "دستی" Then
 
@@ -200,10 +200,10 @@ Partial Public Class Form18
 
     ''' <summary>
     ''' Draws the next numbered frame of the chosen background animation,
-    ''' animation/<ComboBox11>/<n>.bmp, scaled onto backLayer, as Form17's backg does. Form18 has no
+    ''' animation/<ComboBox11>/<n>.bmp, scaled onto backLayer, as Form17's DrawBackground does. Form18 has no
     ''' animation speed list, so every call takes the next frame; a missing number restarts at 1.
     ''' </summary>
-    Sub backg()
+    Sub DrawBackground()
         Do
             If ComboBox11.Text <> "بدونه انیمیشن" Then
                 If anico < 255 Then
@@ -243,8 +243,8 @@ Partial Public Class Form18
                 frame = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
                 For cr = 1 To endr - 1
                     backLayer = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, PixelFormat.Format24bppRgb)
-                    backg()
-                    frm()
+                    DrawBackground()
+                    DrawBorder()
                     If noef = True Then frame = rr(cr) Else frame = rro(cr)
                     Dim px2 As New PixelFormat
                     px2 = PixelFormat.Format24bppRgb
@@ -350,7 +350,7 @@ Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal 
     sab = NumericUpDown4.Value * 20
     ra = True
     cr = 1
-    rava()
+    BuildFrames()
 End Sub
     Private Sub NumericUpDown26_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown26.ValueChanged
         ' Any size change switches the motion back to the first mode before the new value is
@@ -371,7 +371,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         ' This timer is one-shot: it disables itself after a single rebuild.
         Timer11.Enabled = False
     End Sub
@@ -466,7 +466,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -499,7 +499,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.005
@@ -533,7 +533,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.022
@@ -567,7 +567,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.022
@@ -600,7 +600,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         ' Example at width 256, height 32: 25/256 * 32/96 / 6 ≈ 0.0054.
@@ -643,7 +643,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -675,7 +675,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -708,7 +708,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -777,7 +777,7 @@ End Sub
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015

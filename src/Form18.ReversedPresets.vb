@@ -8,9 +8,9 @@ Partial Public Class Form18
         ' above about 1638 overflows.
         sab = NumericUpDown4.Value * 20
         ra = True
-        ' cr is 1 when rava is called and is reset to 0 only after the tables are filled.
+        ' cr is 1 when BuildFrames is called and is reset to 0 only after the tables are filled.
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -46,7 +46,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.005
@@ -78,7 +78,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.022
@@ -108,7 +108,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.022
@@ -139,7 +139,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -169,7 +169,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         ' Boards of 32 rows or fewer get stretch = 0.1, and taller boards get 0.08.
@@ -215,7 +215,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0
@@ -254,7 +254,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         If Settings1.Default.anih <= 32 Then
@@ -294,7 +294,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         If Settings1.Default.anih <= 32 Then
@@ -333,7 +333,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         ' For 128×32, stretch is about 0.0109. basxu grows from about 0.011 at column 1 to about 0.69
@@ -369,7 +369,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -398,7 +398,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -430,7 +430,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -465,7 +465,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -498,7 +498,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -527,7 +527,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -556,7 +556,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -587,7 +587,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        Call rava()
+        Call BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015

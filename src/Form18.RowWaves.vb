@@ -55,7 +55,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         ' Timer1 is held off while the frames are rewritten and is restarted when the last frame
         ' is done.
         Timer1.Enabled = False
@@ -77,7 +77,7 @@ Partial Public Class Form18
             basxu(inx) = 1
         Next
         loos = 0
-        ' cr is 1 while rava() runs and is set back to 0 here, so the first tick's increment lands
+        ' cr is 1 while BuildFrames() runs and is set back to 0 here, so the first tick's increment lands
         ' on frame 1.
         cr = 0
         ProgressBar1.Value = 1
@@ -150,7 +150,7 @@ Partial Public Class Form18
         sab = Settings1.Default.aniw
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -218,7 +218,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -301,7 +301,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -333,7 +333,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -417,7 +417,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -484,7 +484,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015
@@ -558,7 +558,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
         stretch = 0.015

@@ -57,7 +57,7 @@ Partial Public Class Form18
         sab = 40
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         ' Timer1 stays off until the effect timer finishes, so rro is filled before playback
         ' resumes.
         Timer1.Enabled = False
@@ -98,7 +98,7 @@ Partial Public Class Form18
             Next
         Next
         loos = 0
-        ' cr is set to 0 only after rava() has run with cr = 1, so the first tick moves to frame
+        ' cr is set to 0 only after BuildFrames() has run with cr = 1, so the first tick moves to frame
         ' 1.
         cr = 0
         ProgressBar1.Value = 1
@@ -171,7 +171,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -217,7 +217,7 @@ Partial Public Class Form18
         sab = Settings1.Default.aniw
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -268,7 +268,7 @@ Partial Public Class Form18
         sab = Settings1.Default.aniw
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -316,7 +316,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -358,7 +358,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -410,7 +410,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -458,7 +458,7 @@ Partial Public Class Form18
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -573,7 +573,7 @@ Finish:
         sab = Settings1.Default.aniw
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -621,7 +621,7 @@ Finish:
         sab = Settings1.Default.aniw
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 
@@ -670,7 +670,7 @@ Finish:
         sab = NumericUpDown4.Value * 20
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
         Timer1.Enabled = False
         noef = False
 

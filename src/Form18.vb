@@ -84,7 +84,7 @@ Partial Public Class Form18
 
         ra = True
         cr = 1
-        rava()
+        BuildFrames()
 
         Timer20.Enabled = True
 
@@ -106,7 +106,7 @@ Partial Public Class Form18
 
         If ComboBox2.Text = 0 Then ComboBox2.Text = 1
 
-        ' These locals set only the preview zoom. The fields with the same names, read by rava's
+        ' These locals set only the preview zoom. The fields with the same names, read by BuildFrames's
         ' Scale, are separate.
         Dim sizx, sizy As Short
 
@@ -244,7 +244,7 @@ Partial Public Class Form18
                 righp = mrl
             End If
 
-            ' Moving the pointer up raises mud, which matches the negated up in rava.
+            ' Moving the pointer up raises mud, which matches the negated up in BuildFrames.
             If e.Y \ 2 - ym < 0 Then
                 mud += 1
                 ym = e.Y \ 2
@@ -284,7 +284,7 @@ Partial Public Class Form18
             roty = textSize.Height
             ra = True
             cr = 1
-            rava()
+            BuildFrames()
         Else
             Timer1.Interval = 40
         End If
@@ -325,17 +325,17 @@ Partial Public Class Form18
             roty = textSize.Height
             ra = True
             cr = 1
-            rava()
+            BuildFrames()
         End If
         Timer4.Enabled = False
         Timer11.Enabled = True
     End Sub
 
     ''' <summary>
-    ''' This fills rr from index 1 with one bitmap per step until stopc clears ra. It also stops
+    ''' This fills rr from index 1 with one bitmap per step until FinishFrames clears ra. It also stops
     ''' early if ComboBox1 has not been created.
     ''' </summary>
-    Sub rava()
+    Sub BuildFrames()
         Timer1.Enabled = False
         Do While ra = True
 
@@ -347,13 +347,13 @@ Partial Public Class Form18
             ' it to NumericUpDown4 * 20, so 3 gives 60 frames.
             If ComboBox1.Text = "ثابت" Then
                 If sab = 0 Then
-                    stopc()
+                    FinishFrames()
                 Else
                     sab -= 1
                 End If
             End If
 
-            ' Each moving mode steps by speed until it reaches its bound. It then calls stopc and
+            ' Each moving mode steps by speed until it reaches its bound. It then calls FinishFrames and
             ' wraps the position to the opposite bound.
             If ComboBox1.Text = "چپ به راست" Then
                 If righ < hr Then
@@ -361,7 +361,7 @@ Partial Public Class Form18
                     frigh = True
                     mrl = righ
                 Else
-                    stopc()
+                    FinishFrames()
                     righ = hl
                 End If
             End If
@@ -373,7 +373,7 @@ Partial Public Class Form18
                     mrl = righ
                 Else
                     righ = hr
-                    stopc()
+                    FinishFrames()
                 End If
             End If
 
@@ -384,7 +384,7 @@ Partial Public Class Form18
                     mud = up
                 Else
                     up = hu
-                    stopc()
+                    FinishFrames()
                 End If
             End If
 
@@ -395,13 +395,13 @@ Partial Public Class Form18
                     mud = up
                 Else
                     up = hd
-                    stopc()
+                    FinishFrames()
                 End If
             End If
 
 
-            ' stopc can run in the middle of a pass. The rest of that pass still renders and
-            ' stores into rr(cr), and stopc has left cr at endr, just past the frames it holds.
+            ' FinishFrames can run in the middle of a pass. The rest of that pass still renders and
+            ' stores into rr(cr), and FinishFrames has left cr at endr, just past the frames it holds.
             mybmp = New Bitmap(Settings1.Default.aniw, Settings1.Default.anih, Imaging.PixelFormat.Format24bppRgb)
             Dim g As Graphics
             Dim m As New Matrix
@@ -441,7 +441,7 @@ Partial Public Class Form18
         Loop
     End Sub
 
-    Sub stopc()
+    Sub FinishFrames()
         ra = False
         Me.GroupBox10.Enabled = True
 
@@ -453,7 +453,7 @@ Partial Public Class Form18
             If Me.NumericUpDown2.Value <> 0 Then
 
                 cr = 1
-                ' Frames 1 to endr - 1 are the ones rava stored before this call.
+                ' Frames 1 to endr - 1 are the ones BuildFrames stored before this call.
                 Do While cr <= endr - 1
                     frame = rr(cr)
 
@@ -731,7 +731,7 @@ Partial Public Class Form18
         noef = True
 
         bakpros = True
-        ' Timer1 is switched off at the start of rava and switched back on only here, after every
+        ' Timer1 is switched off at the start of BuildFrames and switched back on only here, after every
         ' frame has been processed.
         Timer1.Enabled = True
     End Sub
@@ -785,7 +785,7 @@ Partial Public Class Form18
     ''' <summary>
     ''' One-shot at load: adds the patterns in border/ to the border list and the folders in
     ''' animation/ that hold a first frame (1.bmp) to the background list, after the fixed entries.
-    ''' Both folders are relative to the working folder, as frm and backg read them.
+    ''' Both folders are relative to the working folder, as DrawBorder and DrawBackground read them.
     ''' </summary>
     Private Sub Timer21_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer21.Tick
         Timer21.Enabled = False
@@ -817,7 +817,7 @@ Partial Public Class Form18
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' The colour of the "ثابت" border line that frm draws.
+        ' The colour of the "ثابت" border line that DrawBorder draws.
         ColorDialog9.ShowDialog()
         Timer4.Enabled = True
     End Sub
