@@ -319,7 +319,7 @@ Public Class Form11
 
     ''' <summary>
     ''' Saves the painted pattern, one pixel per cell, as border/N.bmp under the working folder,
-    ''' where Form17's pic_frm loads it. N is the first number not yet taken, from 1.
+    ''' where Form17's LoadBorderPattern loads it. N is the first number not yet taken, from 1.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         System.IO.Directory.CreateDirectory("border")

@@ -17,12 +17,12 @@ Partial Public Class Form18
     Private basxu() As Single
     ' The border pattern (border/<ComboBox5>.bmp) with its size, and its scroll offset and speed
     ' count, as in Form17.
-    Private fbmpw As Bitmap
+    Private borderPattern As Bitmap
     Private fbw, fbh As Byte
     Private frm_marw As Byte = 1
     Private frm_spedw As Integer
     ' The current background animation frame and its number.
-    Private anibmpw As Bitmap
+    Private backgroundFrame As Bitmap
     Private anico As Byte
 
     ''' <summary>
@@ -76,7 +76,7 @@ Partial Public Class Form18
     ''' Draws the border into backLayer, under the frame that the merge lays over it, as Form17's DrawBorder
     ''' does into its mybmp. "ثابت" is a one-pixel line in the ColorDialog9 colour; any other entry but
     ''' "بدونه چهارچوب" and "دستی" is the pattern border/<entry>.bmp tiled along the four edges,
-    ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless don is set.
+    ''' moved one pixel every ComboBox6 calls in the ComboBox7 direction unless dragging is set.
     ''' </summary>
     Sub DrawBorder()
         Dim a, b, x, y As Integer
@@ -101,10 +101,10 @@ Partial Public Class Form18
             Next
         Else
             ' The path is relative, so it resolves against the working folder.
-            fbmpw = New Bitmap("border/" + ComboBox5.Text + ".bmp")
-            fbw = fbmpw.Width
-            fbh = fbmpw.Height
-            If Not don Then
+            borderPattern = New Bitmap("border/" + ComboBox5.Text + ".bmp")
+            fbw = borderPattern.Width
+            fbh = borderPattern.Height
+            If Not dragging Then
                 If ComboBox7.Text = "چپ گرد" Then
                     If frm_marw < fbw Then
                         If frm_spedw < ComboBox6.Text Then
@@ -133,16 +133,16 @@ Partial Public Class Form18
             ' which cover the corners.
             For y = 0 To fbh - 1
                 For x = 0 To Settings1.Default.aniw Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < Settings1.Default.aniw) Then
                             If (y < Settings1.Default.anih) Then
-                                backLayer.SetPixel((x + b), y, colourr1)
+                                backLayer.SetPixel((x + b), y, tileColour)
                             End If
                         End If
                     Next
@@ -150,16 +150,16 @@ Partial Public Class Form18
             Next
             For y = 0 To fbh - 1
                 For x = 0 To Settings1.Default.aniw Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < Settings1.Default.aniw) Then
                             If ((Settings1.Default.anih - y > 0)) Then
-                                backLayer.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, colourr1)
+                                backLayer.SetPixel(Settings1.Default.aniw - (1 + x + b), Settings1.Default.anih - 1 - y, tileColour)
                             End If
                         End If
                     Next
@@ -167,30 +167,30 @@ Partial Public Class Form18
             Next
             For y = 0 To fbh - 1
                 For x = 0 To Settings1.Default.aniw Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < Settings1.Default.anih) Then
-                            backLayer.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), colourr1)
+                            backLayer.SetPixel(Settings1.Default.aniw - 1 - y, (x + b), tileColour)
                         End If
                     Next
                 Next
             Next
             For y = 0 To fbh - 1
                 For x = 0 To Settings1.Default.aniw Step fbw
-                    Dim colourr1 As Color
+                    Dim tileColour As Color
                     For b = 0 To fbw - 1
                         If (b + frm_marw) < fbw Then
-                            colourr1 = fbmpw.GetPixel(b + frm_marw, y)
+                            tileColour = borderPattern.GetPixel(b + frm_marw, y)
                         Else
-                            colourr1 = fbmpw.GetPixel((b + frm_marw) - fbw, y)
+                            tileColour = borderPattern.GetPixel((b + frm_marw) - fbw, y)
                         End If
                         If ((x + b) < Settings1.Default.anih) Then
-                            backLayer.SetPixel(y, Settings1.Default.anih - (1 + x + b), colourr1)
+                            backLayer.SetPixel(y, Settings1.Default.anih - (1 + x + b), tileColour)
                         End If
                     Next
                 Next
@@ -212,16 +212,16 @@ Partial Public Class Form18
                     anico = 1
                 End If
                 If System.IO.File.Exists("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp") Then
-                    Me.anibmpw = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
-                    If anibmpw.Width <= 512 Then
-                        If anibmpw.Height <= 128 Then
+                    Me.backgroundFrame = New Bitmap("animation/" + ComboBox11.Text + "/" + CStr(anico) + ".bmp")
+                    If backgroundFrame.Width <= 512 Then
+                        If backgroundFrame.Height <= 128 Then
                             Dim g As Graphics = Graphics.FromImage(backLayer)
-                            Dim scaleX As Single = backLayer.Width / anibmpw.Width
-                            Dim scaleY As Single = backLayer.Height / anibmpw.Height
+                            Dim scaleX As Single = backLayer.Width / backgroundFrame.Width
+                            Dim scaleY As Single = backLayer.Height / backgroundFrame.Height
                             g.ResetTransform()
                             g.ScaleTransform(scaleX, scaleY)
                             g.TranslateTransform(0, 0, Drawing2D.MatrixOrder.Append)
-                            g.DrawImage(anibmpw, 0, 0, anibmpw.Width, anibmpw.Height)
+                            g.DrawImage(backgroundFrame, 0, 0, backgroundFrame.Width, backgroundFrame.Height)
                         End If
                     End If
                     Exit Do

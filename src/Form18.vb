@@ -28,7 +28,7 @@ Partial Public Class Form18
     Dim bakpros As Boolean
     Dim ofx, ofy, ofx1, ofy1 As Short
     Dim xm, ym As Short
-    Dim don As Boolean
+    Dim dragging As Boolean
     Dim uop As Boolean
     Dim hr, hl, hu, hd As Integer
     Dim work As String
@@ -212,7 +212,7 @@ Partial Public Class Form18
         up = upp
         mrl = righp
         mud = upp
-        don = True
+        dragging = True
         uop = True
         ' Pressing the mouse switches to the static mode, so the text holds still while it is
         ' dragged.
@@ -225,7 +225,7 @@ Partial Public Class Form18
 
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
-        If don = True Then
+        If dragging = True Then
             ' Timer1 runs at 1 ms while dragging and 40 ms otherwise.
             Timer1.Interval = 1
 
@@ -260,7 +260,7 @@ Partial Public Class Form18
             End If
         End If
 
-        If don = True Then
+        If dragging = True Then
 
             Dim measuredText As String
             measuredText = Me.TextBox8.Text
@@ -291,7 +291,7 @@ Partial Public Class Form18
     End Sub
 
     Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
-        don = False
+        dragging = False
         uop = False
         ' This sets how many frames the static mode holds after a drag ends.
         sab = NumericUpDown4.Value * 20
